@@ -1,0 +1,67 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmUsers
+    Inherits frmBase
+
+    Friend WithEvents pnlUsers As System.Windows.Forms.Panel
+    Friend WithEvents tabUserData As System.Windows.Forms.TabControl
+    Friend WithEvents tabUserEdit As System.Windows.Forms.TabPage
+    Friend WithEvents spltUsersInfo As System.Windows.Forms.SplitContainer
+    Friend WithEvents chkUserIsHost As System.Windows.Forms.CheckBox
+    Friend WithEvents grbUserWatchList As System.Windows.Forms.GroupBox
+    Friend WithEvents cboUserWatchList As System.Windows.Forms.ComboBox
+    Friend WithEvents chkUserIsVisitor As System.Windows.Forms.CheckBox
+    Friend WithEvents lblFirstName As System.Windows.Forms.Label
+    Friend WithEvents tabUserImageAndFP As System.Windows.Forms.TabControl
+    Friend WithEvents tabUserFace As System.Windows.Forms.TabPage
+    Friend WithEvents txtDataCopy As System.Windows.Forms.TextBox
+    Friend WithEvents btnPicChange As System.Windows.Forms.Button
+    Friend WithEvents btnPicCrop As System.Windows.Forms.Button
+    Friend WithEvents btnPicDelete As System.Windows.Forms.Button
+    Friend WithEvents picEmp As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlImageCapture As System.Windows.Forms.Panel
+    Friend WithEvents btnCapture As System.Windows.Forms.Button
+    Friend WithEvents tabUserFinger As System.Windows.Forms.TabPage
+    Friend WithEvents txtFp1ID As System.Windows.Forms.TextBox
+    Friend WithEvents btnDeleteFp As System.Windows.Forms.Button
+    Friend WithEvents btnNextFP As System.Windows.Forms.Button
+    Friend WithEvents btnPrevFP As System.Windows.Forms.Button
+    Friend WithEvents btnVerify As System.Windows.Forms.Button
+    Friend WithEvents btnEnroll As System.Windows.Forms.Button
+    Private WithEvents picFP1 As PictureBox
+    Friend WithEvents lblUserCurrentZoneTimestamp As Label
+    Friend WithEvents lblUserCurrentZoneLabel As Label
+    Friend WithEvents cboCurrentZone As ComboBox
+    Friend WithEvents Label35 As Label
+    Friend WithEvents txtFirstName As TextBox
+    Friend WithEvents txtMI As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txtEmployeeID As TextBox
+    Friend WithEvents cboRoles As ComboBox
+    Friend WithEvents txtLastName As TextBox
+    Friend WithEvents cboCompanies As ComboBox
+    Friend WithEvents lblLastName As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lblUserRole As Label
+    Friend WithEvents pnlUserBadges As Panel
+    Friend WithEvents dgvBadges As DataGridView
+    Friend WithEvents pnlBadges As Panel
+    Friend WithEvents lblUserBadgeCount As Label
+    Friend WithEvents btnPrintBadge As Button
+    Friend WithEvents btnAddUserBadge As Button
+    Friend WithEvents btnViewEmpHistory As Button
+    Friend WithEvents btnRemoveUserBadge As Button
+    Friend WithEvents pnlNewUserBadge As Panel
+    Friend WithEvents nudNewBadgeFacilityCode As NumericUpDown
+    Friend WithEvents Label130 As Label
+    Friend WithEvents cboBadgeTypes As ComboBox
+    Friend WithEvents Label148 As Label
+    Friend WithEvents chkEnableExpirationDate As CheckBox
+    Friend WithEvents dtpExpDate As DateTimePicker
+    Friend WithEvents dtpActDate As DateTimePicker
+    Friend WithEvents Label149 As Label
+    Friend WithEvents Label150 As Label
+    Friend WithEvents txtNewUserBadgeNo As TextBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents tabUserPermissions As TabPage
+    Friend WithEvents SplitContainer3 As SplitContainer
+End Class
