@@ -1,0 +1,28 @@
+Imports System.Runtime.Serialization
+
+<ParentTable("reader_profiles", "name ASC", "name")>
+<DataContract()>
+Public Class ReaderProfileData
+	Inherits BaseData
+	<DataMember> Public name As String
+
+	Public Sub New()
+	End Sub
+
+	Public Sub New(ByVal dr As DataRow)
+		Fill(dr)
+	End Sub
+
+	Public Overrides Sub Fill(ByVal dr As DataRow)
+		MyBase.Fill(dr)
+		name = modSafeCasts.NullToString(dr("name"), "")
+	End Sub
+
+	Public Overrides Function GetSingularName() As String
+		Return "Reader Profile"
+	End Function
+
+	Public Overrides Function GetPluralName() As String
+		Return "Reader Profiles"
+	End Function
+End Class
