@@ -1,4 +1,8 @@
 Public Module modXPEModelDataTypes
+	''' <summary>
+	''' The id of no record: a new record, or a choice left empty.
+	''' </summary>
+	Public Const InvalidID As Integer = -1
     ''' <summary>
     ''' SUCCESS is 0 and connection failures are negative; DATA_ERROR, OTHER_ERROR and
     ''' NOT_IMPLEMENTED follow as 1, 2 and 3.
@@ -162,6 +166,7 @@ Public Module modXPEModelDataTypes
 		HolidayData
 		RFIDReaderData
 		ReaderLocationData
+		UsersNTIDsData
 	End Enum
 
 #End Region
