@@ -10,6 +10,7 @@ Namespace Forms
 	Public Class frmRTLBase
 		Inherits Form
 
+		Private Shared ReadOnly s_oLock As New Object
 		Private Shared s_lstResources As List(Of ResourceManager)
 
 		''' <summary>
@@ -19,12 +20,21 @@ Namespace Forms
 		''' </summary>
 		Public Function GetLocalizedResource(ByVal sKey As String) As String
 			If String.IsNullOrEmpty(sKey) Then Return ""
-			For Each rm As ResourceManager In GetProgramResources()
+			Dim aManagers As ResourceManager()
+			SyncLock s_oLock
+				aManagers = GetProgramResources().ToArray()
+			End SyncLock
+			For Each rm As ResourceManager In aManagers
 				Try
 					Dim s As String = rm.GetString(sKey)
 					If s IsNot Nothing Then Return s
+				Catch ex As InvalidCastException
+					' The key names a resource that is no string.
 				Catch
-					' Not a string, or a resource set that cannot be read: try the next one.
+					' A resource set this manager cannot read is not asked again.
+					SyncLock s_oLock
+						s_lstResources.Remove(rm)
+					End SyncLock
 				End Try
 			Next
 			Dim m As Match = Regex.Match(sKey, "^[A-Za-z0-9]+_\d+_(.*)$")
