@@ -125,7 +125,7 @@ Public Class cSharedClientHelpers
                 ' no easy way to do this (because it depends on the user current and last seen timestamps)
                 Try
                     If Not iUserID = -1 Then
-                        udFull = cXPEService.GetDataObject(ApplicationDataTypes.users, iUserID, "")
+                        udFull = cXPEService.GetDataObject(ApplicationDataTypes.UserData, iUserID, "")
                     End If
 
                     If Not udFull Is Nothing Then
@@ -172,7 +172,7 @@ Public Class cSharedClientHelpers
             Try
                 ' For missing ids 5 and 9 this asks for "users.id IN (5,9) ". Ids the server does
                 ' not return are not cached and will be requested again next time.
-                lstBdosForTheseUsers = cXPEService.FindDataObjects(ApplicationDataTypes.users, "users.id IN (" & sIDList & ") ", -1, -1, "", sErr)
+                lstBdosForTheseUsers = cXPEService.FindDataObjects(ApplicationDataTypes.UserData, "users.id IN (" & sIDList & ") ", -1, -1, "", sErr)
                 ' add them to the ht (and also assign a value for prettiness...)
                 If Not lstBdosForTheseUsers Is Nothing Then
                     For Each bd As Ralvaria.Models.UserData In lstBdosForTheseUsers
@@ -211,9 +211,9 @@ Public Class cSharedClientHelpers
         ' Batches the distinct zone, company and reader ids into three queries before the loop.
         ' The per-user name lookups below are then served from the cache instead of one call each.
         ' Exceptions from these queries are not caught here.
-        FillSharedListFromHashSetofIDs(cXPEService, ApplicationDataTypes.zones, htLookupZoneIDs, htZoneLookup)
-        FillSharedListFromHashSetofIDs(cXPEService, ApplicationDataTypes.companies, hsLookupCompanyIDs, htCompanyLookup)
-        FillSharedListFromHashSetofIDs(cXPEService, ApplicationDataTypes.devices, hsLookupReaderIDs, htReaderLookup)
+        FillSharedListFromHashSetofIDs(cXPEService, ApplicationDataTypes.ZoneData, htLookupZoneIDs, htZoneLookup)
+        FillSharedListFromHashSetofIDs(cXPEService, ApplicationDataTypes.CompanyData, hsLookupCompanyIDs, htCompanyLookup)
+        FillSharedListFromHashSetofIDs(cXPEService, ApplicationDataTypes.ReaderData, hsLookupReaderIDs, htReaderLookup)
 
         For Each ud As UserData In lstUsers
             ud.user_occupancy.current_zone = XPressEntryForms.cSharedClientHelpers.GetCurrentZoneFromID(cXPEService, ud.current_zone_id)
@@ -337,7 +337,7 @@ Public Class cSharedClientHelpers
         Dim useThisID As Integer = -1
         Try
             If iPictureID = -1 And Not iUserID = -1 Then
-                udFullUser = api.GetDataObject(ApplicationDataTypes.users, iUserID, sErr)
+                udFullUser = api.GetDataObject(ApplicationDataTypes.UserData, iUserID, sErr)
                 If Not udFullUser Is Nothing Then
                     useThisID = udFullUser.picture_id
                 End If
@@ -345,7 +345,7 @@ Public Class cSharedClientHelpers
                 useThisID = iPictureID
             End If
             ' and get the picture...
-            If Not useThisID = -1 Then pdThisPicture = api.GetDataObject(ApplicationDataTypes.pictures, useThisID, sErr)
+            If Not useThisID = -1 Then pdThisPicture = api.GetDataObject(ApplicationDataTypes.PictureData, useThisID, sErr)
         Catch ex As Exception
 
         End Try
@@ -424,7 +424,7 @@ Public Class cSharedClientHelpers
             zdRet = htZoneLookup(iZoneID)
         Else
             Try
-                zdRet = cXPEService.GetDataObject(ApplicationDataTypes.zones, iZoneID, sErr)
+                zdRet = cXPEService.GetDataObject(ApplicationDataTypes.ZoneData, iZoneID, sErr)
                 ' Only found zones are cached, so a missing id is queried again on every call.
                 If Not zdRet Is Nothing Then htZoneLookup(iZoneID) = zdRet
             Catch ex As Exception
@@ -499,7 +499,7 @@ Public Class cSharedClientHelpers
             compRet = htCompanyLookup(iCompanyID)
         Else
             Try
-                compRet = cXPEService.GetDataObject(ApplicationDataTypes.companies, iCompanyID, sErr)
+                compRet = cXPEService.GetDataObject(ApplicationDataTypes.CompanyData, iCompanyID, sErr)
                 If Not compRet Is Nothing Then htCompanyLookup(iCompanyID) = compRet
             Catch ex As Exception
                 compRet = Nothing
@@ -536,7 +536,7 @@ Public Class cSharedClientHelpers
             readerRet = htReaderLookup(iReaderID)
         Else
             Try
-                readerRet = cXPEService.GetDataObject(ApplicationDataTypes.devices, iReaderID, sErr)
+                readerRet = cXPEService.GetDataObject(ApplicationDataTypes.ReaderData, iReaderID, sErr)
                 If Not readerRet Is Nothing Then htReaderLookup(iReaderID) = readerRet
             Catch ex As Exception
                 readerRet = Nothing
@@ -608,7 +608,7 @@ Public Class cSharedClientHelpers
         End If
         Dim rlRet As ReaderLocationData = Nothing
         Dim sWhere As String = " WHERE reader_id = " & iReaderID
-        Dim lsRet As List(Of BaseData) = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.reader_locations, sWhere, 1, -1, "", sErr)
+        Dim lsRet As List(Of BaseData) = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.ReaderLocationData, sWhere, 1, -1, "", sErr)
         If Not lsRet Is Nothing AndAlso lsRet.Count > 0 Then
             rlRet = lsRet.First
         End If
@@ -637,7 +637,7 @@ Public Class cSharedClientHelpers
             doorRet = htDoorLookup(iDoorID)
         Else
             Try
-                doorRet = cXPEService.GetDataObject(ApplicationDataTypes.doors, iDoorID, sErr)
+                doorRet = cXPEService.GetDataObject(ApplicationDataTypes.DoorData, iDoorID, sErr)
                 If Not doorRet Is Nothing Then
                     htDoorLookup(iDoorID) = doorRet
                 Else
@@ -658,7 +658,7 @@ Public Class cSharedClientHelpers
         Dim bdoRet As List(Of BaseData) = Nothing
         Try
             ' also need to add an order by (name asc) - the drop downs were not ordered by name...
-            bdoRet = cXPEService.FindDataObjects(ApplicationDataTypes.doors, "deleted_at IS NULL", -1, -1, "name asc", sErr)
+            bdoRet = cXPEService.FindDataObjects(ApplicationDataTypes.DoorData, "deleted_at IS NULL", -1, -1, "name asc", sErr)
         Catch ex As Exception
 
         End Try

@@ -199,43 +199,43 @@ Public Class frmAddEditInfo
                 Dim dtype As ApplicationDataTypes = frm.GetApplicationDataType()
 
                 Dim sName As String = frm.GetDataTypeName()
-                If dtype = ApplicationDataTypes.BADGE_TEXT_LAYOUT AndAlso Me.m_settings.ShowBadgeLayouts = False Then
+                If dtype = ApplicationDataTypes.BadgeLayoutData AndAlso Me.m_settings.ShowBadgeLayouts = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.WATCH_LIST_WATCHLISTS AndAlso Me.m_settings.BWatchLists = False Then
+                If dtype = ApplicationDataTypes.WatchListData AndAlso Me.m_settings.BWatchLists = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.RFID_READERS AndAlso Me.m_settings.ShowRFID = False Then
+                If dtype = ApplicationDataTypes.RFIDReaderData AndAlso Me.m_settings.ShowRFID = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.TIMEZONES AndAlso Me.m_settings.ShowTimezones = False Then
+                If dtype = ApplicationDataTypes.TimezoneData AndAlso Me.m_settings.ShowTimezones = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.HOLIDAYS AndAlso Me.m_settings.ShowHolidays = False Then
+                If dtype = ApplicationDataTypes.HolidayData AndAlso Me.m_settings.ShowHolidays = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.BADGETYPES AndAlso Me.m_settings.BShowBadgeTypesCRUD = False Then
+                If dtype = ApplicationDataTypes.BadgeTypeData AndAlso Me.m_settings.BShowBadgeTypesCRUD = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.PRE_REGISTRATION AndAlso m_settings.ShowPreRegistration = False Then
+                If dtype = ApplicationDataTypes.PreRegistrationData AndAlso m_settings.ShowPreRegistration = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.MUSTER_SITES AndAlso m_settings.ShowMusterSites = False Then
+                If dtype = ApplicationDataTypes.MusterSiteData AndAlso m_settings.ShowMusterSites = False Then
                     Continue For
                 End If
-                If dtype = ApplicationDataTypes.MAP AndAlso m_settings.ShowMaps = False Then
+                If dtype = ApplicationDataTypes.MapData AndAlso m_settings.ShowMaps = False Then
                     Continue For
                 End If
 
-                If dtype.Equals(ApplicationDataTypes.USERS) Then
+                If dtype.Equals(ApplicationDataTypes.UserData) Then
                     If Not String.IsNullOrEmpty(m_settings.NCPluralUser) Then
                         sName = m_settings.NCPluralUser
                     End If
-                ElseIf dtype.Equals(ApplicationDataTypes.ZONES) Then
+                ElseIf dtype.Equals(ApplicationDataTypes.ZoneData) Then
                     If Not String.IsNullOrEmpty(m_settings.NCPluralZone) Then
                         sName = m_settings.NCPluralZone
                     End If
-                ElseIf dtype.Equals(ApplicationDataTypes.DOORS) Then
+                ElseIf dtype.Equals(ApplicationDataTypes.DoorData) Then
                     If Not String.IsNullOrEmpty(m_settings.NCPluralDoor) Then
                         sName = m_settings.NCPluralDoor
                     End If
@@ -268,7 +268,7 @@ Public Class frmAddEditInfo
 
             'if invalid, set to users
             If da < 0 Then
-                da = ApplicationDataTypes.USERS
+                da = ApplicationDataTypes.UserData
             End If
 
             'find the form based on the tab selected
@@ -317,7 +317,7 @@ Public Class frmAddEditInfo
             If iCount > 0 Then
                 cInterface.RecordLoading = True
 
-                If cInterface.GetApplicationDataType() = ApplicationDataTypes.READERS Then
+                If cInterface.GetApplicationDataType() = ApplicationDataTypes.ReaderData Then
                     Dim lbl As String = cInterface.GetDataTypeName
                     Me.lblData.Text = lbl
                     Me.lblData.Show()
@@ -465,7 +465,7 @@ Public Class frmAddEditInfo
 
         If Not bShowDeletedRecords Then
 
-            If (t = ApplicationDataTypes.USERS) Then
+            If (t = ApplicationDataTypes.UserData) Then
                 sNoDeleted = " users.deleted_at IS NULL "
             Else
                 sNoDeleted = " deleted_at IS NULL "
@@ -566,7 +566,7 @@ Public Class frmAddEditInfo
             formEvents.RecordLoading = True
             Me.txtRecordAlert.Text = ""
             formEvents.ClearFields()
-            If formEvents.GetApplicationDataType() = ApplicationDataTypes.USERS Then
+            If formEvents.GetApplicationDataType() = ApplicationDataTypes.UserData Then
                 TryCast(formEvents, frmUsers).tabUserData.SelectedTab = TryCast(formEvents, frmUsers).tabUserData.TabPages(0)
             End If
 
@@ -586,7 +586,7 @@ Public Class frmAddEditInfo
 
         Dim iface As iCRUDInterface = Me.GetSelectedInterface
         If iface IsNot Nothing AndAlso iface.ID > -1 Then
-            If iface.GetApplicationDataType() = ApplicationDataTypes.USERS Then
+            If iface.GetApplicationDataType() = ApplicationDataTypes.UserData Then
                 TryCast(iface, frmUsers).tabUserData.SelectedTab = TryCast(iface, frmUsers).tabUserData.TabPages(0)
             End If
             If Me.btnDelete_Restore.Tag = "DELETE" Then
@@ -611,7 +611,7 @@ Public Class frmAddEditInfo
                     Return
                 End If
 
-                If iface.GetApplicationDataType() = ApplicationDataTypes.USERS Then
+                If iface.GetApplicationDataType() = ApplicationDataTypes.UserData Then
                     Dim badges As List(Of BaseData) = iface.getDependencyList(iface.ID)
                     Dim dependenciesToRemove As New List(Of BaseData)
                     For Each bd As BaseData In badges
@@ -687,7 +687,7 @@ Public Class frmAddEditInfo
                             Try
                                 Dim id As Integer = badge.id
                                 If bSuccess AndAlso TypeOf badge Is BadgeData Then
-                                    bSuccess = m_cXPEService.RestoreDataObject(ApplicationDataTypes.BADGES, badge, sErr)
+                                    bSuccess = m_cXPEService.RestoreDataObject(ApplicationDataTypes.BadgeData, badge, sErr)
                                 End If
                             Catch ex As Exception
                                 bSuccess = False
@@ -917,7 +917,7 @@ Public Class frmAddEditInfo
         Dim bShowPrimaryList As Boolean = False
 
         'readers show the handheld list as well as the record list
-        If selected.Tag.Equals(modXPEModelDataTypes.ApplicationDataTypes.READERS) Then
+        If selected.Tag.Equals(modXPEModelDataTypes.ApplicationDataTypes.ReaderData) Then
             bShowPrimaryList = True
         End If
 
@@ -984,9 +984,9 @@ Public Class frmAddEditInfo
         Dim bSuccess As Boolean = False
         Dim sErr As String = ""
         Dim d As modXPEModelDataTypes.ApplicationDataTypes = Me.GetSelectedInterface.GetApplicationDataType()
-        If d <> ApplicationDataTypes.READERS Then
+        If d <> ApplicationDataTypes.ReaderData Then
             If Not String.IsNullOrEmpty(sFilter) Then
-                If d = ApplicationDataTypes.USERS Then
+                If d = ApplicationDataTypes.UserData Then
                     sqlFilter += " OR EXISTS(select id from companies where companies.id=users.company_id AND companies.deleted_at IS NULL AND companies.name Like 'FILTER_PLACEHOLDER') " +
                         " OR EXISTS(SELECT id from badges where badges.user_id = users.id AND badges.badge_no LIKE 'FILTER_PLACEHOLDER'AND badges.deleted_at IS NULL) " +
                         " OR EXISTS(SELECT id from users_udfs where users_udfs.user_id = users.id AND users_udfs.value LIKE 'FILTER_PLACEHOLDER' AND users_udfs.deleted_at IS NULL) "

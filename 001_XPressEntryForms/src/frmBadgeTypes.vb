@@ -89,7 +89,7 @@ Public Class frmBadgeTypes
         Return m_BadgeTypeData
     End Function
     Public Overrides Function GetApplicationDataType() As Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes
-        Return Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.List_DataType_BadgeTypes
+        Return Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.BadgeTypeData
     End Function
     Public Overrides Function GetDataTypeName() As String
         Return "Badge Types"

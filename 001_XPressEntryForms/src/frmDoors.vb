@@ -100,7 +100,7 @@ Public Class frmDoors
             End If
 
             'load the combo boxes
-            Dim data = GetList(ApplicationDataTypes.ZONES, " name ASC", sErr)
+            Dim data = GetList(ApplicationDataTypes.ZoneData, " name ASC", sErr)
 
             For Each zd As ZoneData In data
                 cboZone1.Items.Add(New ItemWithID(zd.name, zd.id))
@@ -109,7 +109,7 @@ Public Class frmDoors
 
 
             'load the badge printers
-            data = GetList(ApplicationDataTypes.BADGE_PRINTER, " name ASC", sErr)
+            data = GetList(ApplicationDataTypes.BadgePrinterData, " name ASC", sErr)
 
             For Each badgeprinter As BadgePrinterData In data
                 cboDoorBadgePrinter.Items.Add(New ItemWithID(badgeprinter.name, badgeprinter.id))
@@ -121,7 +121,7 @@ Public Class frmDoors
             Dim sFilter = " deleted_at IS NULL AND external_id IS NOT NULL"
 
             'load the readers
-            data = GetList(ApplicationDataTypes.READERS, sFilter, " name ASC", sErr)
+            data = GetList(ApplicationDataTypes.ReaderData, sFilter, " name ASC", sErr)
 
             For Each reader As ReaderData In data
                 cboDoorExternalEntryReader.Items.Add(New ItemWithID(reader.name, reader.id))
@@ -167,7 +167,7 @@ Public Class frmDoors
             txtDoorTagNo.Text = ""
 
             If zd.badge_id > 0 Then
-                m_badgedata = m_cXPEAPIService.GetDataObject(ApplicationDataTypes.BADGES, zd.badge_id, "")
+                m_badgedata = m_cXPEAPIService.GetDataObject(ApplicationDataTypes.BadgeData, zd.badge_id, "")
                 If m_badgedata IsNot Nothing Then
                     txtDoorTagNo.Text = m_badgedata.badge_no
                 End If
@@ -270,7 +270,7 @@ Public Class frmDoors
             Return bSuccess
         End If
 
-        bSuccess = VerifyDuplicate(m_doorData, ApplicationDataTypes.DOORS, "name", txtDoorName.Text, sErr)
+        bSuccess = VerifyDuplicate(m_doorData, ApplicationDataTypes.DoorData, "name", txtDoorName.Text, sErr)
 
         If bSuccess = False Then
             Return bSuccess
@@ -296,7 +296,7 @@ Public Class frmDoors
                     ' Deleted badges are ignored. Single quotes are doubled so the tag stays
                     ' inside the string literal. For example, O'1 becomes 'O''1'.
                     sBadgeInfo = " deleted_at IS NULL AND UPPER(badge_no) = '" + txtDoorTagNo.Text.Trim().ToUpper.Replace("'", "''") + "'"
-                    Dim badgeData As List(Of BaseData) = Me.GetList(ApplicationDataTypes.BADGES, sBadgeInfo, " badge_no ASC", "")
+                    Dim badgeData As List(Of BaseData) = Me.GetList(ApplicationDataTypes.BadgeData, sBadgeInfo, " badge_no ASC", "")
 
                     'badge exists
                     If badgeData IsNot Nothing AndAlso badgeData.Count > 0 Then
@@ -311,7 +311,7 @@ Public Class frmDoors
                             'tag not already in use, check referenced door to see if the tag is allocated to a door already
                             sBadgeInfo = " deleted_at IS NULL AND badge_id = " & badgeData(0).id
 
-                            Dim doors As List(Of BaseData) = GetList(ApplicationDataTypes.DOORS, sBadgeInfo, " name ASC", "")
+                            Dim doors As List(Of BaseData) = GetList(ApplicationDataTypes.DoorData, sBadgeInfo, " name ASC", "")
 
                             'badge already allocated to a door
                             If doors IsNot Nothing AndAlso doors.Count > 0 Then
@@ -378,7 +378,7 @@ Public Class frmDoors
     End Function
 
     Public Overrides Function GetApplicationDataType() As ApplicationDataTypes
-        Return ApplicationDataTypes.DOORS
+        Return ApplicationDataTypes.DoorData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

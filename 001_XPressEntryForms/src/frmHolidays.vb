@@ -115,7 +115,7 @@ Public Class frmHolidays
     End Function
 
     Public Overrides Function GetApplicationDataType() As modXPEModelDataTypes.ApplicationDataTypes
-        Return modXPEModelDataTypes.ApplicationDataTypes.APP_DATA_HOLIDAY
+        Return modXPEModelDataTypes.ApplicationDataTypes.HolidayData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

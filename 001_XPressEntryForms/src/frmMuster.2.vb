@@ -450,15 +450,15 @@ Partial Public Class frmMuster
     Private Sub SetupImageList()
         ' The shared image list is rebuilt from settings before both views take it, so they share
         ' the same images and tile size.
-        Ralvaria.Forms.cSharedClientHelpers.SetupSharedClientImageList(m_Settings)
+        cSharedClientHelpers.SetupSharedClientImageList(m_Settings)
 
         lsvMusterMissing.View = View.Tile
-        lsvMusterMissing.LargeImageList = Ralvaria.Forms.cSharedClientHelpers.GetImageList
+        lsvMusterMissing.LargeImageList = cSharedClientHelpers.GetImageList
         lsvMusterMissing.TileSize = m_Settings.MusterTileSize
         lsvMusterMissing.Refresh()
 
         lsvMusterScanned.View = View.Tile
-        lsvMusterScanned.LargeImageList = Ralvaria.Forms.cSharedClientHelpers.GetImageList
+        lsvMusterScanned.LargeImageList = cSharedClientHelpers.GetImageList
         lsvMusterScanned.TileSize = m_Settings.MusterTileSize
         lsvMusterScanned.Refresh()
     End Sub
@@ -487,7 +487,7 @@ Partial Public Class frmMuster
         Try
             ' An id of -1 skips the lookup. With no user, the name and zone labels keep whatever
             ' they showed before.
-            If iUserID <> -1 Then u = m_cXPEService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.USER_DATA, iUserID, sErr)
+            If iUserID <> -1 Then u = m_cXPEService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.UserData, iUserID, sErr)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(modGeneral.GetExceptionText(ex, 25))
         End Try

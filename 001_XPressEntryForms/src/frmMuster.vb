@@ -69,7 +69,7 @@ Partial Public Class frmMuster
     Dim m_sReaderName As String = ""
     Dim EditSelectedUser As ListViewItem = Nothing
     Dim m_bLoadingSite As Boolean = False
-    Dim m_msOurMusterSite As MuserSiteData = Nothing
+    Dim m_msOurMusterSite As MusterSiteData = Nothing
     Dim m_bdSelectedUser As BadgeData = Nothing
     Dim m_UDFs As List(Of UDFData) = Nothing
     Private Delegate Sub UpdateUIDelegate()

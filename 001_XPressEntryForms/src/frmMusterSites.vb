@@ -56,7 +56,7 @@ Public Class frmMusterSites
         Dim bRetVal As Boolean = True
 
         Try
-            m_zones = Me.GetList(modXPEModelDataTypes.ApplicationDataTypes.Zone, "name", sErr)
+            m_zones = Me.GetList(modXPEModelDataTypes.ApplicationDataTypes.ZoneData, "name", sErr)
 
             Dim sCriteria As String
             ' Only external muster readers are listed, and only if no other live site already
@@ -66,12 +66,12 @@ Public Class frmMusterSites
             sCriteria = " deleted_at IS NULL AND is_external_muster_reader<>0 AND id NOT IN(SELECT reader_id FROM muster_sites_readers 
                           WHERE muster_site_id <> '" & m_ID & "' AND deleted_at IS NULL)"
 
-            m_readers = Me.GetList(modXPEModelDataTypes.ApplicationDataTypes.Reader, sCriteria, "name", sErr)
+            m_readers = Me.GetList(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, sCriteria, "name", sErr)
 
             If m_Settings.ShowMaps Then
                 cboMusterMap.Items.Clear()
 
-                m_musterMaps = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.Map, " deleted_at IS NULL", -1, -1, " name ASC", sErr)
+                m_musterMaps = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.MapData, " deleted_at IS NULL", -1, -1, " name ASC", sErr)
 
                 For Each map As MapData In m_musterMaps
                     cboMusterMap.Items.Add(New ItemWithID(map.name, map.id))
@@ -112,9 +112,9 @@ Public Class frmMusterSites
             ' Only links whose reader or zone is present in its list are checked and copied into
             ' m_lstMusterSiteDependencies. A link to a reader or zone not listed stays only in
             ' m_musterSiteReaders or m_musterSiteZones.
-            FillMusterSiteAssociatedReaders(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesReader, clbMusterReaders)
-            FillMusterSiteAssociatedZones(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMuterToZone, clbAssemblyPoint, True)
-            FillMusterSiteAssociatedZones(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZone, clbMonitoredZones, False)
+            FillMusterSiteAssociatedReaders(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesReaderData, clbMusterReaders)
+            FillMusterSiteAssociatedZones(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMusterToZonesData, clbAssemblyPoint, True)
+            FillMusterSiteAssociatedZones(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZonesData, clbMonitoredZones, False)
 
             ' The row is taken from the layout, so moving the map panel in the designer does not
             ' break the toggle.
@@ -168,7 +168,7 @@ Public Class frmMusterSites
         Else
             bRetVal = VerifyData(m_lstControlsToValidate, sErr)
             If bRetVal Then
-                bRetVal = VerifyDuplicate(m_musterSiteData, modXPEModelDataTypes.ApplicationDataTypes.MusterSites, "name", txtMusterSiteName.Text, sErr)
+                bRetVal = VerifyDuplicate(m_musterSiteData, modXPEModelDataTypes.ApplicationDataTypes.MusterSiteData, "name", txtMusterSiteName.Text, sErr)
             End If
         End If
 
@@ -205,11 +205,11 @@ Public Class frmMusterSites
                 For Each bd As BaseData In m_lstMusterSiteDependencies
 
                     Dim NewType = bd.GetType
-                    If NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZone) Then
+                    If NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZonesData) Then
                         TryCast(bd, MusterSitesMonitoredZonesData).muster_site_id = parentID
-                    ElseIf NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMuterToZone) Then
+                    ElseIf NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMusterToZonesData) Then
                         TryCast(bd, MusterSitesMusterToZonesData).muster_site_id = parentID
-                    ElseIf NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesReader) Then
+                    ElseIf NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesReaderData) Then
                         TryCast(bd, MusterSitesReaderData).muster_site_id = parentID
                     End If
                 Next
@@ -225,7 +225,7 @@ Public Class frmMusterSites
     End Function
 
     Public Overrides Function GetApplicationDataType() As modXPEModelDataTypes.ApplicationDataTypes
-        Return modXPEModelDataTypes.ApplicationDataTypes.MusterSites
+        Return modXPEModelDataTypes.ApplicationDataTypes.MusterSiteData
     End Function
 
     Public Overrides Function GetDataTypeName() As String
@@ -253,7 +253,7 @@ Public Class frmMusterSites
         sCriteria = " deleted_at IS NULL AND is_external_muster_reader<>0 AND id NOT IN(SELECT reader_id FROM muster_sites_readers 
                           WHERE muster_site_id <> '" & m_ID & "' AND deleted_at IS NULL)"
 
-        m_readers = Me.GetList(modXPEModelDataTypes.ApplicationDataTypes.Reader, sCriteria, "name", "")
+        m_readers = Me.GetList(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, sCriteria, "name", "")
 
         For Each reader As ReaderData In m_readers
             clb.Items.Add(New ListItemWithID(reader.name, reader.id))
@@ -328,9 +328,9 @@ Public Class frmMusterSites
                 Dim lstItems As List(Of ListItemWithID) = clb.Items.Cast(Of ListItemWithID).ToList
                 Dim index As Integer = -1
 
-                If dataObj.Equals(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMuterToZone) AndAlso TypeOf item Is MusterSitesMusterToZonesData Then
+                If dataObj.Equals(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMusterToZonesData) AndAlso TypeOf item Is MusterSitesMusterToZonesData Then
                     index = lstItems.FindIndex(Function(x) x.ID = CType(item, MusterSitesMusterToZonesData).zone_id)
-                ElseIf dataObj.Equals(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZone) AndAlso TypeOf item Is MusterSitesMonitoredZonesData Then
+                ElseIf dataObj.Equals(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZonesData) AndAlso TypeOf item Is MusterSitesMonitoredZonesData Then
                     index = lstItems.FindIndex(Function(x) x.ID = CType(item, MusterSitesMonitoredZonesData).zone_id)
                 End If
 

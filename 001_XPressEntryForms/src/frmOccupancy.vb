@@ -1124,19 +1124,19 @@ Public Class frmOccupancy
 
         Try
             Dim alLst As New List(Of Integer)
-            Dim eTreeNodeType As ApplicationDataTypes = ApplicationDataTypes.activity_extended
+            Dim eTreeNodeType As ApplicationDataTypes = ApplicationDataTypes.ZoneData
             Dim iNodeID As Integer
 
             ' A zone queries every zone beneath it (for the root, also id -1). Door and reader
             ' nodes query their own id with their own activity type.
             If tnSelectedNode.ImageIndex = TREEVIEW_NODE.ZONE Then
-                eTreeNodeType = ApplicationDataTypes.activity_extended
+                eTreeNodeType = ApplicationDataTypes.ZoneData
                 GetListOfSubZones(tnSelectedNode, alLst)
             ElseIf tnSelectedNode.ImageIndex = TREEVIEW_NODE.DOOR Then
-                eTreeNodeType = ApplicationDataTypes.door_activity
+                eTreeNodeType = ApplicationDataTypes.DoorData
                 alLst.Add(tnSelectedNode.Tag.id)
             ElseIf tnSelectedNode.ImageIndex = TREEVIEW_NODE.READER Then
-                eTreeNodeType = ApplicationDataTypes.reader_activity
+                eTreeNodeType = ApplicationDataTypes.ReaderData
                 alLst.Add(tnSelectedNode.Tag.id)
             End If
 
@@ -1244,18 +1244,18 @@ Public Class frmOccupancy
 
 
             Dim alLst As New List(Of Integer)
-            Dim eTreeNodeType As ApplicationDataTypes = ApplicationDataTypes.activity_extended
+            Dim eTreeNodeType As ApplicationDataTypes = ApplicationDataTypes.ZoneData
             Dim iNodeID As Integer
             Dim bFoundZoneForInvisibleRoot As Boolean
 
             If tnSelectedNode.ImageIndex = TREEVIEW_NODE.ZONE Then
-                eTreeNodeType = ApplicationDataTypes.activity_extended
+                eTreeNodeType = ApplicationDataTypes.ZoneData
                 GetListOfSubZones(tnSelectedNode, alLst)
             ElseIf tnSelectedNode.ImageIndex = TREEVIEW_NODE.DOOR Then
-                eTreeNodeType = ApplicationDataTypes.door_activity
+                eTreeNodeType = ApplicationDataTypes.DoorData
                 alLst.Add(tnSelectedNode.Tag.id)
             ElseIf tnSelectedNode.ImageIndex = TREEVIEW_NODE.READER Then
-                eTreeNodeType = ApplicationDataTypes.reader_activity
+                eTreeNodeType = ApplicationDataTypes.ReaderData
                 alLst.Add(tnSelectedNode.Tag.id)
             End If
 

@@ -85,7 +85,7 @@ Public Class frmPreRegistration
     End Function
 
     Public Overrides Function GetApplicationDataType() As ApplicationDataTypes
-        Return ApplicationDataTypes.PreRegistration
+        Return ApplicationDataTypes.PreRegistrationData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

@@ -224,7 +224,7 @@ Public Class frmRFIDReaders
                 Dim whereClause = String.Format(" rfid_reader_id = {0} AND deleted_at IS NULL", m_ID)
                 ' Only the lowest-id FreedomMemory row that is not deleted is used. If there is
                 ' none, both read-only boxes keep their previous text.
-                Dim lstActivity As List(Of BaseData) = Me.GetList(ApplicationDataTypes.FreedomMemory, whereClause, " id ASC ", "")
+                Dim lstActivity As List(Of BaseData) = Me.GetList(ApplicationDataTypes.FreedomMemoryData, whereClause, " id ASC ", "")
                 If lstActivity IsNot Nothing AndAlso lstActivity.Count > 0 Then
                     Dim dataFreedom As FreedomMemoryData = lstActivity.Item(0)
                     ' A negative badges_on_board means the count is unknown.
@@ -372,7 +372,7 @@ Public Class frmRFIDReaders
     End Sub
 
     Public Overrides Function GetApplicationDataType() As ApplicationDataTypes
-        Return ApplicationDataTypes.RFIDReaders
+        Return ApplicationDataTypes.RFIDReaderData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

@@ -73,23 +73,23 @@ Public Class frmReaders
                 cboReaderTimezone.Items.Add(New ItemWithID(tz.DisplayName, tz.Id))
             Next
 
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eReaderProfiles, " deleted_at IS NULL ", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.ReaderProfileData, " deleted_at IS NULL ", -1, -1, " name ASC", sErr)
             For Each bd As ReaderProfileData In ldtData
                 cboReaderProfiles.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
 
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eDoors, " deleted_at IS NULL ", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.DoorData, " deleted_at IS NULL ", -1, -1, " name ASC", sErr)
             For Each bd As DoorData In ldtData
                 cboReaderManway.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
 
             'only list readers with external IDs in external muster drop
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eReaders, " deleted_at IS NULL AND external_id IS NOT NULL AND external_id <> ''", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, " deleted_at IS NULL AND external_id IS NOT NULL AND external_id <> ''", -1, -1, " name ASC", sErr)
             For Each bd As ReaderData In ldtData
                 Me.cboExternalMusterReader.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
 
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eZones, " is_muster_point<>0 AND deleted_at IS NULL ", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.ZoneData, " is_muster_point<>0 AND deleted_at IS NULL ", -1, -1, " name ASC", sErr)
             ' The blank entry carries InvalidID, so a reader with no muster zone shows it as
             ' selected.
             cboMusterZone.Items.Add(New ItemWithID("", modXPEModelDataTypes.InvalidID))
@@ -97,21 +97,21 @@ Public Class frmReaders
                 cboMusterZone.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
 
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eRFIDReaders, " deleted_at IS NULL ", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.RFIDReaderData, " deleted_at IS NULL ", -1, -1, " name ASC", sErr)
             For Each bd As RFIDReaderData In ldtData
                 cboRfidReader.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
 
 
             'only list readers with no external ids in merge guid drop
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eReaders, " (external_id IS NULL OR external_id = '') AND (GUID is not null) AND (GUID != '') AND deleted_at IS NULL ", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, " (external_id IS NULL OR external_id = '') AND (GUID is not null) AND (GUID != '') AND deleted_at IS NULL ", -1, -1, " name ASC", sErr)
             For Each bd As ReaderData In ldtData
                 Me.cboReaderMerge.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
 
 
             'only list readers with no guids in Switch GUID drop
-            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.eReaders, " ((GUID is null) OR (GUID = '')) AND deleted_at IS NULL ", -1, -1, " name ASC", sErr)
+            ldtData = m_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, " ((GUID is null) OR (GUID = '')) AND deleted_at IS NULL ", -1, -1, " name ASC", sErr)
             For Each bd As ReaderData In ldtData
                 Me.cboReaderSwitch.Items.Add(New ItemWithID(bd.name, bd.id))
             Next
@@ -407,7 +407,7 @@ Public Class frmReaders
     End Function
 
     Public Overrides Function GetApplicationDataType() As modXPEModelDataTypes.ApplicationDataTypes
-        Return modXPEModelDataTypes.ApplicationDataTypes.eReaders
+        Return modXPEModelDataTypes.ApplicationDataTypes.ReaderData
     End Function
 
     Public Overrides Function GetDataTypeName() As String
@@ -449,7 +449,7 @@ Public Class frmReaders
             Exit Sub
         End If
 
-        Dim tmpBD As BaseData = m_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.eReaders, iReaderID, "")
+        Dim tmpBD As BaseData = m_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, iReaderID, "")
         Dim tmpRD As ReaderData = Nothing
         If (tmpBD Is Nothing) Then
             'show error message
@@ -482,7 +482,7 @@ Public Class frmReaders
             Exit Sub
         End If
 
-        Dim tmpBD As BaseData = m_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.eReaders, iReaderID, "")
+        Dim tmpBD As BaseData = m_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, iReaderID, "")
         If (tmpBD Is Nothing) Then
             'show error message
             DatabaseLogger.AddToDatabaseLog(GetLocalizedResource("frmMain_12861_Serious_Error_Selecting_Reader__Contact_supportralvariacom"), LOG_TYPE.CRITICAL_ERROR, LOG_SOURCE.LOG_LOCAL)
@@ -567,7 +567,7 @@ Public Class frmReaders
         End If
 
         If bRetVal Then
-            bRetVal = VerifyDuplicate(m_ReaderData, modXPEModelDataTypes.ApplicationDataTypes.eReaders, "name", txtReaderName.Text, sErr)
+            bRetVal = VerifyDuplicate(m_ReaderData, modXPEModelDataTypes.ApplicationDataTypes.ReaderData, "name", txtReaderName.Text, sErr)
         End If
 
         ' This runs after the duplicate check and overwrites sErr, so when several checks fail,

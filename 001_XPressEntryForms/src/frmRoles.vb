@@ -66,8 +66,8 @@ Public Class frmRoles
     Public Overrides Function LoadFormData(ByRef sErr As String) As Boolean
         Dim bSuccess = True
 
-        Dim lstBadgeLayouts As List(Of BaseData) = GetList(ApplicationDataTypes.adtBadgeLayouts, "", sErr)
-        Dim lstClientSettings As List(Of BaseData) = GetList(ApplicationDataTypes.adtClientSettings, "", sErr)
+        Dim lstBadgeLayouts As List(Of BaseData) = GetList(ApplicationDataTypes.BadgeLayoutData, "", sErr)
+        Dim lstClientSettings As List(Of BaseData) = GetList(ApplicationDataTypes.ClientSettingsData, "", sErr)
 
         cboBadgeLayout.Items.Clear()
         cboRoleClientSettings.Items.Clear()
@@ -192,14 +192,14 @@ Public Class frmRoles
 
         If bSuccess Then
             ' The duplicate-name lookup runs only after field validation passes.
-            bSuccess = VerifyDuplicate(m_roleData, ApplicationDataTypes.adtRoles, "name", txtRoleName.Text, sErr)
+            bSuccess = VerifyDuplicate(m_roleData, ApplicationDataTypes.RoleData, "name", txtRoleName.Text, sErr)
         End If
 
         Return bSuccess
     End Function
 
     Public Overrides Function GetApplicationDataType() As Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes
-        Return ApplicationDataTypes.adtRoles
+        Return ApplicationDataTypes.RoleData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

@@ -215,10 +215,10 @@ Public Class frmTimezones
         For Each d As BaseDataDependency In lstDependencies
             Dim tvType As Type = d.data.GetType
             ' Dependencies are sorted by runtime type. Any other type is ignored.
-            If tvType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.TIMEZONE_INTERVAL) Then
+            If tvType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.TimezoneIntervalData) Then
                 'Timezone Interval
                 m_lstTimeZoneIntervals.Add(d.data)
-            ElseIf tvType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.TIMEZONE_DATE) Then
+            ElseIf tvType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.TimezoneDateData) Then
                 'Timezone Date
                 m_lstTimeZoneDates.Add(d.data)
             End If
@@ -309,7 +309,7 @@ Public Class frmTimezones
     End Function
 
     Public Overrides Function GetApplicationDataType() As ApplicationDataTypes
-        Return ApplicationDataTypes.TIMEZONES
+        Return ApplicationDataTypes.TimezoneData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

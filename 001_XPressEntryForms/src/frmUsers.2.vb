@@ -121,18 +121,18 @@ Partial Public Class frmUsers
             cboUserClientSettings.Items.Clear()
 
             ' All calls share sErr, so a later message overwrites an earlier one.
-            m_UDFs = GetList(ApplicationDataTypes.UDFs, "", sErr)
-            m_lstGroups = GetList(ApplicationDataTypes.Groups, "", sErr)
-            m_lstTimezones = GetList(ApplicationDataTypes.Timezones, "", sErr)
-            m_lstZones = GetList(ApplicationDataTypes.Zones, "", sErr)
-            m_lstRoles = GetList(ApplicationDataTypes.Roles, "", sErr)
-            m_lstBadgeTypes = GetList(ApplicationDataTypes.BadgeTypes, "", sErr)
+            m_UDFs = GetList(ApplicationDataTypes.UDFData, "", sErr)
+            m_lstGroups = GetList(ApplicationDataTypes.GroupData, "", sErr)
+            m_lstTimezones = GetList(ApplicationDataTypes.TimezoneData, "", sErr)
+            m_lstZones = GetList(ApplicationDataTypes.ZoneData, "", sErr)
+            m_lstRoles = GetList(ApplicationDataTypes.RoleData, "", sErr)
+            m_lstBadgeTypes = GetList(ApplicationDataTypes.BadgeTypeData, "", sErr)
             ' Only groups that are not deleted and are flagged as default are loaded here.
-            m_lstGrpDefault = GetList(ApplicationDataTypes.Groups, " WHERE deleted_at IS NULL AND is_default = 1", "", sErr)
-            m_lstClientSettings = GetList(ApplicationDataTypes.ClientSettings, "", sErr)
+            m_lstGrpDefault = GetList(ApplicationDataTypes.GroupData, " WHERE deleted_at IS NULL AND is_default = 1", "", sErr)
+            m_lstClientSettings = GetList(ApplicationDataTypes.ClientSettingsData, "", sErr)
 
-            lstPhones = GetList(ApplicationDataTypes.Companies, "", sErr)
-            lstEmails = GetList(ApplicationDataTypes.WatchList, "", sErr)
+            lstPhones = GetList(ApplicationDataTypes.CompanyData, "", sErr)
+            lstEmails = GetList(ApplicationDataTypes.WatchListData, "", sErr)
 
             If m_lstGroups IsNot Nothing AndAlso m_lstGroups.Count > 0 Then
                 For Each pGroup As GroupData In m_lstGroups
@@ -335,7 +335,7 @@ Partial Public Class frmUsers
         Dim sWhereClause As String = " deleted_at IS NULL AND user_id=" + m_ID.ToString
         Dim sQueryMessage As String = ""
 
-        Dim lstBadgeBaseData As List(Of BaseData) = m_cXPEAPIService.FindDataObjects(ApplicationDataTypes.Badges, sWhereClause, -1, -1, "", sQueryMessage)
+        Dim lstBadgeBaseData As List(Of BaseData) = m_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, sWhereClause, -1, -1, "", sQueryMessage)
         ' The typed loop variable casts each result, so a non-badge element throws. A Nothing
         ' result from FindDataObjects also throws here.
         For Each baseBadgeData As BadgeData In lstBadgeBaseData

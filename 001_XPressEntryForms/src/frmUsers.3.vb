@@ -320,23 +320,23 @@ Partial Public Class frmUsers
     Private Sub FillListsFromDependencies(lstDependencies As List(Of BaseDataDependency))
         For Each tDependency As BaseDataDependency In lstDependencies
             Dim tDataType As Type = tDependency.data.GetType()
-            If tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_BADGES_DATA_TYPE) Then
+            If tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.BadgeData) Then
                 m_lstBadges.Add(tDependency.data)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_ZONES_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.UserZoneData) Then
                 m_lstZonesUsers.Add(tDependency.data)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_GROUP_USERS_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.GroupUserData) Then
                 m_lstGroupUsers.Add(tDependency.data)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_TIMEZONES_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.TimezonesUserData) Then
                 m_lstTimezoneUsers.Add(tDependency.data)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_UDFS_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.UsersUDFsData) Then
                 m_lstUserUDFs.Add(tDependency.data)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_NTIDS_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.UsersNTIDsData) Then
                 m_lstUserNTIDs.Add(tDependency.data)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_PICTURE_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.PictureData) Then
                 m_picture = CType(tDependency.data, PictureData)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_HOSTS_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.UserData) Then
                 m_hostData = CType(tDependency.data, UserData)
-            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.XPRESS_USER_LAST_ZONE_DATA_TYPE) Then
+            ElseIf tDataType = BaseData.GetTypeFromApplicationDataType(ApplicationDataTypes.UserLastZoneData) Then
                 m_userLastZone = CType(tDependency.data, UserLastZoneData)
             End If
         Next

@@ -22,7 +22,7 @@ Partial Public Class frmUsers
         ' Soft-deleted intervals are excluded.
         Dim sFilterExtra As String =
                     "timezone_id = " & CStr(bd.id) & " And deleted_at Is NULL"
-        Dim lstTimeZoneIntervals As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.acTimeZoneIntervals, sFilterExtra, "", -1)
+        Dim lstTimeZoneIntervals As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.TimezoneIntervalData, sFilterExtra, "", -1)
 
         If (Not lstTimeZoneIntervals Is Nothing) AndAlso (lstTimeZoneIntervals.Count > 0) Then
             For Each bdInterval As BaseData In lstTimeZoneIntervals
@@ -344,7 +344,7 @@ Partial Public Class frmUsers
 
 
     Public Overrides Function GetApplicationDataType() As modXPEModelDataTypes.ApplicationDataTypes
-        Return modXPEModelDataTypes.ApplicationDataTypes.acUsers
+        Return modXPEModelDataTypes.ApplicationDataTypes.UserData
     End Function
     Public Overrides Function GetDataTypeName() As String
         Return "Users"
@@ -465,7 +465,7 @@ Partial Public Class frmUsers
         'check badge already has an id and added
         ssql = " deleted_at is null and badge_no = '" & If(badge.badge_no, "").Replace("'", "''") & "' and ISNULL(facility_code,'-1') = '" & scode.Replace("'", "''") & "'" &
             " and id <> " & CStr(badge.id) & " and exists (select id from users where id = badges.user_id and deleted_at IS NULL)"
-        Dim lstBadges As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.acBadges, ssql, " badge_no ASC", serr)
+        Dim lstBadges As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, ssql, " badge_no ASC", serr)
         If Not lstBadges Is Nothing AndAlso lstBadges.Count > 0 Then
             Dim err As String = "Badge number " + badge.badge_no + " already in use!"
             DatabaseLogger.AddToDatabaseLog(err, LOG_TYPE.ERROR_LOG, LOG_SOURCE.GUI)

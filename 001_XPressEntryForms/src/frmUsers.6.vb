@@ -564,7 +564,7 @@ Partial Public Class frmUsers
         Dim badgeExists As Boolean = False
         Try
             'always get the latest badge data from server
-            GetList(ApplicationDataTypes.BadgesData, "", sErr)
+            GetList(ApplicationDataTypes.BadgeData, "", sErr)
             Dim badgesDataOnDisplay = New List(Of BaseData)
             For Each badge In badgelist
                 ' Badges that are not in m_lstBadges are left out of the new list.

@@ -29,7 +29,7 @@ Partial Public Class frmUsers
             ' users are excluded, so re-saving an unchanged user does not clash with itself.
             Dim sWhere As String = " employee_no= '" & txtEmployeeID.Text.Replace("'", "''") & "' AND " &
                                    "users.id <> " & m_ID & " AND users.deleted_at IS NULL"
-            Dim lstFoundUsers As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.xpeUsers, sWhere, "", sErr)
+            Dim lstFoundUsers As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.UserData, sWhere, "", sErr)
             If lstFoundUsers IsNot Nothing AndAlso lstFoundUsers.Count > 0 Then
                 sErr = GetLocalizedResource("frmMain_7847_This_Employee_is_already_in_use")
                 bGood = False
@@ -99,7 +99,7 @@ Partial Public Class frmUsers
             ' Logins must be unique among live users other than this one.
             Dim sWhere As String = " users.login = '" & txtLogin.Text.Replace("'", "''") & "' AND " &
                                    "users.id <> " & m_ID & " AND users.deleted_at IS NULL"
-            Dim lstFoundUsers As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.xpeUsers, sWhere, "", sErr)
+            Dim lstFoundUsers As List(Of BaseData) = GetList(modXPEModelDataTypes.ApplicationDataTypes.UserData, sWhere, "", sErr)
             If lstFoundUsers IsNot Nothing AndAlso lstFoundUsers.Count > 0 Then
                 sErr = GetLocalizedResource("frmMain_7805_This_login_is_already_in_use")
                 bGood = False

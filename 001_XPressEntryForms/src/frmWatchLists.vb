@@ -61,7 +61,7 @@ Public Class frmWatchLists
     End Function
 
     Public Overrides Function GetApplicationDataType() As modXPEModelDataTypes.ApplicationDataTypes
-        Return modXPEModelDataTypes.ApplicationDataTypes.xpeWatchLists
+        Return modXPEModelDataTypes.ApplicationDataTypes.WatchListData
     End Function
     Public Overrides Function GetDataTypeName() As String
         Return "WatchLists"

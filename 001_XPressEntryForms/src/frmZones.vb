@@ -32,7 +32,7 @@ Public Class frmZones
         Dim bRetVal As Boolean = True
         Try
             GetAllZones()
-            m_lstReaders = GetList(modXPEModelDataTypes.ApplicationDataTypes.Readers, " deleted_at IS NULL ", "name ASC", sErr)
+            m_lstReaders = GetList(modXPEModelDataTypes.ApplicationDataTypes.ReaderData, " deleted_at IS NULL ", "name ASC", sErr)
             ' A reader list of Nothing makes the load fail even when no exception was raised.
             If m_lstReaders Is Nothing Then bRetVal = False
 
@@ -44,7 +44,7 @@ Public Class frmZones
     End Function
 
     Public Sub GetAllZones()
-        m_lstZones = GetList(modXPEModelDataTypes.ApplicationDataTypes.Zones, " deleted_at IS NULL ", " name DESC", "")
+        m_lstZones = GetList(modXPEModelDataTypes.ApplicationDataTypes.ZoneData, " deleted_at IS NULL ", " name DESC", "")
         populateParentZone(Nothing)
     End Sub
 
@@ -105,7 +105,7 @@ Public Class frmZones
             ' Doors are matched on either side, so a door shows whether this zone is its zone_1 or
             ' its zone_2.
             Dim sWhere As String = " (zone_1_id = " & m_ID & " or zone_2_id = " & m_ID & ") AND deleted_at IS NULL"
-            m_lstDoors = GetList(modXPEModelDataTypes.ApplicationDataTypes.Zone_Doors, sWhere, "", "")
+            m_lstDoors = GetList(modXPEModelDataTypes.ApplicationDataTypes.DoorData, sWhere, "", "")
             ' Rows from the previous record are cleared first, or their doors would stay in the
             ' grid.
             dgvZoneDoors.Rows.Clear()
@@ -178,7 +178,7 @@ Public Class frmZones
         End If
 
         If bok Then
-            bok = VerifyDuplicate(m_zoneData, modXPEModelDataTypes.ApplicationDataTypes.Zones, "name", txtZoneName.Text, sErr)
+            bok = VerifyDuplicate(m_zoneData, modXPEModelDataTypes.ApplicationDataTypes.ZoneData, "name", txtZoneName.Text, sErr)
         End If
 
         If String.IsNullOrEmpty(txtZoneName.Text) Then
@@ -195,7 +195,7 @@ Public Class frmZones
     End Function
 
     Public Overrides Function GetApplicationDataType() As modXPEModelDataTypes.ApplicationDataTypes
-        Return modXPEModelDataTypes.ApplicationDataTypes.Zones
+        Return modXPEModelDataTypes.ApplicationDataTypes.ZoneData
     End Function
 
     Public Overrides Function GetDataTypeName() As String

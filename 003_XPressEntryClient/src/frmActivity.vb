@@ -477,7 +477,7 @@ Public Class frmActivity
                         Dim sError As String = ""
                         Try
                             user = Nothing
-                            user = g_cXPEAPIService.GetDataObject(ApplicationDataTypes.USERVIEW, info.user_id, sError)
+                            user = g_cXPEAPIService.GetDataObject(ApplicationDataTypes.UserData, info.user_id, sError)
                         Catch ex As Exception
 
                         End Try

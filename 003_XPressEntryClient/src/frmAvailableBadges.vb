@@ -52,7 +52,7 @@ Public Class frmAvailableBadges
                 strWhere &= " AND (user_id < 1 OR user_id IS NULL) "
             End If
 
-            Dim lBase = m_srvRef.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.Badge, strWhere, -1, -1, "", srvError)
+            Dim lBase = m_srvRef.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.BadgeData, strWhere, -1, -1, "", srvError)
             If lBase IsNot Nothing Then
                 For Each bd As Ralvaria.Models.BadgeData In lBase
                     m_AllBadges.Add(bd)
@@ -72,7 +72,7 @@ Public Class frmAvailableBadges
             Dim srvError As String = ""
             Dim strWhere As String = "WHERE deleted_at IS NULL"
 
-            Dim lBase = m_srvRef.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.User, strWhere, 1000, -1, "", srvError)
+            Dim lBase = m_srvRef.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.UserData, strWhere, 1000, -1, "", srvError)
             If lBase IsNot Nothing Then
                 For Each bd As Ralvaria.Models.UserData In lBase
                     m_AllUsers.Add(bd)

@@ -9,7 +9,7 @@ Imports System.Drawing.Printing
 
 Partial Public Class frmEducationEnroll
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
-    Implements Ralvaria.Forms.IUserDockInterface
+    Implements IUserDockInterface
 
 #Region "Badge Printing"
 

@@ -81,18 +81,18 @@ Partial Public Class frmEducationEnroll
         m_picEmpRect = New Rectangle(picEmp.Left, picEmp.Top, picEmp.Width, picEmp.Height)
 
         'Fill combo boxes if required here.
-        FillComboBoxFromDataType(cboCompany, ApplicationDataTypes.DATATYPE_COMPANIES, "deleted_at IS NULL", -1, -1, "name ASC", sErr)
-        FillComboBoxFromDataType(cboBadgeType, ApplicationDataTypes.DATATYPE_BADGETYPES, "deleted_at IS NULL", -1, -1, "", sErr)
-        FillComboBoxFromDataType(cboAccessGroup, ApplicationDataTypes.DATATYPE_GROUPS, "deleted_at IS NULL", -1, -1, "", sErr)
+        FillComboBoxFromDataType(cboCompany, ApplicationDataTypes.CompanyData, "deleted_at IS NULL", -1, -1, "name ASC", sErr)
+        FillComboBoxFromDataType(cboBadgeType, ApplicationDataTypes.BadgeTypeData, "deleted_at IS NULL", -1, -1, "", sErr)
+        FillComboBoxFromDataType(cboAccessGroup, ApplicationDataTypes.GroupData, "deleted_at IS NULL", -1, -1, "", sErr)
         ' Roles that can log in to the handheld or guard app, and admin roles, cannot be assigned
         ' from this screen.
-        FillComboBoxFromDataType(cboRoles, ApplicationDataTypes.DATATYPE_ROLES, "deleted_at IS NULL AND can_login_handheld=0 AND can_login_guard_app=0 AND is_admin=0", -1, -1, "", sErr)
+        FillComboBoxFromDataType(cboRoles, ApplicationDataTypes.RoleData, "deleted_at IS NULL AND can_login_handheld=0 AND can_login_guard_app=0 AND is_admin=0", -1, -1, "", sErr)
         clbZones.Items.Clear()
 
         Dim colZones As List(Of BaseData) = Nothing
         Try
             ' If the lookup throws, the zone list is simply left empty.
-            colZones = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.DATATYPE_ZONES, " deleted_at IS NULL ", -1, -1, "name asc", sErr)
+            colZones = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.ZoneData, " deleted_at IS NULL ", -1, -1, "name asc", sErr)
         Catch ex As Exception
         End Try
 
@@ -146,7 +146,7 @@ Partial Public Class frmEducationEnroll
         colBadgeType.Items.Clear()
 
         Try
-            colBadgeTypes = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.DATATYPE_BADGETYPES, "deleted_at IS NULL", -1, -1, " name desc ", sErr)
+            colBadgeTypes = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeTypeData, "deleted_at IS NULL", -1, -1, " name desc ", sErr)
         Catch ex As Exception
             ' An error text set by the service is kept; otherwise the exception message is logged.
             If String.IsNullOrEmpty(sErr) Then sErr = ex.Message
@@ -166,7 +166,7 @@ Partial Public Class frmEducationEnroll
         colInvalid.Items.Clear()
 
         Try
-            colInvalidStatuses = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.DATATYPE_INVALID, "deleted_at IS NULL", -1, -1, " name desc ", sErr)
+            colInvalidStatuses = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeInvalidStatusesData, "deleted_at IS NULL", -1, -1, " name desc ", sErr)
         Catch ex As Exception
             If String.IsNullOrEmpty(sErr) Then sErr = ex.Message
             DatabaseLogger.AddToDatabaseLog(sErr, LOG_TYPE.ERROR_LOG, LOG_SOURCE.CLIENT)

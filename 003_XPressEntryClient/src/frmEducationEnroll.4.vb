@@ -23,7 +23,7 @@ Partial Public Class frmEducationEnroll
 
             ' The badge is re-read from the server by the row's id instead of using the row's Tag.
             Try
-                bInfo = CType(g_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.a_badge, iBadgeID, sErr), BadgeData)
+                bInfo = CType(g_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, iBadgeID, sErr), BadgeData)
             Catch ex As Exception
             End Try
 
@@ -199,22 +199,22 @@ Partial Public Class frmEducationEnroll
 
         If liData IsNot Nothing AndAlso liData.Count > 0 Then
             Dim bdNoSelect As BaseData = Nothing
-            If adt = modXPEModelDataTypes.ApplicationDataTypes.a_role Then
+            If adt = modXPEModelDataTypes.ApplicationDataTypes.RoleData Then
                 Dim rNoSelect As New RoleData
                 rNoSelect.id = -1
                 rNoSelect.name = ""
                 bdNoSelect = rNoSelect
-            ElseIf adt = modXPEModelDataTypes.ApplicationDataTypes.a_accessgroup Then
+            ElseIf adt = modXPEModelDataTypes.ApplicationDataTypes.GroupData Then
                 Dim gNoSelect As New GroupData
                 gNoSelect.id = -1
                 gNoSelect.name = ""
                 bdNoSelect = gNoSelect
-            ElseIf adt = modXPEModelDataTypes.ApplicationDataTypes.a_badgetype Then
+            ElseIf adt = modXPEModelDataTypes.ApplicationDataTypes.BadgeTypeData Then
                 Dim bdtNoSelect As New BadgeTypeData
                 bdtNoSelect.id = -1
                 bdtNoSelect.name = ""
                 bdNoSelect = bdtNoSelect
-            ElseIf adt = modXPEModelDataTypes.ApplicationDataTypes.a_company Then
+            ElseIf adt = modXPEModelDataTypes.ApplicationDataTypes.CompanyData Then
                 Dim cNoSelect As New CompanyData
                 cNoSelect.id = -1
                 cNoSelect.name = ""
@@ -387,7 +387,7 @@ Partial Public Class frmEducationEnroll
         Try
             ' The filter skips soft-deleted users. A limit of 1 and an offset of 0 take at most
             ' one match.
-            liUsers = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.a_user, "deleted_at IS NULL AND id = " & iUserID, 1, 0, "", sErr)
+            liUsers = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.UserData, "deleted_at IS NULL AND id = " & iUserID, 1, 0, "", sErr)
         Catch ex As Exception
             If String.IsNullOrEmpty(sErr) Then
                 sErr = ex.Message
@@ -433,7 +433,7 @@ Partial Public Class frmEducationEnroll
         colInvalid.ReadOnly = Not LoggedInUser.CanSetBadgeStatus
 
         Try
-            liData = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.a_badge, "deleted_at IS NULL AND user_id=" & iUserID, -1, -1, "", sErr)
+            liData = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, "deleted_at IS NULL AND user_id=" & iUserID, -1, -1, "", sErr)
         Catch ex As Exception
             If String.IsNullOrEmpty(sErr) Then
                 sErr = ex.Message
@@ -515,7 +515,7 @@ Partial Public Class frmEducationEnroll
 
             Dim sErr As String = ""
             Try
-                liImages = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.a_picture, "id = " & uData.picture_id, -1, -1, "", sErr)
+                liImages = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.PictureData, "id = " & uData.picture_id, -1, -1, "", sErr)
             Catch ex As Exception
                 If String.IsNullOrEmpty(sErr) Then
                     sErr = ex.Message

@@ -148,7 +148,7 @@ Partial Public Class frmEducationEnroll
 		If Not m_uData Is Nothing Then
 			' A declined prompt or no loaded user returns False with sErr unchanged.
 			If MsgBox("Are you sure you would like to delete this user?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-				bGoodData = g_cXPEAPIService.DeleteDataObject(modXPEModelDataTypes.ApplicationDataTypes.AT_USER, m_uData.id, sErr)
+				bGoodData = g_cXPEAPIService.DeleteDataObject(modXPEModelDataTypes.ApplicationDataTypes.UserData, m_uData.id, sErr)
 			End If
 		End If
 		Return bGoodData
@@ -174,7 +174,7 @@ Partial Public Class frmEducationEnroll
 	End Function
 
 	Private Function DeleteBadge(ByVal iBadge As Integer, ByRef sErr As String) As Boolean
-		DeleteBadge = g_cXPEAPIService.DeleteDataObject(modXPEModelDataTypes.ApplicationDataTypes.AT_BADGE, iBadge, sErr)
+		DeleteBadge = g_cXPEAPIService.DeleteDataObject(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, iBadge, sErr)
 
 	End Function
 
@@ -247,14 +247,14 @@ Partial Public Class frmEducationEnroll
 		guData.id = -1
 
 		Try
-			Dim lGroups As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.AT_GROUP_USER, "user_id=" & uData.id, , , , sErr)
+			Dim lGroups As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.GroupUserData, "user_id=" & uData.id, , , , sErr)
 			Dim guCheck As GroupUserData
 			For Each bCheck As BaseData In lGroups
 				guCheck = CType(bCheck, Ralvaria.Models.GroupUserData)
 				If guCheck.group_id <> guData.group_id Then
 					' Every other group membership of this user is deleted, leaving the selected
 					' group as the only one.
-					g_cXPEAPIService.DeleteDataObject(modXPEModelDataTypes.ApplicationDataTypes.AT_GROUP_USER, guCheck.id, sErr)
+					g_cXPEAPIService.DeleteDataObject(modXPEModelDataTypes.ApplicationDataTypes.GroupUserData, guCheck.id, sErr)
 				End If
 			Next
 
@@ -333,7 +333,7 @@ Partial Public Class frmEducationEnroll
 		' Single quotes are doubled so a badge number can't close the string literal. Deleted
 		' badges don't count as in use.
 		Dim sQuery As String = "badge_no = '" & sBadgeNo.Replace("'", "''") & "' AND deleted_at IS NULL"
-		Dim lData As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.AT_BADGE, sQuery, 1, -1, , sErr)
+		Dim lData As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, sQuery, 1, -1, , sErr)
 
 		If lData IsNot Nothing And lData.Count > 0 Then
 			' already in use!

@@ -362,7 +362,7 @@ Partial Public Class frmEducationEnroll
                 ' deletes nothing.
                 If String.IsNullOrEmpty(userUDF.value) AndAlso userUDF.id > 0 Then
                     'DELETE the udf
-                    bRes = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.USERS_UDF_VALUE, userUDF.id, sErr)
+                    bRes = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.UsersUDFsData, userUDF.id, sErr)
                 ElseIf Not String.IsNullOrEmpty(userUDF.value) Then
                     bRes = g_cXPEAPIService.UpdateOrCreateDataObject(userUDF, sErr)
                 End If
@@ -388,7 +388,7 @@ Partial Public Class frmEducationEnroll
         Try
             ' Soft-deleted rows are excluded. Each returned object is cast to UsersUDFsData below,
             ' so the query must return only that type.
-            arUDFValues = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.USERS_UDF_VALUE, " WHERE deleted_at IS NULL AND user_id =" & iUserID, -1, 0, "", sErr)
+            arUDFValues = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.UsersUDFsData, " WHERE deleted_at IS NULL AND user_id =" & iUserID, -1, 0, "", sErr)
             bRes = True
         Catch ex As Exception
             sErr = ex.Message

@@ -101,8 +101,8 @@ Partial Public Class frmEnroll
         m_picEmpRect = New Rectangle(Me.picEmp.Left, Me.picEmp.Top, Me.picEmp.Width, Me.picEmp.Height)
 
         FillComboBoxFromDataType(Me.cboCompany, ApplicationDataTypes.CompanyData, "deleted_at IS NULL", -1, -1, "", sErr)
-        FillComboBoxFromDataType(Me.cboBadgeType, ApplicationDataTypes.BadgeType, "deleted_at IS NULL", -1, -1, "", sErr)
-        FillComboBoxFromDataType(Me.cboAccessGroup, ApplicationDataTypes.AccessGroupData, "deleted_at IS NULL", -1, -1, "", sErr)
+        FillComboBoxFromDataType(Me.cboBadgeType, ApplicationDataTypes.BadgeTypeData, "deleted_at IS NULL", -1, -1, "", sErr)
+        FillComboBoxFromDataType(Me.cboAccessGroup, ApplicationDataTypes.GroupData, "deleted_at IS NULL", -1, -1, "", sErr)
         ' Only roles with can_login_guard_app=0 and is_admin=0 are offered.
         FillComboBoxFromDataType(Me.cboRoles, ApplicationDataTypes.RoleData, "deleted_at IS NULL AND can_login_guard_app=0 AND is_admin=0", -1, -1, "", sErr)
 
@@ -188,7 +188,7 @@ Partial Public Class frmEnroll
         Dim sWhere As String = "user_id = '" & m_uData.id & "' AND deleted_at IS NULL"
 
         Dim lBadges As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, sWhere, 1, -1, "", sErr)
-        Dim lReturnCards As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.CardReaderData, sWhere, 1, -1, "", sErr)
+        Dim lReturnCards As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, sWhere, 1, -1, "", sErr)
 
         ' Card reader records only choose the warning text; only badge records are deleted below.
         If (Not lBadges Is Nothing And lBadges.Count > 0) Or (Not lReturnCards Is Nothing AndAlso lReturnCards.Count > 0) Then

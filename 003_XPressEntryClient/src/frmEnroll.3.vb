@@ -260,22 +260,22 @@ Partial Public Class frmEnroll
 
         If lBData IsNot Nothing AndAlso lBData.Count > 0 Then
             Dim bAddDummyFirst As BaseData = Nothing
-            If adt = ApplicationDataTypes.ROLE Then
+            If adt = ApplicationDataTypes.RoleData Then
                 Dim rData As New RoleData
                 rData.id = -1
                 rData.name = "Not Selected"
                 bAddDummyFirst = rData
-            ElseIf adt = ApplicationDataTypes.GROUPS Then
+            ElseIf adt = ApplicationDataTypes.GroupData Then
                 Dim gData As New GroupData
                 gData.id = -1
                 gData.name = ""
                 bAddDummyFirst = gData
-            ElseIf adt = ApplicationDataTypes.BADGE_TYPE Then
+            ElseIf adt = ApplicationDataTypes.BadgeTypeData Then
                 Dim btData As New BadgeTypeData
                 btData.id = -1
                 btData.name = ""
                 bAddDummyFirst = btData
-            ElseIf adt = ApplicationDataTypes.COMPANY Then
+            ElseIf adt = ApplicationDataTypes.CompanyData Then
                 Dim cData As New CompanyData
                 cData.id = -1
                 cData.name = ""
@@ -470,7 +470,7 @@ Partial Public Class frmEnroll
         Dim alBData As New List(Of BaseData)
 
         Try
-            alBData = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.USER, "deleted_at IS NULL AND id = " & iUserID, 1, 0, "", sErr)
+            alBData = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.UserData, "deleted_at IS NULL AND id = " & iUserID, 1, 0, "", sErr)
         Catch ex As Exception
             If String.IsNullOrEmpty(sErr) Then sErr = ex.Message
             AddToDatabaseLog(sErr, LOG_TYPE.EXCEPTION)
@@ -529,7 +529,7 @@ Partial Public Class frmEnroll
         cboGridCol.Items.Clear()
 
         Try
-            alBadgeTypes = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BADGE_TYPE, "deleted_at IS NULL", -1, -1, " name desc ", sErr)
+            alBadgeTypes = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeTypeData, "deleted_at IS NULL", -1, -1, " name desc ", sErr)
         Catch ex As Exception
             If String.IsNullOrEmpty(sErr) Then sErr = ex.Message
             AddToDatabaseLog(sErr, LOG_TYPE.EXCEPTION)
@@ -548,7 +548,7 @@ Partial Public Class frmEnroll
         cboGridCol.DisplayMember = "NAME"
 
         Try
-            alBadgesForUser = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BADGE, "deleted_at IS NULL AND user_id=" & iUserID, -1, -1, "", sErr)
+            alBadgesForUser = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, "deleted_at IS NULL AND user_id=" & iUserID, -1, -1, "", sErr)
         Catch ex As Exception
             If String.IsNullOrEmpty(sErr) Then sErr = ex.Message
             AddToDatabaseLog(sErr, LOG_TYPE.EXCEPTION)
@@ -634,7 +634,7 @@ Partial Public Class frmEnroll
             Dim pData As PictureData = Nothing
 
             Try
-                lPData = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.PICTURE, "id = " & uData.picture_id, -1, -1, "", sErr)
+                lPData = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.PictureData, "id = " & uData.picture_id, -1, -1, "", sErr)
 
                 If lPData IsNot Nothing AndAlso lPData.Count = 1 Then
                     pData = lPData(0)

@@ -235,7 +235,7 @@ Partial Public Class frmEnroll
     Try
       For Each udfValue As UsersUDFsData In lstUDFValues
         If String.IsNullOrEmpty(udfValue.value) AndAlso udfValue.id > 0 Then
-          bWorked = g_cXPEAPIService.DeleteDataObject(CType(44, ApplicationDataTypes), udfValue.id, sErr)
+          bWorked = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.UsersUDFsData, udfValue.id, sErr)
         ElseIf Not String.IsNullOrEmpty(udfValue.value) Then
           bWorked = g_cXPEAPIService.UpdateOrCreateDataObject(udfValue, sErr)
         End If
@@ -256,7 +256,7 @@ Partial Public Class frmEnroll
     ClearUDFValues()
     Try
       ' iUserID is an Integer, so CStr puts only digits into the filter text.
-      lstUDFValues = g_cXPEAPIService.FindDataObjects(CType(44, ApplicationDataTypes), " WHERE deleted_at IS NULL AND user_id =" & CStr(iUserID), -1, 0, "", sErr)
+      lstUDFValues = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.UsersUDFsData, " WHERE deleted_at IS NULL AND user_id =" & CStr(iUserID), -1, 0, "", sErr)
       bWorked = True
     Catch ex As Exception
       sErr = ex.Message

@@ -251,7 +251,7 @@ Public Class frmHealthCheck
     Private Sub ReFillUsersCombo()
         Dim sErr As String = ""
         cboUser.Items.Clear()
-        uList = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.cUser,
+        uList = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.UserData,
                                                           "", -1, -1, "last_name asc", sErr)
 
         If uList IsNot Nothing Then
@@ -270,7 +270,7 @@ Public Class frmHealthCheck
     Private Sub ReFillCompaniesCombo()
         Dim sErr As String = ""
         cboCompany.Items.Clear()
-        cList = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.cCompany,
+        cList = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.CompanyData,
                                                           "", -1, -1, "name asc", sErr)
 
         If cList IsNot Nothing Then
@@ -286,7 +286,7 @@ Public Class frmHealthCheck
     Private Sub ReFillReadersCombo()
         Dim sErr As String = ""
         cboReader.Items.Clear()
-        rList = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.cReader,
+        rList = cXPEService.FindDataObjects(Ralvaria.Models.modXPEModelDataTypes.ApplicationDataTypes.ReaderData,
                                                           "", -1, -1, "name asc", sErr)
 
         If rList IsNot Nothing Then

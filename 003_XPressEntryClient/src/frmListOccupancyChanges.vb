@@ -34,7 +34,7 @@ Public Class frmListOccupancyChanges
             zone_data = htZoneLookup(iZoneID)
         Else
             Try
-                zone_data = api.GetDataObject(ApplicationDataTypes.Zone, iZoneID, strError)
+                zone_data = api.GetDataObject(ApplicationDataTypes.ZoneData, iZoneID, strError)
                 If zone_data IsNot Nothing Then
                     ' Only found zones are cached, so a zone that failed or was missing is looked
                     ' up again next time.
@@ -72,7 +72,7 @@ Public Class frmListOccupancyChanges
                     sUserName = userData.full_name
                 Else
                     Try
-                        userData = api.GetDataObject(ApplicationDataTypes.User, iUserID, strError)
+                        userData = api.GetDataObject(ApplicationDataTypes.UserData, iUserID, strError)
                         If userData IsNot Nothing Then
                             htUsersList(iUserID) = userData
                             sUserName = userData.full_name
