@@ -1,6 +1,7 @@
 Imports Ralvaria.Models
 
 Public Class frmBadgeTypes
+    Dim m_BadgeTypeData As BadgeTypeData = Nothing
     Sub New(ByVal api As XPressEntry.IXPressEntryAPI, ByVal thisParentForm As frmAddEditInfo, ByVal settings As System.Configuration.ApplicationSettingsBase)
         MyBase.New(api, thisParentForm, settings)
         ' This call is required by the designer.

@@ -1,6 +1,6 @@
 Imports System.Configuration
 
-Public Class frmDesignerDebug
+Public MustInherit Class frmDesignerDebug
     Sub New()
         InitializeComponent()
     End Sub

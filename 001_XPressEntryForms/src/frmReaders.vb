@@ -11,6 +11,7 @@ Public Class frmReaders
     Inherits XPressEntryForms.frmBase
 
     Private m_sIDScanLicense As String = ""
+    Private m_ReaderData As ReaderData = Nothing
 
     Public Sub New(api As IXPressEntryAPI, thisParentForm As frmAddEditInfo, Settings As System.Configuration.ApplicationSettingsBase)
         MyBase.New(api, thisParentForm, Settings)

@@ -401,7 +401,7 @@ Partial Public Class frmUsers
                 Dim oChild As DirectoryEntry = result.GetDirectoryEntry()
                 For Each pvName As PropertyValueCollection In oChild.Properties
                     Console.WriteLine(pvName.PropertyName & ":")
-                    For Each pv In pvName
+                    For Each pv As Object In pvName
                         Console.WriteLine(pv)
                     Next
                 Next

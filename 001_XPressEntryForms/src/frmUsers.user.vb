@@ -17,8 +17,8 @@ Partial Public Class frmUsers
     ''' -1 means no fingerprint is selected.
     ''' </summary>
     Dim m_iSelectedFingerprint As Integer = -1
-    Dim m_SelectedUserRoleData As Ralvaria.Models.BaseData = Nothing
-    Dim m_hostData As Ralvaria.Models.BaseData = Nothing
+    Dim m_SelectedUserRoleData As Ralvaria.Models.RoleData = Nothing
+    Dim m_hostData As Ralvaria.Models.UserData = Nothing
     ''' <summary>
     ''' -1 means no default role has been found yet.
     ''' </summary>
@@ -33,7 +33,28 @@ Partial Public Class frmUsers
     Dim m_picHeight As Integer = 215
     Dim m_bImageChanged As Boolean = False
     Dim m_bAllowUpdateBadge As Boolean = False
-    Dim m_UDFs As dlgUDF = Nothing
+    Dim m_UDFs As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_lstGroups As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_lstZones As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_lstTimezones As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_lstRoles As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_lstClientSettings As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_lstGrpDefault As List(Of Ralvaria.Models.BaseData) = Nothing
+    Dim m_SelectedUserData As Ralvaria.Models.UserData = Nothing
+    Dim m_userLastZone As Ralvaria.Models.UserLastZoneData = Nothing
+    Dim m_picture As Ralvaria.Models.PictureData = Nothing
+    Dim m_picEmpRect As Rectangle = New Rectangle
+    Dim m_picWidth As Integer = 180
+    Dim videoSource As VideoCaptureDevice = Nothing
+    ''' <summary>
+    ''' The type name of the admin program's main window: hosted there, badges may always be edited;
+    ''' elsewhere (the guard client) the logged-in user's permission decides.
+    ''' </summary>
+    Const mainref As String = "frmMain"
+    ''' <summary>
+    ''' The room a UDF control leaves in the width of flpUDF: its margins and the scroll bar.
+    ''' </summary>
+    Const CONTROLPADDING As Integer = 25
 
 
 #Region "WebCam"

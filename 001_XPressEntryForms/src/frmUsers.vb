@@ -1,4 +1,4 @@
-Public Class frmUsers
+Partial Public Class frmUsers
     Inherits frmBase
 
     Dim m_bChangingPassword As Boolean = False
@@ -7,7 +7,7 @@ Public Class frmUsers
     Private Sub PrinterSettingsChangedHandler(SerializedPrinterSetting As String)
         ' The setting is saved as soon as it changes, so a printer choice made through bp outlasts
         ' this form.
-        m_Mysettings("SerializedPrinterSetting") = SerializedPrinterSetting
+        m_Mysettings("SerializedPrinterSettings") = SerializedPrinterSetting
         m_Mysettings.Save()
     End Sub
 

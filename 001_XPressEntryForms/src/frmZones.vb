@@ -12,6 +12,7 @@ Public Class frmZones
     Inherits frmBase
     Dim m_zoneData As ZoneData = Nothing
     Dim m_lstZones As List(Of BaseData) = Nothing
+    Dim m_lstDoors As List(Of BaseData) = Nothing
     Dim m_lstReaders As List(Of BaseData) = Nothing
 
 
