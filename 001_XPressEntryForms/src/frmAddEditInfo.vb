@@ -32,6 +32,29 @@ Public Class frmAddEditInfo
     Public Delegate Sub HandleSettingsChangedDelegate(settings As cSettingsVariables)
     Public Delegate Sub HandleUDFsChangedDelegate(lUDFs As List(Of UDFData))
 
+    ''' <summary>
+    ''' Builds the record pages: one record form per tab (users first, as SetRoleToAdmin expects),
+    ''' the tabs the settings show, and Save enabled as soon as a form's record changes.
+    ''' </summary>
+    Public Sub New(ByVal api As IXPressEntryAPI, ByVal settings As cSettingsVariables, ByVal parent As Form, ByVal udfs As List(Of UDFData), ByVal MySettings As ApplicationSettingsBase)
+        InitializeComponent()
+        m_cXPEService = api
+        m_settings = settings
+        m_Parent = parent
+        m_UDFs = udfs
+        m_MySettings = MySettings
+        ' The types whose records are read and saved with their dependent records.
+        m_ObjectsWithDependencies = New List(Of ApplicationDataTypes) From {ApplicationDataTypes.UserData, ApplicationDataTypes.GroupData, ApplicationDataTypes.DoorData, ApplicationDataTypes.TimezoneData, ApplicationDataTypes.MusterSiteData}
+        m_FormsList = New List(Of iCRUDInterface) From {New frmUsers(api, Me, MySettings), New frmGroups(api, Me, MySettings), New frmDoors(api, Me, MySettings),
+            New frmReaders(api, Me, MySettings), New frmZones(api, Me, MySettings), New frmTimezones(api, Me, MySettings), New frmHolidays(api, Me, MySettings),
+            New frmRoles(api, Me, MySettings), New frmBadgeTypes(api, Me, MySettings), New frmBadgeLayouts(api, Me, MySettings), New frmWatchLists(api, Me, MySettings),
+            New frmRFIDReaders(api, Me, MySettings), New frmPreRegistration(api, Me, MySettings), New frmMusterSites(api, Me, MySettings)}
+        For Each frm As iCRUDInterface In m_FormsList
+            AddHandler frm.RecordIsDirty, AddressOf RecordIsDirty
+        Next
+        tcCrudAddTabs()
+    End Sub
+
 
     Public Sub HandleSettingsChanged(settings As cSettingsVariables)
         If (m_Parent.InvokeRequired) Then
@@ -124,7 +147,7 @@ Public Class frmAddEditInfo
                             Me.lbAllRecordsPaginated.Items(i) = dat
                         Else
                             Me.lbAllRecordsPaginated.Items(i) = dat
-                            If Me.m_settings.BShowDeletedRecords AndAlso Not String.IsNullOrEmpty(dat.deleted_at) Then
+                            If Not Me.m_settings.BShowDeletedRecords AndAlso Not String.IsNullOrEmpty(dat.deleted_at) Then
                                 Me.lbAllRecordsPaginated.Items.RemoveAt(i)
                             End If
                         End If
@@ -166,7 +189,7 @@ Public Class frmAddEditInfo
     End Sub
 
 
-    Public Sub frmAddEditInfo_Load(sender As Object, e As EventArgs)
+    Public Sub frmAddEditInfo_Load(sender As Object, e As EventArgs) Handles Me.Load
         tcCrud_Selecting(Nothing, Nothing)
         lbAllRecordsPaginated.Visible = True
     End Sub
@@ -492,7 +515,7 @@ Public Class frmAddEditInfo
         Try
 
             lstRet = Me.m_cXPEService.FindDataObjects(t, sfilter, iLimit, iOffset, sOrderBy, sErr)
-            If (lstRet IsNot Nothing And lstRet.Count > 0) Then
+            If (lstRet IsNot Nothing AndAlso lstRet.Count > 0) Then
                 For Each re As BaseData In lstRet
                     lbRecords.Items.Add(re)
                     iRead += 1
@@ -1004,7 +1027,9 @@ Public Class frmAddEditInfo
             Dim sql As String = " ((readers.guid IS NULL) OR (readers.guid='')) " + sqlFilter
             bSuccess = FillList(d, sql, "", sErr, m_settings.BShowDeletedRecords, Me.lbAllRecordsPaginated, iCount)
             sql = " (readers.guid IS NOT NULL) AND (readers.guid != '') " + sqlFilter
-            bSuccess = FillList(d, sql, "", sErr, m_settings.BShowDeletedRecords, Me.lbHandhelds, iCount)
+            Dim iHandhelds As Integer = 0
+            bSuccess = FillList(d, sql, "", sErr, m_settings.BShowDeletedRecords, Me.lbHandhelds, iHandhelds)
+            iCount += iHandhelds
 
         End If
         If Not bSuccess Then
@@ -1086,7 +1111,7 @@ Public Class frmAddEditInfo
     End Sub
 
     'event handlers
-    Private Sub frmAddEditInfo_ResizeBegin(sender As Object, e As EventArgs)
+    Private Sub frmAddEditInfo_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         'keep the tool strips all inside one window...
         If tsPageNav.Width > lbAllRecordsPaginated.Width Then
             Me.Width += (tsPageNav.Width - lbAllRecordsPaginated.Width)
@@ -1112,7 +1137,7 @@ Public Class frmAddEditInfo
             iLast = RecordCount
         End If
         Dim iOffsetThis As Integer = m_iCurrentPage * m_settings.IPagination
-        If (iOffsetThis > RecordCount) Then
+        If (iOffsetThis >= RecordCount) Then
             m_iCurrentPage = CInt(RecordCount \ m_settings.IPagination - 1)
             If RecordCount Mod m_settings.IPagination > 0 Then
                 m_iCurrentPage += 1
@@ -1172,13 +1197,10 @@ Public Class frmAddEditInfo
     Private Sub ToolStripTextBoxCurrentRecord_KeyUp(sender As Object, e As KeyEventArgs) Handles ToolStripTextBoxCurrentRecord.KeyUp
         If m_settings.IPagination > 0 AndAlso e.KeyCode = Keys.Enter AndAlso ToolStripTextBoxCurrentRecord.Text <> "" Then
             Try
-                Dim iOffset As Integer
                 If IsNumeric(ToolStripTextBoxCurrentRecord.Text) Then
                     Dim i As Integer = CInt(ToolStripTextBoxCurrentRecord.Text)
-                    ' Calculate record number 
-
-                    iOffset = (i - (i Mod m_settings.IPagination)) + 1
-                    m_iCurrentPage = CInt(iOffset / m_settings.IPagination - 1)
+                    ' The page that holds record i (counted from 1)
+                    m_iCurrentPage = (i - 1) \ m_settings.IPagination
                 End If
 
                 FilterRecordsList(txtAddEditSearch.Text.Replace("'", "''"))
@@ -1194,7 +1216,7 @@ Public Class frmAddEditInfo
     Private Sub ToolStripTextBoxCurrentRecord_TextChanged(sender As Object, e As EventArgs) Handles ToolStripTextBoxCurrentRecord.TextChanged
         ToolStripTextBoxCurrentRecord.Size = New Size((ToolStripTextBoxCurrentRecord.Text.Length * 5) + 20, ToolStripTextBoxCurrentRecord.Height)
     End Sub
-    Public Sub ZoomIn(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Sub ZoomIn(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel, tcCrud.MouseWheel, lbAllRecordsPaginated.MouseWheel
         If Control.ModifierKeys = Keys.Control Then
             Dim i As Single = Me.Font.Size
             Dim iMin As Single = 8.25
@@ -1222,7 +1244,7 @@ Public Class frmAddEditInfo
         dlgCopy.Show()
     End Sub
 
-    Private Sub frmAddEditInfo_Enter(sender As Object, e As EventArgs)
+    Private Sub frmAddEditInfo_Enter(sender As Object, e As EventArgs) Handles Me.Enter
         Dim sErr As String = ""
 
         LoadAndDockIfNecessary(sErr)

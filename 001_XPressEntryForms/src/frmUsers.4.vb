@@ -384,7 +384,7 @@ Partial Public Class frmUsers
         Me.monthCalUserUDF.Hide()
         monthCalUserUDF.Tag = Nothing
     End Sub
-    Private Sub monthCalendarSelector_DateSelected(sender As Object, e As DateRangeEventArgs)
+    Private Sub monthCalendarSelector_DateSelected(sender As Object, e As DateRangeEventArgs) Handles MonthCalendarSelector.DateSelected
         'set value in the cell
         Dim badgeDateCell As DataGridViewCell = DirectCast(MonthCalendarSelector.Tag, DataGridViewCell)
         If Not badgeDateCell Is Nothing Then
@@ -406,9 +406,9 @@ Partial Public Class frmUsers
         Me.MonthCalendarSelector.Hide()
     End Sub
 
-    Private Sub dgvBadges_AutoSizeRowsModeChanged(sender As Object, e As DataGridViewAutoSizeModeEventArgs)
+    Private Sub dgvBadges_AutoSizeRowsModeChanged(sender As Object, e As DataGridViewAutoSizeModeEventArgs) Handles dgvBadges.AutoSizeRowsModeChanged
     End Sub
-    Private Sub monthCalendarSelector_LostFocus(sender As Object, e As EventArgs)
+    Private Sub monthCalendarSelector_LostFocus(sender As Object, e As EventArgs) Handles MonthCalendarSelector.LostFocus
         ' sender must be a MonthCalendar. Hide and tag are resolved through late binding.
         TryCast(sender, MonthCalendar).SendToBack()
         sender.Hide()
@@ -420,7 +420,7 @@ Partial Public Class frmUsers
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub dgvBadges_Click(sender As Object, e As EventArgs)
+    Private Sub dgvBadges_Click(sender As Object, e As EventArgs) Handles dgvBadges.Click
 
         ' If the monthCalendar does not have focus hide it
         Me.MonthCalendarSelector.SendToBack()
@@ -429,7 +429,7 @@ Partial Public Class frmUsers
 
     End Sub
 
-    Private Sub dgvBadges_lostfocus()
+    Private Sub dgvBadges_lostfocus() Handles dgvBadges.LostFocus
         ' The calendar stays open when focus moved into it from the grid.
         If Not Me.MonthCalendarSelector.Focused Then
             Me.MonthCalendarSelector.SendToBack()
@@ -444,7 +444,7 @@ Partial Public Class frmUsers
         lblUserBadgeCount.Update()
     End Sub
 
-    Private Sub btnPicChange_Click(sender As Object, e As EventArgs)
+    Private Sub btnPicChange_Click(sender As Object, e As EventArgs) Handles btnPicChange.Click
 
         If LoggedInUser.CanEdit() Then
             Dim ptLoc As Point = New Point(0, 0)
@@ -489,7 +489,7 @@ Partial Public Class frmUsers
         Return ret
     End Function
 
-    Private Sub btnAddUserBadge_Click(sender As Object, e As EventArgs)
+    Private Sub btnAddUserBadge_Click(sender As Object, e As EventArgs) Handles btnAddUserBadge.Click
 
         Dim iNewBadge As Integer = -1
         Dim bNewBadgeExpirationDates As Boolean = False
@@ -549,9 +549,9 @@ Partial Public Class frmUsers
                     ' dgvBadges_CellValueChanged. Keep this paired with the AddHandler further
                     ' down, because an exit between them leaves later user edits unhandled.
                     RemoveHandler dgvBadges.CellValueChanged, AddressOf dgvBadges_CellValueChanged
-                    ' The order must match the grid's column order. The first value is -1, the
-                    ' second the badge id, and index 10 the facility code.
-                    Dim rowVals As String() = {CStr(-1), CStr(bncBadge.id), bncBadge.badge_no, "", "", "", strActivationDate, strExpirationDate, bncBadge.invalid, "", bncBadge.facility_code}
+                    ' The order must match the grid's column order, as in fillBadgeGrid: no external
+                    ' id yet, the badge id, and index 12 the facility code; the type is set below.
+                    Dim rowVals As String() = {"", CStr(bncBadge.id), bncBadge.badge_no, "", "", "", strActivationDate, strExpirationDate, CStr(bncBadge.pin_exempt), bncBadge.pin, bncBadge.invalid, "", bncBadge.facility_code}
                     Me.dgvBadges.Rows.Add(rowVals)
 
 
@@ -617,7 +617,7 @@ Partial Public Class frmUsers
         End If
     End Sub
 
-    Private Sub btnAddUserGroup_Click(sender As Object, e As EventArgs)
+    Private Sub btnAddUserGroup_Click(sender As Object, e As EventArgs) Handles btnAddUserGroup.Click
 
         ' Clicks are ignored while a record is loading.
         If m_bRecordLoading Then
@@ -666,7 +666,7 @@ Partial Public Class frmUsers
     End Sub
     ''' <param name="sender">Parameterized, but not passed values at this time.</param>
     ''' <param name="e">Parameterized, but not passed values at this time.</param>
-    Private Sub btnRemoveUserFromGroup_Click(sender As Object, e As EventArgs)
+    Private Sub btnRemoveUserFromGroup_Click(sender As Object, e As EventArgs) Handles btnRemoveUserFromGroup.Click
         Try
             Dim oItem As ItemWithIDAndBaseData = GetSelectedUserGroup()
 

@@ -13,7 +13,7 @@ Imports XPressEntry
 Partial Public Class frmUsers : Inherits frmBase
 
 
-    Private Sub btnRemoveUserFromZone_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnRemoveUserFromZone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemoveUserFromZone.Click
 
         Try
 
@@ -40,7 +40,7 @@ Partial Public Class frmUsers : Inherits frmBase
 
     End Sub
 
-    Private Sub btnAddUserToZone_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnAddUserToZone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddUserToZone.Click
 
         If m_bRecordLoading Then Exit Sub
         Dim bResult As Boolean
@@ -123,7 +123,7 @@ Partial Public Class frmUsers : Inherits frmBase
 
         End If
     End Sub
-    Private Sub btnRemoveUserFromTimezone_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnRemoveUserFromTimezone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemoveUserFromTimezone.Click
 
         Try
 
@@ -314,7 +314,7 @@ Partial Public Class frmUsers : Inherits frmBase
     End Sub
 
 
-    Private Sub flpUDF_SizeChanged(sender As Object, e As EventArgs)
+    Private Sub flpUDF_SizeChanged(sender As Object, e As EventArgs) Handles flpUDF.SizeChanged
 
 
         flpUDF.SuspendLayout()
@@ -428,10 +428,11 @@ Partial Public Class frmUsers : Inherits frmBase
             txtPassword.Focus()
         End If
     End Sub
-    Private Sub btnRemoveUserBadge_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnRemoveUserBadge_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemoveUserBadge.Click
         If dgvBadges.SelectedRows.Count = 0 Then Exit Sub
-        ' Cell 0 holds the BadgeData object itself, so the match is by reference, not by id.
-        Dim bd As BadgeData = m_lstBadges.Find(Function(a) CType(a, BadgeData) Is dgvBadges.CurrentRow.Cells(0).Value)
+        ' The row's badge is found by its id (colRowId); an unsaved badge (id -1) by its number.
+        Dim iID As Integer = CInt(dgvBadges.CurrentRow.Cells("colRowId").Value)
+        Dim bd As BadgeData = m_lstBadges.Find(Function(a) CType(a, BadgeData).id = iID AndAlso (iID > 0 OrElse CType(a, BadgeData).badge_no = CStr(dgvBadges.CurrentRow.Cells("colBadges").Value)))
         If bd IsNot Nothing Then
             m_lstBadges.Remove(bd)
             DependenciesRemoved.Add(bd)
@@ -626,7 +627,7 @@ Partial Public Class frmUsers : Inherits frmBase
     ''' The button text holds the capture state: Capture starts the camera, Snap takes the picture,
     ''' and Again throws it away and restarts the camera.
     ''' </summary>
-    Private Sub btnCapture_Click(sender As Object, e As EventArgs)
+    Private Sub btnCapture_Click(sender As Object, e As EventArgs) Handles btnCapture.Click
 
         If btnCapture.Text = GetLocalizedResource("frmMain_4989_Snap") Then
             RecordIsDirtySub()

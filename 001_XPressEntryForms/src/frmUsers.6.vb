@@ -18,7 +18,7 @@ Partial Public Class frmUsers
     ''' Handles edits to any badge cell. Changes made while a record loads, or when badge updates
     ''' are not allowed, are ignored.
     ''' </summary>
-    Private Sub dgvBadges_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgvBadges_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvBadges.CellValueChanged
         If m_bAllowUpdateBadge = False OrElse m_bRecordLoading = True Then Exit Sub
 
         ' The record is marked dirty before validation, so an edit that is rejected below still
@@ -93,7 +93,7 @@ Partial Public Class frmUsers
         End If
     End Sub
 
-    Private Sub btnPicCrop_Click(sender As Object, e As EventArgs)
+    Private Sub btnPicCrop_Click(sender As Object, e As EventArgs) Handles btnPicCrop.Click
         If picEmp.Image Is Nothing Then
             Exit Sub
         End If
@@ -113,7 +113,7 @@ Partial Public Class frmUsers
             picEmp.Invalidate()
         End Try
     End Sub
-    Private Sub btnPicDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnPicDelete_Click(sender As Object, e As EventArgs) Handles btnPicDelete.Click
         If LoggedInUser.CanEdit = False Then
             MsgBox("Only administrators can delete pictures")
             Exit Sub
@@ -156,7 +156,7 @@ Partial Public Class frmUsers
         Return pData
     End Function
 
-    Private Sub btnPrintBadge_Click(sender As Object, e As EventArgs)
+    Private Sub btnPrintBadge_Click(sender As Object, e As EventArgs) Handles btnPrintBadge.Click
         If dgvBadges.SelectedRows.Count = 0 Then Exit Sub
 
         Dim layout_id As Integer = -1
@@ -223,7 +223,7 @@ Partial Public Class frmUsers
         End Try
     End Sub
 
-    Private Sub btnUserNTIDAddCurrent_Click(sender As Object, e As EventArgs)
+    Private Sub btnUserNTIDAddCurrent_Click(sender As Object, e As EventArgs) Handles btnUserNTIDAddCurrent.Click
         Dim windowsUserIdentiy As WindowsIdentity = WindowsIdentity.GetCurrent()
         InsertWindowsIdentity(windowsUserIdentiy.Name, windowsUserIdentiy.User.Value)
 
@@ -258,7 +258,7 @@ Partial Public Class frmUsers
 
     End Sub
 
-    Private Sub btnUserNTIDDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnUserNTIDDelete_Click(sender As Object, e As EventArgs) Handles btnUserNTIDDelete.Click
         Try
             If dgvUserNTIDs.SelectedRows.Count > 0 Then
                 Dim userNTID_id As Integer = CInt(dgvUserNTIDs.CurrentRow.Cells("colNTIDId").Value)
@@ -280,7 +280,7 @@ Partial Public Class frmUsers
         End Try
     End Sub
 
-    Private Sub dgvBadges_CurrentCellChanged(sender As Object, e As EventArgs)
+    Private Sub dgvBadges_CurrentCellChanged(sender As Object, e As EventArgs) Handles dgvBadges.CurrentCellChanged
         If dgvBadges.CurrentRow Is Nothing Then Exit Sub
 
         Dim nRow As Integer = dgvBadges.CurrentRow.Index
@@ -296,7 +296,7 @@ Partial Public Class frmUsers
     ''' Host and Visitor exclude each other. Unchecking the box here runs this handler again with
     ''' Checked = False, which enables the Host box again.
     ''' </summary>
-    Private Sub chkUserIsVisitor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkUserIsVisitor_CheckedChanged(sender As Object, e As EventArgs) Handles chkUserIsVisitor.CheckedChanged
         If Not m_bRecordLoading Then
             If chkUserIsVisitor.Checked = True Then
                 If chkUserIsHost.Checked = True Then
@@ -317,7 +317,7 @@ Partial Public Class frmUsers
     ''' Mirror of the Visitor handler. Resetting Checked re-enters this handler and enables the
     ''' Visitor box again.
     ''' </summary>
-    Private Sub chkUserIsHost_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkUserIsHost_CheckedChanged(sender As Object, e As EventArgs) Handles chkUserIsHost.CheckedChanged
         If Not m_bRecordLoading Then
             If chkUserIsHost.Checked = True Then
                 If chkUserIsVisitor.Checked = True Then
@@ -362,7 +362,7 @@ Partial Public Class frmUsers
         dtp.Format = DateTimePickerFormat.Custom
     End Sub
 
-    Private Sub dgvBadges_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub dgvBadges_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles dgvBadges.DataError
 
     End Sub
 
@@ -374,7 +374,7 @@ Partial Public Class frmUsers
     End Function
 
 
-    Private Sub btnUserNTIDLookupUser_Click(sender As Object, e As EventArgs)
+    Private Sub btnUserNTIDLookupUser_Click(sender As Object, e As EventArgs) Handles btnUserNTIDLookupUser.Click
         Try
             Dim sName As String = InputBox(GetLocalizedResource("frmMain_16234_Enter_Qualified_User_Name_USER_or_USERDOMAIN"))
             If String.IsNullOrEmpty(sName) Then
@@ -446,7 +446,7 @@ Partial Public Class frmUsers
 
 
 
-    Private Sub btnViewEmpHistory_Click(sender As Object, e As EventArgs)
+    Private Sub btnViewEmpHistory_Click(sender As Object, e As EventArgs) Handles btnViewEmpHistory.Click
         If m_SelectedUserData Is Nothing Then
             Exit Sub
         End If
@@ -463,7 +463,7 @@ Partial Public Class frmUsers
         Dim filter_str = "user_id = " & m_SelectedUserData.id
     End Sub
 
-    Private Sub cboRoles_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboRoles_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboRoles.SelectedIndexChanged
         If RecordLoading Then Exit Sub
 
         Dim selRole = CType(cboRoles.SelectedItem, ItemWithIDAndObject)
