@@ -109,10 +109,10 @@ Public Class frmShowBadges
 
         If m_settings.BShowBadgePINInGrid Then
             dgvBadges.Columns("colPIN").Visible = True
-            dgvBadges.Columns("colPINExempt").Visible = True
+            dgvBadges.Columns("colPinExempt").Visible = True
         Else
             dgvBadges.Columns("colPIN").Visible = False
-            dgvBadges.Columns("colPINExempt").Visible = False
+            dgvBadges.Columns("colPinExempt").Visible = False
         End If
 
         dgvBadges.Columns("colFacilityCode").Visible = m_settings.BShowFacilityCodeInGrid

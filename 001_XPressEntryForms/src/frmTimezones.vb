@@ -454,7 +454,7 @@ Public Class frmTimezones
 
                 ' New rows hold -1, so only saved items (id > 0) are recorded in
                 ' DependenciesRemoved.
-                Dim intervalId As Integer = CInt(dgvTZInfo.CurrentRow.Cells("colTzId").Value)
+                Dim intervalId As Integer = CInt(dgvTZInfo.CurrentRow.Cells("colTzID").Value)
                 If intervalId > 0 Then
                     Dim tzInterval As TimezoneIntervalData = m_lstTimeZoneIntervals.Find(Function(t) CType(t, TimezoneIntervalData).id = intervalId)
                     If tzInterval IsNot Nothing Then
@@ -490,7 +490,7 @@ Public Class frmTimezones
         Try
             If dgvTzDateList.SelectedRows.Count > 0 Then
                 ' As with intervals, only saved dates (id > 0) are queued for removal.
-                Dim dateID As Integer = CInt(dgvTzDateList.CurrentRow.Cells("colTzDateId").Value)
+                Dim dateID As Integer = CInt(dgvTzDateList.CurrentRow.Cells("colTzDateID").Value)
                 If dateID > 0 Then
                     Dim tzDate As TimezoneDateData = m_lstTimeZoneDates.Find(Function(tzd) CType(tzd, TimezoneDateData).id = dateID)
                     If tzDate IsNot Nothing Then

@@ -436,10 +436,10 @@ Partial Public Class frmUsers
         End If
         If m_Settings.BShowBadgePINInGrid Then
             dgvBadges.Columns("colPIN").Visible = True
-            dgvBadges.Columns("colPINExempt").Visible = True
+            dgvBadges.Columns("colPinExempt").Visible = True
         Else
             dgvBadges.Columns("colPIN").Visible = False
-            dgvBadges.Columns("colPINExempt").Visible = False
+            dgvBadges.Columns("colPinExempt").Visible = False
         End If
         dgvBadges.Columns("colFacilityCode").Visible = m_Settings.BShowFacilityCodeInGrid
         dgvBadges.Columns("colBDF1").Visible = m_Settings.BShowBDF1

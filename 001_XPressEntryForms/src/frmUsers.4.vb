@@ -580,7 +580,7 @@ Partial Public Class frmUsers
                     ' The PIN-exempt flag is written only when a PIN exists.
                     If Not String.IsNullOrEmpty(bncBadge.pin) Then
                         Me.dgvBadges.Rows(iRowEdited).Cells("colPIN").Value = bncBadge.pin
-                        Me.dgvBadges.Rows(iRowEdited).Cells("colPINExempt").Value = bncBadge.pin_exempt
+                        Me.dgvBadges.Rows(iRowEdited).Cells("colPinExempt").Value = bncBadge.pin_exempt
                     End If
 
                     Me.dgvBadges.Rows(iRowEdited).Cells("colInvalid").Value = bncBadge.invalid

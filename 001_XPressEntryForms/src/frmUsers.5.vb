@@ -472,7 +472,7 @@ Partial Public Class frmUsers : Inherits frmBase
             ' PIN and PIN exemption are read only when the PIN cell is filled.
             If Not (String.IsNullOrEmpty(dgvBadges.Rows(iIndex).Cells("colPIN").Value)) Then
                 retval.pin = NullToString(dgvBadges.Rows(iIndex).Cells("colPIN").Value, "")
-                retval.pin_exempt = NullToBoolean(dgvBadges.Rows(iIndex).Cells("colPINExempt").Value)
+                retval.pin_exempt = NullToBoolean(dgvBadges.Rows(iIndex).Cells("colPinExempt").Value)
             End If
             retval.facility_code = dgvBadges.Rows(iIndex).Cells("colFacilityCode").Value
             retval.badge_type_id = dgvBadges.Rows(iIndex).Cells("colBadgeType").Value

@@ -261,7 +261,7 @@ Partial Public Class frmUsers
     Private Sub btnUserNTIDDelete_Click(sender As Object, e As EventArgs) Handles btnUserNTIDDelete.Click
         Try
             If dgvUserNTIDs.SelectedRows.Count > 0 Then
-                Dim userNTID_id As Integer = CInt(dgvUserNTIDs.CurrentRow.Cells("colNTIDId").Value)
+                Dim userNTID_id As Integer = CInt(dgvUserNTIDs.CurrentRow.Cells("colNTIDid").Value)
 
                 ' Ids of 0 or less are unsaved links. Only saved ones are queued in
                 ' DependenciesRemoved, but the grid row is removed either way.
