@@ -38,7 +38,7 @@ Partial Public Class frmMuster
             'update total number of filters and tags
             lblMusterHeaderUsersMissing.Tag = 0
             lblMusterHeaderUsersScanned.Tag = 0
-            ModifyScannedAndMissingCount(iMissCount, iScanCount)
+            ModifyScannedAndMissingCount(iScanCount, iMissCount)
         Else
             DatabaseLogger.AddToDatabaseLog("Failed to update zone occupancies: " & sErr)
         End If

@@ -387,7 +387,7 @@ Partial Public Class frmMuster
     ''' Adjusts the caller's counters: missing drops by one only when a row is removed, and scanned
     ''' rises by one only when a row is added.
     ''' </summary>
-    Private Sub MoveGRIDUserFromMissingToScanned(ByVal ad As ActivityData, ByRef iscannedCount As Integer, ByRef iMissingCount As Integer, ByVal bYellow As Boolean)
+    Private Sub MoveGRIDUserFromMissingToScanned(ByVal ad As ActivityData, ByRef iscannedCount As Integer, ByRef iMissingCount As Integer, Optional ByVal bYellow As Boolean = False)
         ' Remove from Missing
         Dim dgrFound As DataGridViewRow = Nothing
         For Each dgr As DataGridViewRow In dgvMusterMissing.Rows

@@ -21,7 +21,7 @@ Partial Public Class frmMuster
     ''' ByRef so the caller's totals follow every removal and addition. The missing count drops only
     ''' when a missing row was actually found.
     ''' </summary>
-    Private Sub MoveLISTVIEWUserFromMissingToScanned(ad As ActivityData, ByRef iscannedCount As Integer, ByRef iMissingCount As Integer, ByVal bYellow As Boolean)
+    Private Sub MoveLISTVIEWUserFromMissingToScanned(ad As ActivityData, ByRef iscannedCount As Integer, ByRef iMissingCount As Integer, Optional ByVal bYellow As Boolean = False)
         Dim lviMoveThisItemToScanned As ListViewItem = Nothing
         Try
 
@@ -236,7 +236,7 @@ Partial Public Class frmMuster
     ''' For a zone update or a null item, the user is fetched by iUserID. The row's Tag is the item
     ''' itself, which MoveLISTVIEWUserFromMissingToScanned and the double-click handler read back.
     ''' </summary>
-    Private Sub AddSingleListViewItem(ByVal bd As BaseData, ByVal lsv As ListView, bInsert As Boolean, iUserID As Integer, bYellow As Boolean)
+    Private Sub AddSingleListViewItem(ByVal bd As BaseData, ByVal lsv As ListView, bInsert As Boolean, iUserID As Integer, Optional bYellow As Boolean = False)
         Dim ud As UserData = Nothing
         Dim mad As MusterActivityData = Nothing
         Dim ulzData As UserLastZoneData = Nothing
@@ -392,7 +392,7 @@ Partial Public Class frmMuster
     ''' tagged with the scan and other rows with the user. Cells are laid out from
     ''' dgvMusterScanned's or dgvMusterMissing's columns, so dgv must share that layout.
     ''' </summary>
-    Private Sub AddSingleDataGridRow(ByVal bd As BaseData, ByVal dgv As DataGridView, bInsert As Boolean, iUserID As Integer, bYellow As Boolean)
+    Private Sub AddSingleDataGridRow(ByVal bd As BaseData, ByVal dgv As DataGridView, Optional bInsert As Boolean = False, Optional iUserID As Integer = -1, Optional bYellow As Boolean = False)
         Dim ud As UserData = Nothing
         Dim mad As MusterActivityData = Nothing
         Dim ulzData As UserLastZoneData = Nothing
@@ -641,7 +641,7 @@ Partial Public Class frmMuster
                             iUserID = CType(bd, UserData).id
                         ElseIf TypeOf bd Is MusterActivityData Then
                             madBase = bd
-                            iUserID = madBase.id
+                            iUserID = madBase.user_id
                         End If
                     End If
                     Dim mitType As MUSTER_INFO_TYPE

@@ -57,7 +57,7 @@ Partial Public Class frmMuster
     Private Sub dgvMusterScanned_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvMusterScanned.CellDoubleClick
         ' we know the row, now get the user id
         Try
-            Dim iZoneID As Integer = dgvMusterScanned.Rows(e.RowIndex).DataBoundItem.Item("user_id")
+            Dim iZoneID As Integer = CType(dgvMusterScanned.Rows(e.RowIndex).Tag, MusterActivityData).user_id
             FlashUserDetails(MUSTER_INFO_TYPE.SCANNED_USERS, iZoneID, Nothing, Nothing)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(modGeneral.GetExceptionText(ex, 25))
@@ -424,6 +424,12 @@ Partial Public Class frmMuster
 
     Private Sub EditUserToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditUserToolStripMenuItem.Click
         If Not EditSelectedUser Is Nothing Then EditSelectedUser.Invoke(m_bdSelectedUser)
+    End Sub
+
+    Private Sub btnEditDetails_Click(sender As Object, e As EventArgs) Handles btnEditDetailsMissing.Click, btnEditDetailsScanned.Click
+        ' The flash panel keeps the shown user's id in its hidden text box.
+        Dim sUserID As String = If(sender Is btnEditDetailsMissing, txtEditMissingUserID.Text, txtEditScannedUserID.Text)
+        If EditSelectedUser IsNot Nothing AndAlso Val(sUserID) > 0 Then EditSelectedUser.Invoke(cSharedClientHelpers.GetUserDataForMissingList(m_cXPEService, CInt(Val(sUserID))))
     End Sub
 
     Private Sub MusterUserToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MusterUserToolStripMenuItem.Click

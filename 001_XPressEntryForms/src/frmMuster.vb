@@ -67,19 +67,26 @@ Partial Public Class frmMuster
     Dim m_lstOurZoneIDs As List(Of Integer) = Nothing
     Dim m_iReaderID As Integer = -1
     Dim m_sReaderName As String = ""
-    Dim EditSelectedUser As ListViewItem = Nothing
+    ''' <summary>
+    ''' Set by the host to open a user for editing; while it is Nothing the context menu offers no Edit.
+    ''' </summary>
+    Public EditSelectedUser As EditUserDelegate = Nothing
     Dim m_bLoadingSite As Boolean = False
     Dim m_msOurMusterSite As MusterSiteData = Nothing
-    Dim m_bdSelectedUser As BadgeData = Nothing
+    Dim m_bdSelectedUser As UserData = Nothing
+    Dim m_DragDropSource As Control = Nothing
+    Dim m_dtMissingDetailsFlash As DateTime
+    Dim m_dtScannedDetailsFlash As DateTime
+    Dim m_picMissingDetailsRect As Rectangle
+    Dim m_picScannedDetailsRect As Rectangle
     Dim m_UDFs As List(Of UDFData) = Nothing
-    Private Delegate Sub UpdateUIDelegate()
     ''' <summary>
     ''' The concurrent queue lets several threads enqueue and dequeue without a separate lock.
     ''' </summary>
     Private m_ulzQueue As New Concurrent.ConcurrentQueue(Of UserLastZoneData) 'Main Queue
     Dim m_MySettings As System.Configuration.ApplicationSettingsBase = Nothing
     ' Our event may miss one of x2 events, and so we could get stuck in a loop resizing back and forth, so this is the failsafe.
-    Private m_eMusterHeaderLastMouseUp As EventArgs = Nothing
+    Private m_eMusterHeaderLastMouseUp As MouseEventArgs = Nothing
 
     Dim m_htScrollingIndexes As New Hashtable
     ''' <summary>

@@ -274,7 +274,7 @@ Public Class frmOccupancy
     Private Sub btnShowImagesFiltered_Click(sender As Object, e As EventArgs) Handles btnShowImagesFiltered.Click
         If Not m_bLoadingForm Then
             m_MySettings("_display_filtered_activity_images") = Not m_MySettings("_display_filtered_activity_images")
-            My.Settings.Save()
+            m_MySettings.Save()
             grbFilteredActivityLostFocus(True, True)
         End If
     End Sub
@@ -555,7 +555,7 @@ Public Class frmOccupancy
             dgvFilteredAct.Visible = Not m_MySettings("_display_filtered_activity_images")
             m_MySettings("_filter_activity_time_constant") = cboFilteredTimeFilter.SelectedIndex
             m_MySettings("_filter_activity_max_records") = CInt(txtFilteredMaxRecords.Text)
-            My.Settings.Save()
+            m_MySettings.Save()
         End If
         If bUpdateDisplay Then
             tnFilteredActivityNode = FindHighlightedMainNode()

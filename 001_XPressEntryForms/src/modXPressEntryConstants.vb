@@ -41,6 +41,14 @@ Public Module modXPressEntryConstants
         MODE_ENTRY_EXIT_ITEM = 13
     End Enum
 
+    ''' <summary>
+    ''' Picture sizes the pages ask of the server; SMALL_IMG is the thumbnail
+    ''' (cSharedClientHelpers.IMAGE_TYPES.THUMBNAIL).
+    ''' </summary>
+    Public Enum IMAGE_SIZE
+        SMALL_IMG = cSharedClientHelpers.IMAGE_TYPES.THUMBNAIL
+    End Enum
+
     Public Enum PolyTable
         DOOR = 1
         READER = 2
