@@ -262,9 +262,9 @@ Public Class frmAlarms
     End Sub
 
     Private Sub BuildCurrentAlarmsPagination(ByVal iTotal As Integer)
-        ' Integer division plus one. For example, 120 alarms at 50 per page gives 120 \ 50 + 1 = 3
-        ' pages, and zero alarms still gives 1 page.
-        m_iLastPage = (iTotal \ m_iPageSize) + 1
+        ' Pages needed for iTotal, at least 1. For example, 120 alarms at 50 per page give 3 pages,
+        ' 100 give 2, and zero alarms still give 1 page.
+        m_iLastPage = Math.Max(1, (iTotal + m_iPageSize - 1) \ m_iPageSize)
 
 
         'Check to see if last page should be used
