@@ -529,6 +529,7 @@ Public Class frmAddEditInfo
 
         If lbRecords.Items.Count > 0 Then
             lbRecords.SetSelected(0, True)
+            lbRecords.TopIndex = 0 ' the list starts at its first record (Mono scrolls a list not yet laid out past it)
         End If
 
         iCount = iRead
