@@ -579,7 +579,10 @@ Partial Public Class frmUsers
             Next
             If retsuccess = True Then
                 m_lstBadges = badgesDataOnDisplay
+                ' The grid is refilled as a record load: the rows it adds are no edits of badges.
+                m_bRecordLoading = True
                 fillBadgeGrid()
+                m_bRecordLoading = False
             End If
         Catch ex As Exception
             retsuccess = False
