@@ -32,8 +32,9 @@ Public Class RecordFormsTests
 		Return host
 	End Function
 
-	''' <summary>Selects the page of adt, starts a new record on it and gives its form.</summary>
+	''' <summary>Selects the page of adt (dropping the edits of the page before), starts a new record on it and gives its form.</summary>
 	Private Shared Function NewRecord(Of T As Form)(ByVal host As frmAddEditInfo, ByVal adt As ApplicationDataTypes) As T
+		host.RecordClean()
 		host.tcCrud.SelectedTab = host.tcCrud.TabPages.Cast(Of TabPage).First(Function(p) adt.Equals(p.Tag))
 		Application.DoEvents()
 		host.btnAddNew.PerformClick()
@@ -141,6 +142,42 @@ Public Class RecordFormsTests
 				host.btnSave.PerformClick()
 				Dim grp As BaseData = api.FindDataObjects(ApplicationDataTypes.GroupData, "name = 'Visitors'", -1, -1, "", sErr).Single
 				Assert.Equal(reader.id, CType(api.FindDataObjects(ApplicationDataTypes.GroupReaderData, "group_id = " & grp.id, -1, -1, "", sErr).Single, GroupReaderData).reader_id)
+			End Using
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub DoorAndHolidayPagesRefuseAMissingZoneAndAnEndBeforeTheStart()
+		Using srv As New cTestServer, host As frmAddEditInfo = OpenHost(srv.Connect())
+			Dim sErr As String = ""
+			Dim door As frmDoors = NewRecord(Of frmDoors)(host, ApplicationDataTypes.DoorData)
+			door.txtDoorName.Text = "Front"
+			Assert.False(door.VerifyGoodData(sErr))
+			Assert.Equal("Start Zone must be selected", sErr)
+
+			Dim holiday As frmHolidays = NewRecord(Of frmHolidays)(host, ApplicationDataTypes.HolidayData)
+			holiday.txtHldName.Text = "New Year"
+			holiday.dtHldStartDate.Value = New Date(2027, 1, 2)
+			holiday.dtHldEndDate.Value = New Date(2027, 1, 1)
+			Assert.False(holiday.VerifyGoodData(sErr))
+			Assert.Equal("Start date cannot be greater than End date.", sErr)
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub MusterSitePageSavesTheReadersChecked()
+		Using srv As New cTestServer
+			Dim api As cXPressEntryAPIServiceInterface = srv.Connect()
+			Dim sErr As String = ""
+			Dim reader As New ReaderData With {.name = "Gate", .is_external_muster_reader = True}
+			api.UpdateOrCreateDataObject(reader, sErr)
+			Using host As frmAddEditInfo = OpenHost(api)
+				Dim frm As frmMusterSites = NewRecord(Of frmMusterSites)(host, ApplicationDataTypes.MusterSiteData)
+				frm.txtMusterSiteName.Text = "Yard"
+				frm.clbMusterReaders.SetItemChecked(0, True)
+				host.btnSave.PerformClick()
+				Dim site As BaseData = api.FindDataObjects(ApplicationDataTypes.MusterSiteData, "name = 'Yard'", -1, -1, "", sErr).Single
+				Assert.Equal(reader.id, CType(api.FindDataObjects(ApplicationDataTypes.MusterSitesReaderData, "muster_site_id = " & site.id, -1, -1, "", sErr).Single, MusterSitesReaderData).reader_id)
 			End Using
 		End Using
 	End Sub
