@@ -19,6 +19,7 @@ Public Class cServerHost
 
 	Public Sub New(ByVal server As cXPEServer, ByVal iPort As Integer)
 		m_server = server
+		server.Port = iPort
 		m_listener.Prefixes.Add("http://localhost:" & iPort & "/")
 	End Sub
 

@@ -19,7 +19,7 @@ Partial Public Class cXPEServer
 	Public Function FindDataObjects(ByVal adt As ApplicationDataTypes, ByVal sFilter As String, Optional ByVal iLimit As Integer = -1, Optional ByVal iOffset As Integer = -1, Optional ByVal sOrderBy As String = "", Optional ByRef sErr As String = "") As List(Of BaseData) Implements IXPressEntryAPI.FindDataObjects
 		Dim t As Type = ModelTypeOf(adt)
 		Dim sOrder As String = ToSQLite(If(String.IsNullOrWhiteSpace(sOrderBy), ParentTableAttribute.GetFor(t).OrderBy, sOrderBy))
-		Return ReadRecords(t, "SELECT * FROM """ & TableOf(t) & """" & WhereOf(sFilter) & If(sOrder = "", "", " ORDER BY " & sOrder) & " LIMIT @p0 OFFSET @p1", If(iLimit < 0, -1, iLimit), Math.Max(iOffset, 0))
+		Return ReadRecords(t, SelectAllFrom(t) & WhereOf(sFilter) & If(sOrder = "", "", " ORDER BY " & sOrder) & " LIMIT @p0 OFFSET @p1", If(iLimit < 0, -1, iLimit), Math.Max(iOffset, 0))
 	End Function
 
 	Public Function GetDataObject(ByVal adt As ApplicationDataTypes, ByVal iID As Integer, ByRef sErr As String) As BaseData Implements IXPressEntryAPI.GetDataObject
@@ -56,6 +56,7 @@ Partial Public Class cXPEServer
 
 	''' <summary>Saves bd (bd.id is set when it is created) and tells the clients; a changed user-defined field sends the fields too.</summary>
 	Public Function UpdateOrCreateDataObject(ByVal bd As BaseData, ByRef sErr As String) As Boolean Implements IXPressEntryAPI.UpdateOrCreateDataObject
+		If TypeOf bd Is ReaderData Then ApplyReaderCommands(bd)
 		SaveRecord(bd)
 		Changed(bd.GetType, bd.id, "DataObjectsChanged")
 		Return True

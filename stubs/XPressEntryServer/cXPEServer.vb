@@ -105,7 +105,7 @@ Partial Public Class cXPEServer
 	''' <summary>
 	''' One table per ParentTable with id and created_at, one column per stored member of the types
 	''' that use it; columns a model gained since are added. Text compares without case, as on SQL
-	''' Server. users keeps the password hash besides.
+	''' Server. users keeps the password hash besides, muster_activities the muster they were filed under.
 	''' </summary>
 	Private Sub CreateTables()
 		For Each grp In ModelTypes().GroupBy(Function(t) TableOf(t))
@@ -115,6 +115,7 @@ Partial Public Class cXPEServer
 				dicNew(m.Name) = SqlTypeOf(StoredType(m))
 			Next
 			If grp.Key = "users" Then dicNew("password_hash") = "TEXT"
+			If grp.Key = "muster_activities" Then dicNew("muster_id") = "INTEGER"
 			For Each dr As DataRow In Query("PRAGMA table_info(""" & grp.Key & """)").Rows
 				dicNew.Remove(CStr(dr("name")))
 			Next
@@ -171,7 +172,7 @@ Partial Public Class cXPEServer
 
 	''' <summary>The record of type t with id iID, deleted or not; Nothing when there is none.</summary>
 	Friend Function GetRecord(ByVal t As Type, ByVal iID As Integer) As BaseData
-		Return ReadRecords(t, "SELECT * FROM """ & TableOf(t) & """ WHERE id = @p0", iID).FirstOrDefault
+		Return ReadRecords(t, SelectAllFrom(t) & " WHERE id = @p0", iID).FirstOrDefault
 	End Function
 
 	''' <summary>
