@@ -32,7 +32,7 @@ Public Class frmCropImage
     ''' Shows bmp for cropping (bSquare keeps the part square). Returns the part kept, bmp itself
     ''' when OK is pressed with nothing dragged, and Nothing when cancelled.
     ''' </summary>
-    Public Function GetCroppedImage(ByVal bmp As Bitmap, ByVal bSquare As Boolean) As Bitmap
+    Public Function GetCroppedImage(ByVal bmp As Bitmap, Optional ByVal bSquare As Boolean = False) As Bitmap
         m_bmp = bmp
         m_bSquare = bSquare
         picImage.Image = bmp

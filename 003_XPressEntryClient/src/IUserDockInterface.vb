@@ -39,6 +39,11 @@ Public Interface IUserDockInterface
     ''' <remarks></remarks>
     Event ReloadUserList()
 
+    ''' <summary>
+    ''' Raised with True at the first unsaved change of the loaded record, and with False when it is saved or dropped
+    ''' </summary>
+    Event RecordIsDirty As RecordIsDirtyEventHandler
+
 #End Region
 
     ''' <summary>

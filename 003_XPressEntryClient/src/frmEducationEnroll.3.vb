@@ -24,10 +24,6 @@ Partial Public Class frmEducationEnroll
     Private m_lBadgeDataToEdit As New List(Of BadgeData)
     Private m_bLoadingRecord As Boolean = False
     Private m_bRecordDirty As Boolean = False
-    ''' <summary>
-    ''' Built once when the form is created, from the printer settings saved at that moment.
-    ''' </summary>
-    Dim bp As New cBadgePrinting(g_cXPEAPIService, My.Settings.SerializedPrinterSettings)
     Private m_uiModeCurrent As UI_MODES = UI_MODES.SELECTING
     Private m_iLoadingUserID As Integer = -1
     Public Sub LoadUserRecord(iUser As Integer) Implements IUserDockInterface.LoadUserRecord

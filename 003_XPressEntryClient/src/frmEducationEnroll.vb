@@ -77,9 +77,9 @@ Partial Public Class frmEducationEnroll
     Private m_picFp2Rect As Rectangle
     ''' <summary>
     ''' Because bp is WithEvents, any Handles bp methods attach when bp is assigned. Reassigning bp
-    ''' detaches them from the previous instance.
+    ''' detaches them from the previous instance. Built once when the form is created, from the printer settings saved then.
     ''' </summary>
-    Private WithEvents bp As cBadgePrinting
+    Private WithEvents bp As cBadgePrinting = New cBadgePrinting(g_cXPEAPIService, My.Settings.SerializedPrinterSettings)
 
     ''' <summary>
     ''' These events carry Implements clauses, so handlers attached through IUserDockInterface
@@ -89,12 +89,7 @@ Partial Public Class frmEducationEnroll
     Public Event UserUpdated As IUserDockInterface.UserUpdatedEventHandler Implements IUserDockInterface.UserUpdated
     Public Event UserDeleted As IUserDockInterface.UserDeletedEventHandler Implements IUserDockInterface.UserDeleted
     Public Event ReloadUserList As IUserDockInterface.ReloadUserListEventHandler Implements IUserDockInterface.ReloadUserList
-    ''' <summary>
-    ''' RecordDirty uses the interface's delegate type but has no Implements clause. Only code that
-    ''' subscribes through this form's own type receives it, not code that holds an
-    ''' IUserDockInterface.
-    ''' </summary>
-    Public Event RecordDirty As IUserDockInterface.RecordIsDirtyEventHandler
+    Public Event RecordDirty As IUserDockInterface.RecordIsDirtyEventHandler Implements IUserDockInterface.RecordIsDirty
 
     Private m_Settings As cSettingsVariables
 

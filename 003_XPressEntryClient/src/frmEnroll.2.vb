@@ -451,7 +451,7 @@ Partial Public Class frmEnroll
                 Me.dgvBadges.Rows(lastuproweAdded).Cells("colActivatedDate").Value = NullToDate(bd.activation_date).ToShortDateString()
                 Me.dgvBadges.Rows(lastuproweAdded).Cells("colExpiredDate").Value = NullToDate(bd.expiration_date).ToShortDateString()
                 Me.dgvBadges.Rows(lastuproweAdded).Cells("colInvalid").Value = bd.invalid
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colFacilityCode").Value = bd.facility_code()
+                Me.dgvBadges.Rows(lastuproweAdded).Cells("colFacilityCode").Value = bd.facility_code
                 Me.dgvBadges.Rows(lastuproweAdded).Cells("colBadgeType").Value = bd.badge_type_id
                 Me.dgvBadges.Rows(lastuproweAdded).Cells("colBDF1").Value = bd.badge_field_data_1
                 Me.dgvBadges.Rows(lastuproweAdded).Cells("colBDF2").Value = bd.badge_field_data_2
@@ -461,7 +461,7 @@ Partial Public Class frmEnroll
                 ' m_uData.id.
                 bd.user_id = m_uData.id
                 AddHandler dgvBadges.CellValueChanged, AddressOf dgvBadges_CellValueChanged
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colRowId").Value = bd.id()
+                Me.dgvBadges.Rows(lastuproweAdded).Cells("colRowId").Value = bd.id
                 Me.Update()
                 If Not goodBadge Then
                     MsgBox("failed to Add badge: " & sErr)

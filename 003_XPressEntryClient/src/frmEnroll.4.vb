@@ -139,7 +139,7 @@ Partial Public Class frmEnroll
                         ' that case.
                         If bData IsNot Nothing AndAlso bData.id > 0 Then
 
-                            If Not PrepareAndPrintBadge(role.badge_layout_id, bData.id, m_uData.id, sErr) Then
+                            If Not bp.PrepareAndPrintBadge(role.badge_layout_id, bData.id, m_uData.id, sErr) Then
 
                                 MsgBox("Failed to print Badge" & vbCrLf & sErr)
                             End If

@@ -31,6 +31,7 @@ Public Class frmHostUsers
 
     Public Sub New(settings As cSettingsVariables, ByVal udfs As List(Of Ralvaria.Models.UDFData), ByVal gp As XPressEntry.modGuardSharedEnums.GUARD_PAGES)
         InitializeComponent()
+        dpHost.Theme = New WeifenLuo.WinFormsUI.Docking.PlainDockTheme()
         Dim sKeyName As String = ""
         Dim tmpForm As System.Windows.Forms.Form = Nothing
 
@@ -57,6 +58,8 @@ Public Class frmHostUsers
             m_ChildForm.DockIntoHostForm(dpHost, sKeyName)
             Me.Text = "Enroll"
         End If
+        ' The child is a plain control of dpHost: it must lie above the dock panel's own (empty) dock windows to be seen.
+        tmpForm.BringToFront()
         If Not tmpForm.Icon Is Nothing Then
             Me.Icon = tmpForm.Icon
         End If

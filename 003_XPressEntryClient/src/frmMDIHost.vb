@@ -13,6 +13,9 @@ Public Class frmMDIHost
         ' This call is required by the designer.
         InitializeComponent()
 
+        ' DockPanelSuite shows no page without a theme; saved layouts are read back through modGuard.
+        DockPanel1.Theme = New WeifenLuo.WinFormsUI.Docking.PlainDockTheme()
+        m_DeserializeDockContent = New WeifenLuo.WinFormsUI.Docking.DeserializeDockContent(AddressOf modGuard.GetContentFromPersistString)
     End Sub
 
     ''' <summary>
@@ -73,6 +76,7 @@ Public Class frmMDIHost
         tsbtnShowError.Visible = False
 
         modGuard.SetLoggedInInfo(tsLoggedInUser)
+        modGuard.LoadPanelLocationsFromMySettings(DockPanel1, m_DeserializeDockContent)
 
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
 

@@ -33,7 +33,7 @@ Public Class frmVisitor
     Private Event UserUpdated As IUserDockInterface.UserUpdatedEventHandler Implements IUserDockInterface.UserUpdated
     Private Event UserRemoved As IUserDockInterface.UserDeletedEventHandler Implements IUserDockInterface.UserDeleted
     Private Event ReloadUserList As IUserDockInterface.ReloadUserListEventHandler Implements IUserDockInterface.ReloadUserList
-    Public Event RecordIsDirty As IUserDockInterface.RecordIsDirtyEventHandler
+    Public Event RecordIsDirty As IUserDockInterface.RecordIsDirtyEventHandler Implements IUserDockInterface.RecordIsDirty
     Public Sub LoadUserRecord(iUser As Integer) Implements IUserDockInterface.LoadUserRecord
         LoadSelectedUserRecord(iUser)
     End Sub
