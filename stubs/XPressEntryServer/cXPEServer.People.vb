@@ -1,29 +1,12 @@
 ''' <summary>
 ''' Users, badges, visitors, pictures and companies. User queries name users u and roles r, as the
-''' callers' filters do; a list of ids goes in as one JSON array parameter (JsonIds).
+''' callers' filters do.
 ''' </summary>
 Partial Public Class cXPEServer
 	''' <summary>The digits of a badge number GetNextBadge makes up when it generates rather than increments.</summary>
 	Friend Const GENERATED_BADGE_DIGITS As Integer = 8
 	Private Const USERS_FROM As String = " FROM users u LEFT JOIN roles r ON r.id = u.role_id"
 	Private ReadOnly m_rnd As New Random
-
-	''' <summary>An id list as the JSON array that "IN (SELECT value FROM json_each(@pN))" reads.</summary>
-	Friend Shared Function JsonIds(ByVal lst As IEnumerable(Of Integer)) As String
-		Return "[" & String.Join(",", If(lst, {})) & "]"
-	End Function
-
-	''' <summary>
-	''' SELECT of the users (u, roles r) with their company, host and where they are now (the
-	''' names the user's Fill reads); a WHERE over u and r follows it.
-	''' </summary>
-	Private Shared Function UsersAndRolesSelect() As String
-		Dim lstOwn = ColumnsOf(GetType(UserData)).Select(Function(m) m.Name).Except({NameOf(UserData.company_name), NameOf(UserData.host_name), NameOf(UserData.badge_no)})
-		Return "SELECT " & String.Join(", ", lstOwn.Select(Function(s) "u.""" & s & """")) &
-			", c.name AS company_name, h.last_name || ', ' || h.first_name AS host_name, lz.current_zone_id, z.name AS current_zone, lz.current_zone_timestamp," &
-			" lz.last_seen_reader_id, rd.name AS last_seen_reader_name, lz.last_seen_timestamp" & USERS_FROM & " LEFT JOIN companies c ON c.id = u.company_id" &
-			" LEFT JOIN users h ON h.id = u.host_id LEFT JOIN users_last_zones lz ON lz.id = u.id LEFT JOIN zones z ON z.id = lz.current_zone_id LEFT JOIN readers rd ON rd.id = lz.last_seen_reader_id"
-	End Function
 
 	''' <summary>
 	''' The live users sFilter selects (over u and r), only the user iUserID when above 0, by name,
@@ -34,11 +17,12 @@ Partial Public Class cXPEServer
 		Dim sFilterSql As String = ToSQLite(sFilter)
 		Dim sWhere As String = " WHERE u.deleted_at IS NULL" & If(iUserID > 0, " AND u.id = @p0", "") & If(sFilterSql = "", "", " AND (" & sFilterSql & ")")
 		iTotal = CInt(Query("SELECT COUNT(*)" & USERS_FROM & sWhere, iUserID).Rows(0)(0))
-		Dim lst As List(Of UserData) = ReadRecords(GetType(UserData), UsersAndRolesSelect() & sWhere & " ORDER BY u.last_name, u.first_name, u.id LIMIT @p1 OFFSET @p2",
+		Dim lst As List(Of UserData) = ReadRecords(GetType(UserData), UsersSelect & " LEFT JOIN roles r ON r.id = u.role_id" & sWhere & " ORDER BY u.last_name, u.first_name, u.id LIMIT @p1 OFFSET @p2",
 			iUserID, If(iLimit < 0, -1, iLimit), Math.Max(iOffset, 0)).Cast(Of UserData).ToList
 		If bIncludeUDFs Then
-			Dim lstValues As List(Of UsersUDFsData) = ReadRecords(GetType(UsersUDFsData), "SELECT * FROM users_udfs WHERE deleted_at IS NULL AND user_id IN (SELECT value FROM json_each(@p0)) ORDER BY id",
-				JsonIds(lst.Select(Function(u) u.id))).Cast(Of UsersUDFsData).ToList
+			Dim lstIDs As List(Of Integer) = lst.Select(Function(u) u.id).ToList
+			Dim lstValues As List(Of UsersUDFsData) = ReadRecords(GetType(UsersUDFsData), "SELECT * FROM users_udfs WHERE deleted_at IS NULL AND user_id IN (" & InList(lstIDs, 0) & ") ORDER BY id",
+				lstIDs.Cast(Of Object).ToArray).Cast(Of UsersUDFsData).ToList
 			lst.ForEach(Sub(u) u.lUsersUDFs = lstValues.Where(Function(v) v.user_id = u.id).ToList)
 		End If
 		Return lst
@@ -56,11 +40,8 @@ Partial Public Class cXPEServer
 
 	''' <summary>The live badges, of the badge type iBadgeTypeID and the user iUserID when above 0, by number, iLimit of them (-1: all), with their type's name.</summary>
 	Public Function GetBadges(ByVal iLimit As Integer, ByVal iBadgeTypeID As Integer, ByVal iUserID As Integer, ByRef sErr As String) As List(Of BadgeData)
-		Dim lst As List(Of BadgeData) = ReadRecords(GetType(BadgeData), "SELECT * FROM badges WHERE deleted_at IS NULL AND (@p0 < 1 OR badge_type_id = @p0) AND (@p1 < 1 OR user_id = @p1) ORDER BY badge_no LIMIT @p2",
-			iBadgeTypeID, iUserID, If(iLimit < 0, -1, iLimit)).Cast(Of BadgeData).ToList
-		Dim dicTypes As Dictionary(Of Integer, String) = Query("SELECT id, name FROM badge_types").Rows.Cast(Of DataRow).ToDictionary(Function(r) CInt(r("id")), Function(r) CStr(If(IsDBNull(r("name")), "", r("name"))))
-		lst.ForEach(Sub(b) b.badge_type_name = If(dicTypes.ContainsKey(b.badge_type_id), dicTypes(b.badge_type_id), ""))
-		Return lst
+		Return ReadRecords(GetType(BadgeData), "SELECT " & ColumnList(GetType(BadgeData), "b", "badge_type_name") & ", t.name AS badge_type_name FROM badges b LEFT JOIN badge_types t ON t.id = b.badge_type_id" &
+			" WHERE b.deleted_at IS NULL AND (@p0 < 1 OR b.badge_type_id = @p0) AND (@p1 < 1 OR b.user_id = @p1) ORDER BY b.badge_no LIMIT @p2", iBadgeTypeID, iUserID, If(iLimit < 0, -1, iLimit)).Cast(Of BadgeData).ToList
 	End Function
 
 	''' <summary>
@@ -165,11 +146,13 @@ Partial Public Class cXPEServer
 	''' with the user it shows in user_id, with only the sizes asked for.
 	''' </summary>
 	Public Function GetPictures(ByVal lstUserIDs As List(Of Integer), ByVal lstPictureIDs As List(Of Integer), ByVal bPicture As Boolean, ByVal bThumbnail As Boolean, ByVal bTiny As Boolean, ByRef sErr As String) As List(Of PictureData) Implements IXPressEntryAPI.GetPictures
+		lstUserIDs = If(lstUserIDs, New List(Of Integer))
+		lstPictureIDs = If(lstPictureIDs, New List(Of Integer))
 		Return ReadRecords(GetType(PictureData), "SELECT p.id, p.external_id, p.deleted_at, IFNULL(u.id, p.user_id) AS user_id, p.picture_size, p.thumbnails_created," &
-			" CASE WHEN @p2 THEN p.picture END AS picture, CASE WHEN @p3 THEN p.thumbnail END AS thumbnail, CASE WHEN @p4 THEN p.tiny END AS tiny" &
+			" CASE WHEN @p0 THEN p.picture END AS picture, CASE WHEN @p1 THEN p.thumbnail END AS thumbnail, CASE WHEN @p2 THEN p.tiny END AS tiny" &
 			" FROM pictures p LEFT JOIN users u ON u.picture_id = p.id AND u.deleted_at IS NULL WHERE p.deleted_at IS NULL" &
-			" AND (p.id IN (SELECT value FROM json_each(@p1)) OR u.id IN (SELECT value FROM json_each(@p0))) ORDER BY p.id",
-			JsonIds(lstUserIDs), JsonIds(lstPictureIDs), bPicture, bThumbnail, bTiny).Cast(Of PictureData).ToList
+			" AND (u.id IN (" & InList(lstUserIDs, 3) & ") OR p.id IN (" & InList(lstPictureIDs, 3 + lstUserIDs.Count) & ")) ORDER BY p.id",
+			{CObj(bPicture), bThumbnail, bTiny}.Concat(lstUserIDs.Cast(Of Object)).Concat(lstPictureIDs.Cast(Of Object)).ToArray).Cast(Of PictureData).ToList
 	End Function
 
 	''' <summary>The live companies by name.</summary>
