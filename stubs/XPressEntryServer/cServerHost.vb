@@ -12,6 +12,7 @@ Imports Newtonsoft.Json.Linq
 ''' POST /call/Name: the JSON array of the arguments of cXPEServer's Public member Name, answered by
 ''' a cWireAnswer. The request names its user in the headers X-User and X-Password (URI-escaped);
 ''' a call of a user who cannot log in is refused, Login itself excepted.
+''' POST /scan: a handheld reader's badge scan (cXPEServer.HandheldScan).
 ''' </summary>
 Public Class cServerHost
 	Private ReadOnly m_server As cXPEServer
@@ -58,6 +59,10 @@ Public Class cServerHost
 				sJson = cWireFormat.ToJson(New With {.identity = m_server.Identity, .seq = m_server.FeedSeq})
 			ElseIf sPath = "feed" Then
 				sJson = cWireFormat.ToJson(m_server.FeedAfter(CLng(If(req.QueryString("after"), "0"))))
+			ElseIf sPath = "scan" AndAlso req.HttpMethod = "POST" Then
+				Using sr As New IO.StreamReader(req.InputStream, Encoding.UTF8)
+					sJson = m_server.HandheldScan(sr.ReadToEnd, req.RemoteEndPoint.Address.ToString)
+				End Using
 			ElseIf sPath.StartsWith("call/") AndAlso req.HttpMethod = "POST" Then
 				Using sr As New IO.StreamReader(req.InputStream, Encoding.UTF8)
 					sJson = CallMember(sPath.Substring(5), sr.ReadToEnd, Uri.UnescapeDataString(If(req.Headers("X-User"), "")), Uri.UnescapeDataString(If(req.Headers("X-Password"), "")))

@@ -8,9 +8,12 @@ Imports System.Threading
 ''' data folder needs --admin-password (the password of the user admin). --identity is the name the
 ''' server reports, which clients that validate the service certificate compare with their
 ''' certificate identity (default: this machine's name).
+''' XPressEntryServer.exe scan --reader ID --badge NO [--port P] [--answer NAME=VALUE]... stands in
+''' for a handheld reader: it posts one badge scan to the running server (cXPEServer.ScanCommand).
 ''' </summary>
 Module modProgram
 	Function Main(ByVal args As String()) As Integer
+		If args.Length > 0 AndAlso args(0) = "scan" Then Return cXPEServer.ScanCommand(args.Skip(1).ToArray)
 		Dim dicArgs As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 		For i As Integer = 0 To args.Length - 2 Step 2
 			dicArgs(args(i).TrimStart("-"c)) = args(i + 1)
