@@ -100,22 +100,17 @@ Partial Public Class cXPEServer
 			.reader_id = reader.id, .reader_name = reader.name, .door_id = reader.door_id, .door_name = RecordName("doors", reader.door_id), .timestamp = dNow,
 			.entry_granted = sDenied = "", .notes = sDenied, .zone_start_id = If(user Is Nothing, -1, user.current_zone_id)}
 		act.zone_end_id = act.zone_start_id
-		If act.entry_granted Then
-			Dim ma As MusterActivityData = RecordMusterScan(reader.id, user.id, user.full_name, badge.id, sBadgeNo, dNow)
-			If ma IsNot Nothing Then
-				act.zone_end_id = ma.zone_end_id
-			Else
-				Dim door As DoorData = GetRecord(GetType(DoorData), reader.door_id)
-				If door IsNot Nothing AndAlso String.IsNullOrEmpty(door.deleted_at) Then
-					act.zone_start_id = If(act.zone_start_id = door.zone_2_id, door.zone_2_id, door.zone_1_id)
-					act.zone_end_id = If(act.zone_start_id = door.zone_2_id, door.zone_1_id, door.zone_2_id)
-				End If
-				SaveUserLastZones(New List(Of UserLastZoneData) From {New UserLastZoneData With {.id = user.id, .current_zone_id = act.zone_end_id,
-					.current_zone_timestamp = If(act.zone_end_id = user.current_zone_id, user.current_zone_timestamp, dNow), .last_seen_reader_id = reader.id, .last_seen_timestamp = dNow}})
-			End If
+		Dim ma As MusterActivityData = If(act.entry_granted, RecordMusterScan(reader.id, user.id, user.full_name, badge.id, sBadgeNo, dNow), Nothing)
+		Dim door As DoorData = GetRecord(GetType(DoorData), reader.door_id)
+		If ma IsNot Nothing Then
+			act.zone_end_id = ma.zone_end_id
+		ElseIf act.entry_granted AndAlso door IsNot Nothing AndAlso String.IsNullOrEmpty(door.deleted_at) Then
+			act.zone_start_id = If(act.zone_start_id = door.zone_2_id, door.zone_2_id, door.zone_1_id)
+			act.zone_end_id = If(act.zone_start_id = door.zone_2_id, door.zone_1_id, door.zone_2_id)
 		End If
 		act.zone_start_name = RecordName("zones", act.zone_start_id)
 		act.zone_end_name = RecordName("zones", act.zone_end_id)
+		If act.entry_granted AndAlso ma Is Nothing Then SaveUserLastZones(New List(Of UserLastZoneData) From {New UserLastZoneData(act)})
 		SaveRecord(act)
 		SaveFormAnswers(act, dicAnswers)
 		Publish("ActivityCreated", New List(Of ActivityData) From {act})
