@@ -528,7 +528,11 @@ Public Class frmAddEditInfo
         End Try
 
         If lbRecords.Items.Count > 0 Then
-            lbRecords.SetSelected(0, True)
+            Try
+                lbRecords.SetSelected(0, True)
+            Catch ex As ArgumentOutOfRangeException
+                ' Mono cannot draw the selection of a list not yet laid out (a page docked again from the saved layout)
+            End Try
             lbRecords.TopIndex = 0 ' the list starts at its first record (Mono scrolls a list not yet laid out past it)
         End If
 

@@ -76,12 +76,21 @@ Public Class frmMDIHost
         tsbtnShowError.Visible = False
 
         modGuard.SetLoggedInInfo(tsLoggedInUser)
-        modGuard.LoadPanelLocationsFromMySettings(DockPanel1, m_DeserializeDockContent)
 
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
 
         ' From here on, dock changes are saved to settings. While m_bLoading is True they are
         ' ignored.
+        m_bLoading = False
+    End Sub
+
+    ''' <summary>
+    ''' The saved dock layout is restored once the window is shown and laid out, with saving held
+    ''' off meanwhile.
+    ''' </summary>
+    Private Sub frmMDIHost_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        m_bLoading = True
+        modGuard.LoadPanelLocationsFromMySettings(DockPanel1, m_DeserializeDockContent)
         m_bLoading = False
     End Sub
 
