@@ -137,6 +137,8 @@ Public Class frmHostUsers
                 ' name. Changing Name alone leaves the old text shown.
                 it.Name = sUserName
                 lstRecords.Items(lstRecords.SelectedIndex) = it
+                ' Mono raises no SelectedIndexChanged for it, so the saved record is shown again here.
+                lstRecords_SelectedIndexChanged(Nothing, Nothing)
             Else
                 lstRecords_SelectedIndexChanged(Nothing, Nothing)
             End If
@@ -160,9 +162,9 @@ Public Class frmHostUsers
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         Call LoadUserList()
         Call LoadRolesCombo()
-        If lstRecords.Items.Count > 0 Then
-            lstRecords.SelectedIndex = 0
-        End If
+        ' The first user is selected once the page has its docked size: Mono scrolls a list not yet
+        ' laid out past the item it selects.
+        BeginInvoke(Sub() If lstRecords.Items.Count > 0 Then lstRecords.SelectedIndex = 0)
         m_bLoading = False
     End Sub
     Private Sub lstRecords_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstRecords.SelectedIndexChanged
@@ -214,10 +216,9 @@ Public Class frmHostUsers
             Try
                 If IsNumeric(ToolStripTextBoxCurrentRecord.Text) Then
                     Dim iTextBoxValue As Integer = CInt(ToolStripTextBoxCurrentRecord.Text)
-                    ' This uses m_iPageSize (200). Entering 450 gives a start of 450 - 50 + 1 =
-                    ' 401 and a page of CInt(401 / 200 - 1) = 1. Entering 200 gives page 0.
-                    Dim iPageStart As Integer = iTextBoxValue - (iTextBoxValue Mod m_iPageSize) + 1
-                    m_iCurrentPage = CInt(iPageStart / m_iPageSize - 1)
+                    ' The page of ILIMIT records that holds the record: entering 1500 gives page 1
+                    ' (records 1001 to 2000), entering 1000 gives page 0.
+                    m_iCurrentPage = (iTextBoxValue - 1) \ ILIMIT
 
                 End If
                 LoadUserList()
@@ -327,15 +328,15 @@ Public Class frmHostUsers
         Dim iNewTotal As Integer = 0
         Dim iReturnCode As String = ""
         Dim iRecs As List(Of UserData) = Nothing
-        Dim iLimit As Int32 = -1
+        Dim iOffset As Int32 = -1
 
         ' GetUsers takes a record offset: page 2 becomes 2000.
-        iLimit = CInt(m_iCurrentPage * ILIMIT)
+        iOffset = CInt(m_iCurrentPage * ILIMIT)
         Try
 
             Dim sFilter As String = BuildFilterString()
 
-            iRecs = g_cXPEAPIService.GetUsers(ILIMIT, iLimit, iUserID, iReturnCode, sFilter, iNewTotal, False)
+            iRecs = g_cXPEAPIService.GetUsers(ILIMIT, iOffset, iUserID, iReturnCode, sFilter, iNewTotal, False)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(ex.Message, LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
 

@@ -17,9 +17,10 @@ Namespace Forms
 		End Function
 
 		''' <summary>
-		''' ID of the selected entry, or oDefault when none is selected.
+		''' ID of the selected entry (the id of a selected record), or oDefault when none is selected.
 		''' </summary>
 		Public Shared Function GetComboIDValue(ByVal cbo As ComboBox, Optional ByVal oDefault As Object = Nothing) As Object
+			If TypeOf cbo.SelectedItem Is Models.BaseData Then Return DirectCast(cbo.SelectedItem, Models.BaseData).id
 			Dim item As ItemWithID = TryCast(cbo.SelectedItem, ItemWithID)
 			Return If(item Is Nothing, oDefault, item.ID)
 		End Function
