@@ -358,14 +358,10 @@ Partial Public Class frmEnroll
 
     Private Sub dgvBadges_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvBadges.CellValueChanged
         If m_bAllowUpdateBadge Then
-            If m_bLoadingRecord = False And m_bRecordDirty = False Then
-                If m_uiModeCurrent = UI_MODES.SELECTING Then UpdateUIForMode(UI_MODES.UPDATING)
+            If m_bLoadingRecord = False Then
+                RecordIsDirty()
 
-                m_bRecordDirty = True
-
-                RaiseEvent RecordDirty(True)
-
-                'mark the dataobject as dirty and create a edit
+                'mark the dataobject as dirty and create a edit (for each change, not only the first)
                 If e.RowIndex <> -1 Then
                     Dim vBadgeData As BadgeData = GetBadgeDataFromRow(e.RowIndex)
 
@@ -373,6 +369,9 @@ Partial Public Class frmEnroll
                     ' user's id is set here.
                     vBadgeData.user_id = m_uData.id
 
+                    ' The row keeps its queued edit, which a later change of the row replaces.
+                    m_lBadgeDataToEdit.Remove(dgvBadges.Rows(e.RowIndex).Tag)
+                    dgvBadges.Rows(e.RowIndex).Tag = vBadgeData
                     m_lBadgeDataToEdit.Add(vBadgeData)
 
                 End If

@@ -53,7 +53,7 @@ Partial Public Class frmEnroll
 
   Private Function GetUDFValues(iUserID As Integer) As List(Of UsersUDFsData)
     'The following code loops through the UDF field area, when a field with a UDF is found set
-    'its value to a UsersUDF instance. Only values which are not empty are added to the collection
+    'its value to a UsersUDF instance. Only values which are not empty, or are stored, are added to the collection
     Dim lstUDFValues As List(Of UsersUDFsData) = New List(Of UsersUDFsData)()
 
     For Each ctrl As Control In flpUDF.Controls
@@ -102,8 +102,9 @@ Partial Public Class frmEnroll
         Next
       End If
 
-      ' Empty values are never returned, so a field cleared on screen sends nothing for it.
-      If Not String.IsNullOrEmpty(x.value) Then lstUDFValues.Add(x)
+      ' An empty value is returned only for a stored record (to delete it), so a field never set
+      ' sends nothing.
+      If Not String.IsNullOrEmpty(x.value) OrElse x.id > 0 Then lstUDFValues.Add(x)
     Next
 
     Return lstUDFValues
@@ -149,9 +150,12 @@ Partial Public Class frmEnroll
     For Each ctrl As Control In flpUDF.Controls
       If (TypeOf (ctrl.Tag) Is String) Then Continue For
       Dim u As UDFData = CType(ctrl.Tag, UDFData)
-      ' This goes through the three-argument overload, so only text and check state are cleared;
-      ' the record ids kept in Tags are left as they are.
+      ' The three-argument overload clears text and check state; the record ids kept in Tags are
+      ' dropped too, or the next person's values would be saved over this person's records.
       SetUDFValue(u, "", "")
+      For Each c As Control In ctrl.Controls
+        If Not TypeOf c.Tag Is String Then c.Tag = Nothing
+      Next
     Next
   End Sub
 
