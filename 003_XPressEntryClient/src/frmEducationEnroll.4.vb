@@ -308,6 +308,18 @@ Partial Public Class frmEducationEnroll
 
     End Sub
 
+    ''' <summary>
+    ''' Mono commits a combo cell without CurrentCellDirtyStateChanged: the badge's new invalid state
+    ''' or type is queued here too.
+    ''' </summary>
+    Private Sub dgvBadges_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvBadges.CellValueChanged
+        If m_bLoadingRecord OrElse e.RowIndex < 0 OrElse dgvBadges.Rows(e.RowIndex).Tag Is Nothing Then Return
+        If e.ColumnIndex <> colInvalid.Index AndAlso e.ColumnIndex <> colBadgeType.Index Then Return
+        UpdateBadgeDataFromRow(e.RowIndex)
+        m_lBadgeDataToEdit.Remove(dgvBadges.Rows(e.RowIndex).Tag)
+        m_lBadgeDataToEdit.Add(dgvBadges.Rows(e.RowIndex).Tag)
+    End Sub
+
     Private Sub RecordIsDirty(sender As Object, e As EventArgs) Handles dgvBadges.CellValueChanged, txtLastName.TextChanged, cboRoles.SelectedIndexChanged, txtFirstName.TextChanged, txtMI.TextChanged, txtEmployeeNo.TextChanged, txtEmail.TextChanged, txtPhoneCell.TextChanged, txtPhone.TextChanged, nudFacilityCode.ValueChanged, txtBadgeNumber.TextChanged, cboAccessGroup.SelectedIndexChanged
         ' Loading fills every field from code. Without this guard each of those assignments would
         ' mark the record dirty.
