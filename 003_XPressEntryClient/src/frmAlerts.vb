@@ -175,7 +175,6 @@ Public Class frmAlerts
 
     Private Sub cbShowAcknowledged_CheckedChanged(sender As Object, e As EventArgs) Handles cbShowAcknowledged.CheckedChanged
         processFilters()
-        Ralvaria.Utilities.Logging.DatabaseLogger.AddToDatabaseLog("This Is a message", Ralvaria.Utilities.Logging.LOG_TYPE.LOG_ERROR, Ralvaria.Utilities.Logging.LOG_SOURCE.LOG_LOCAL)
     End Sub
 
     Private Sub btnAcknowledgeAll_Click(sender As Object, e As EventArgs) Handles btnAcknowledgeAll.Click
@@ -275,20 +274,24 @@ Public Class frmAlerts
         dtAlerts.Columns.Add("alert_source")
         dtAlerts.Columns.Add("timestamp_local")
         dtAlerts.Columns.Add("acknowledged_flags")
+        dtAlerts.Columns.Add("id")
+        dtAlerts.Columns.Add("alert_type")
 
         If Not lstAlerts Is Nothing Then
             For Each alertData As AlertData In lstAlerts
                 ' Any positive flag value counts as acknowledged.
                 Dim alert As Boolean = alertData.acknowledged_flags > 0
 
-                Dim row(4) As String
+                Dim row(6) As String
 
                 row(0) = alertData.name
                 row(1) = alertData.description
                 row(2) = alertData.alert_source
-                row(3) = alertData.timestamp.ToString
+                row(3) = alertData.timestamp.ToLocalTime.ToString
                 ' The Boolean becomes "True" or "False" in the String array.
                 row(4) = alert
+                row(5) = alertData.id
+                row(6) = alertData.alert_source_type
 
                 dtAlerts.Rows.Add(row)
             Next
@@ -326,6 +329,8 @@ Public Class frmAlerts
                     row("alert_source") = alertData.alert_source
                     row("acknowledged_flags") = alert
                     row("timestamp_local") = alertData.timestamp.ToLocalTime.ToString()
+                    row("id") = alertData.id
+                    row("alert_type") = alertData.alert_source_type
 
                     ' Each row goes in at index 0, so the last alert in lstAlerts ends up at the
                     ' top. For a list A, B, C the order is C, B, A.

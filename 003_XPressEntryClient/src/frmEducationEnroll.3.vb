@@ -262,7 +262,8 @@ Partial Public Class frmEducationEnroll
 
         Dim sErr As String = ""
 
-        DeleteUser(sErr)
+        ' Nothing changes when the user declines or the delete fails.
+        If Not DeleteUser(sErr) Then Return
         ' The flag is raised while clearing so that cboRoles_SelectedIndexChanged does not treat
         ' the reset as a user edit and change the access group.
         m_bLoadingRecord = True

@@ -26,6 +26,7 @@ Partial Public Class frmEducationEnroll
                 bInfo = CType(g_cXPEAPIService.GetDataObject(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, iBadgeID, sErr), BadgeData)
             Catch ex As Exception
             End Try
+            If bInfo Is Nothing Then Return ' the badge could not be read
 
             Dim sCurrentInvalid As String = bInfo.invalid
             Dim dr As DialogResult = DialogResult.Cancel

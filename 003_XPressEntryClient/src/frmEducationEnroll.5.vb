@@ -46,15 +46,17 @@ Partial Public Class frmEducationEnroll
 		m_uData.telephone_cell = txtPhoneCell.Text
 		m_uData.email = txtEmail.Text
 
-		If cboAccessGroup.SelectedIndex > -1 AndAlso bGoodData Then
-			bGoodData = AddAsSingleAccessGroup(m_uData, sErr)
-		End If
-
 		Try
 			bGoodData = g_cXPEAPIService.UpdateOrCreateDataObject(m_uData, sErr)
 		Catch ex As Exception
+			bGoodData = False
 			DatabaseLogger.AddToDatabaseLog(sErr)
 		End Try
+
+		' A new user gets the access group with the badge below, once the user has an id.
+		If m_uiModeCurrent = UI_MODES.UPDATING AndAlso cboAccessGroup.SelectedIndex > -1 AndAlso bGoodData Then
+			bGoodData = AddAsSingleAccessGroup(m_uData, sErr)
+		End If
 
 		Dim picData As PictureData = Nothing
 		If m_bImageChanged Then
@@ -157,10 +159,8 @@ Partial Public Class frmEducationEnroll
 	Private Function AddBadge(ByRef bData As Ralvaria.Models.BadgeData, ByRef sErr As String) As Boolean
 		' An empty badge number counts as success and nothing is saved.
 		If String.IsNullOrEmpty(bData.badge_no) Then Return True
-		' Only an exception makes this return False. The result of UpdateOrCreateDataObject is not
-		' checked.
 		Try
-			g_cXPEAPIService.UpdateOrCreateDataObject(bData, sErr)
+			If Not g_cXPEAPIService.UpdateOrCreateDataObject(bData, sErr) Then Return False
 		Catch ex As Exception
 			sErr = ex.Message
 			Return False
@@ -227,7 +227,7 @@ Partial Public Class frmEducationEnroll
 				Return False
 			End Try
 		End If
-		Return True
+		Return bGoodData
 	End Function
 
 	Private Function AddAsSingleAccessGroup(ByVal uData As UserData, ByRef sErr As String) As Boolean
@@ -335,7 +335,7 @@ Partial Public Class frmEducationEnroll
 		Dim sQuery As String = "badge_no = '" & sBadgeNo.Replace("'", "''") & "' AND deleted_at IS NULL"
 		Dim lData As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(modXPEModelDataTypes.ApplicationDataTypes.BadgeData, sQuery, 1, -1, , sErr)
 
-		If lData IsNot Nothing And lData.Count > 0 Then
+		If lData IsNot Nothing AndAlso lData.Count > 0 Then
 			' already in use!
 			sErr = sErr + "Badge Number in use!"
 			VerifyGoodBadgeData = False

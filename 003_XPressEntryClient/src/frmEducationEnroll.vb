@@ -104,7 +104,7 @@ Partial Public Class frmEducationEnroll
     ''' Holding the delegate lets the same instance be passed to RemoveHandler on videoSource's
     ''' NewFrame event.
     ''' </summary>
-    Private eh As NewFrameEventHandler
+    Private eh As New NewFrameEventHandler(AddressOf VideoSource_NewFrame)
     Private m_sender As Object
 
     'Form overrides dispose to clean up the component list.

@@ -191,7 +191,7 @@ Partial Public Class frmEnroll
         Dim lReturnCards As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, sWhere, 1, -1, "", sErr)
 
         ' Card reader records only choose the warning text; only badge records are deleted below.
-        If (Not lBadges Is Nothing And lBadges.Count > 0) Or (Not lReturnCards Is Nothing AndAlso lReturnCards.Count > 0) Then
+        If (Not lBadges Is Nothing AndAlso lBadges.Count > 0) Or (Not lReturnCards Is Nothing AndAlso lReturnCards.Count > 0) Then
 
             sErr = GetLocalizedResource("frmMain_8100_This_Record_has_dependent_records__Are_you_sure_you_want_to_delete_it") '"This Record has dependent records.  Are you sure you want to delete it?"
 
@@ -202,7 +202,7 @@ Partial Public Class frmEnroll
         If MsgBox(sErr, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
             ' Each badge is deleted before the user record, each with its own error string.
-            If Not lBadges Is Nothing And lBadges.Count > 0 Then
+            If Not lBadges Is Nothing AndAlso lBadges.Count > 0 Then
                 For Each badge As BadgeData In lBadges
                     Dim iBadge As Integer = badge.id
                     Dim sErr2 As String = ""
@@ -319,7 +319,7 @@ Partial Public Class frmEnroll
 
     Private Sub SelectExistingImageToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SelectExistingImageToolStripMenuItem.Click
         Dim dlgOpen As New OpenFileDialog
-        dlgOpen.InitialDirectory = CStr(39)
+        dlgOpen.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
         If dlgOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim strFileName As String = dlgOpen.FileName.ToString
 
@@ -420,9 +420,9 @@ Partial Public Class frmEnroll
                     sActiveDate = ""
                 End If
 
-                ' The values must follow the grid's column order. The integer -1 is stored as the
-                ' string "-1".
-                Dim bdRow() As String = {-1, bd.id, bd.badge_no, sActiveDate, sExpiredDate, bd.invalid, "", bd.facility_code}
+                ' The first values follow the grid's column order (external id, row id, badge); the
+                ' columns after them are written again by name below.
+                Dim bdRow() As String = {bd.external_id, bd.id, bd.badge_no, sActiveDate, sExpiredDate, bd.invalid, "", bd.facility_code}
 
 
                 ' The handler is detached while the new row is filled so these programmatic cell

@@ -364,18 +364,18 @@ Partial Public Class frmEnroll
                 m_bRecordDirty = True
 
                 RaiseEvent RecordDirty(True)
+            End If
 
-                'mark the dataobject as dirty and create a edit
-                If e.RowIndex <> -1 Then
-                    Dim vBadgeData As BadgeData = GetBadgeDataFromRow(e.RowIndex)
+            'mark the dataobject as dirty and create a edit (every edit, not only the first one)
+            If m_bLoadingRecord = False AndAlso e.RowIndex <> -1 Then
+                Dim vBadgeData As BadgeData = GetBadgeDataFromRow(e.RowIndex)
 
-                    ' GetBadgeDataFromRow does not read a user id from the grid, so the loaded
-                    ' user's id is set here.
-                    vBadgeData.user_id = m_uData.id
+                ' GetBadgeDataFromRow does not read a user id from the grid, so the loaded
+                ' user's id is set here.
+                vBadgeData.user_id = m_uData.id
 
-                    m_lBadgeDataToEdit.Add(vBadgeData)
+                m_lBadgeDataToEdit.Add(vBadgeData)
 
-                End If
             End If
         End If
     End Sub

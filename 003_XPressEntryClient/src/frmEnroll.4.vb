@@ -71,12 +71,13 @@ Partial Public Class frmEnroll
             ' zones, so the user record is written first.
             bRes = g_cXPEAPIService.UpdateOrCreateDataObject(m_uData, sErr)
         Catch ex As Exception
+            bRes = False
             UpdateServiceStatus(False, CONNECTION_STATUS.FAILED, sErr)
         End Try
 
 
         'UPDATE USER UDF DATA!
-        bRes = SaveUDFValues(m_uData.id, sErr)
+        If bRes Then bRes = SaveUDFValues(m_uData.id, sErr)
 
 
         Dim pData As PictureData = Nothing
@@ -200,7 +201,7 @@ Partial Public Class frmEnroll
 
         Try
 
-            g_cXPEAPIService.UpdateOrCreateDataObject(bData, sErr)
+            If Not g_cXPEAPIService.UpdateOrCreateDataObject(bData, sErr) Then Return False
         Catch ex As Exception
             sErr = ex.Message
             Return False
@@ -283,7 +284,7 @@ Partial Public Class frmEnroll
             End Try
         End If
 
-        Return True
+        Return bResults
     End Function
 
 

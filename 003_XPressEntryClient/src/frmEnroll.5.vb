@@ -68,7 +68,7 @@ Partial Public Class frmEnroll
         If chk.Checked = True Then
           x.value = "TRUE"
         Else
-          ' An unchecked box gives an empty value, so it is dropped by the filter at the end.
+          ' An unchecked box gives an empty value, kept by the filter at the end only for a stored record.
           x.value = ""
         End If
 
@@ -102,8 +102,8 @@ Partial Public Class frmEnroll
         Next
       End If
 
-      ' Empty values are never returned, so a field cleared on screen sends nothing for it.
-      If Not String.IsNullOrEmpty(x.value) Then lstUDFValues.Add(x)
+      ' An empty value is returned only for a stored record (id set), which SaveUDFValues then deletes.
+      If Not String.IsNullOrEmpty(x.value) OrElse x.id > 0 Then lstUDFValues.Add(x)
     Next
 
     Return lstUDFValues
@@ -230,17 +230,16 @@ Partial Public Class frmEnroll
   End Function
 
   Private Function SaveUDFValues(iUser As Integer, ByRef sErr As String) As Boolean
-    Dim bWorked As Boolean = False
+    Dim bWorked As Boolean = True
     Dim lstUDFValues As List(Of UsersUDFsData) = GetUDFValues(iUser)
     Try
       For Each udfValue As UsersUDFsData In lstUDFValues
         If String.IsNullOrEmpty(udfValue.value) AndAlso udfValue.id > 0 Then
-          bWorked = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.UsersUDFsData, udfValue.id, sErr)
+          bWorked = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.UsersUDFsData, udfValue.id, sErr) AndAlso bWorked
         ElseIf Not String.IsNullOrEmpty(udfValue.value) Then
-          bWorked = g_cXPEAPIService.UpdateOrCreateDataObject(udfValue, sErr)
+          bWorked = g_cXPEAPIService.UpdateOrCreateDataObject(udfValue, sErr) AndAlso bWorked
         End If
       Next
-      bWorked = True
     Catch ex As Exception
       sErr = ex.Message
       bWorked = False
@@ -306,7 +305,7 @@ Partial Public Class frmEnroll
     Dim result As DialogResult = DialogResult.Cancel
     Dim sNewCompanyName As String = frmInputBox.ShowInputForm("Enter Company Name", False, "", "", result, 312, 127, 0, -1)
     ' Blank or whitespace-only names are never sent.
-    If result And Not String.IsNullOrWhiteSpace(sNewCompanyName) Then
+    If result = DialogResult.OK AndAlso Not String.IsNullOrWhiteSpace(sNewCompanyName) Then
       Dim bWorked As Boolean = False
       Dim sErr As String = ""
 

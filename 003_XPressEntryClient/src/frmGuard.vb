@@ -252,7 +252,7 @@ Public Class frmGuard
             For Each badge In listOfBadges
                 Dim dtActivated As DateTime
                 Dim dtExpired As DateTime
-                Dim activation_date As String = badge.activation_date.Value
+                Dim activation_date As String = badge.activation_date
                 If Not String.IsNullOrEmpty(activation_date) Then
                     dtActivated = Convert.ToDateTime(activation_date)
                     activation_date = dtActivated.ToLocalTime().ToLongDateString()
@@ -402,7 +402,7 @@ Public Class frmGuard
             Dim liBadgesToNotDelete As New List(Of String)
 
             'Confirm that user wants to delete the badge in regards
-            If iNumSelected >= 0 Then
+            If iNumSelected > 0 Then
                 If MsgBox("Are you sure you want to delete " & iNumSelected & " badge(s) from " & sUsersName & "?", vbYesNo) = vbYes Then
                     ' Rows are walked from last to first so RemoveAt does not shift rows that are
                     ' still to be visited. The loop stops once as many badges have been deleted as
@@ -486,9 +486,10 @@ Public Class frmGuard
         Try
             Dim filters As String = ""
             If Not chkShowUsersWOBadge.Checked Then
-                filters &= "(SELECT TOP 1 id as badge_id FROM badges WHERE u.id = user_id AND deleted_at IS NOT NULL) <> NULL"
+                filters &= "(SELECT TOP 1 id as badge_id FROM badges WHERE u.id = user_id AND deleted_at IS NULL) IS NOT NULL"
             End If
-            lUserList = g_cXPEAPIService.GetUsers(My.Settings.UserLimit, iBadgeTypeId, iUserID, sException, filters, -1, False)
+            ' The paging buttons choose the page of UserLimit users.
+            lUserList = g_cXPEAPIService.GetUsers(My.Settings.UserLimit, Math.Max(m_iCurrentPage, 0) * My.Settings.UserLimit, iUserID, sException, filters, -1, False)
 
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(ex.Message, LOG_TYPE.CRITICAL, LOG_SOURCE.SYSTEM)
@@ -520,7 +521,7 @@ Public Class frmGuard
                         Next
 
                         'add to m_liAllFields
-                        m_liAllFields.Add(New ItemWithIDAndType(udf.value, user.id, udfinfo.name))
+                        If udfinfo IsNot Nothing Then m_liAllFields.Add(New ItemWithIDAndType(udf.value, user.id, udfinfo.name))
                     Next udf
                 End If
 

@@ -214,10 +214,8 @@ Public Class frmHostUsers
             Try
                 If IsNumeric(ToolStripTextBoxCurrentRecord.Text) Then
                     Dim iTextBoxValue As Integer = CInt(ToolStripTextBoxCurrentRecord.Text)
-                    ' This uses m_iPageSize (200). Entering 450 gives a start of 450 - 50 + 1 =
-                    ' 401 and a page of CInt(401 / 200 - 1) = 1. Entering 200 gives page 0.
-                    Dim iPageStart As Integer = iTextBoxValue - (iTextBoxValue Mod m_iPageSize) + 1
-                    m_iCurrentPage = CInt(iPageStart / m_iPageSize - 1)
+                    ' The page of ILIMIT users that holds the typed record number (1 is the first).
+                    m_iCurrentPage = Math.Max(iTextBoxValue - 1, 0) \ ILIMIT
 
                 End If
                 LoadUserList()

@@ -162,7 +162,7 @@ Public Class frmVisitor
             Dim listOfBadges As New List(Of String)
             Dim sErr As String = ""
 
-            If numSelected >= 0 Then
+            If numSelected > 0 Then
 
                 If MsgBox("Are you sure you want to delete " & numSelected & " badge(s) from " & name & "?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
@@ -243,7 +243,7 @@ Public Class frmVisitor
                             bRes = g_cXPEAPIService.AddVisitorToUser(uID, sFirstName, sLastName, iBadge, vd, sErr)
                             If bRes And vd IsNot Nothing Then
                                 Dim u As New ItemWithID(vd.full_name(), vd.id)
-                                RaiseEvent UserUpdated(vd.id, vd.full_name())
+                                RaiseEvent ReloadUserList()
                             End If
                         Else
                             bRes = g_cXPEAPIService.SetTempBadgeToUser(uID, iBadge, sErr)
@@ -316,8 +316,8 @@ Public Class frmVisitor
                     Exit Sub
                 End If
             Else
-                ' Passing -1 as the user unassigns the badge. The loop stops at the first failure
-                ' and leaves the grid as it was; nothing here reloads it.
+                ' Passing -1 as the user unassigns the badge. The loop stops at the first failure;
+                ' the record is then read again, so the grid shows the badges still held.
                 For iRow As Integer = dgvBadges.Rows.Count - 1 To 0 Step -1
                     If bCanBeVisitor Or dgvBadges.Rows.Item(iRow).Selected Then
                         iBadge = CInt(dgvBadges.Rows.Item(iRow).Cells("colBadgeId").Value)
@@ -332,6 +332,7 @@ Public Class frmVisitor
                         End If
                     End If
                 Next
+                LoadSelectedUserRecord(m_uData.id)
             End If
         End If
     End Sub

@@ -148,13 +148,13 @@ Module modServiceInterface
             UpdateSettingsFromEvent(settings)
 
             Dim frm As System.Windows.Forms.Form = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_ACTIVITY)
-            ' Only a change to TileImageSize rebuilds the shared image list. The image list is
-            ' unbound before the shared list is disposed and set up again. Any exception here is
+            ' Only a change to TileImageSize rebuilds the shared image list. The open muster and
+            ' occupancy pages unbind it before the shared list is disposed and set up again. Any exception here is
             ' swallowed so that the page notifications below still run.
             Try
                 If settings.GetChangedSettings.ContainsKey("TileImageSize") Then
-                    DirectCast(frm, frmMuster).UnbindImageList()
-                    DirectCast(frm, frmOccupancy).UnbindImageList()
+                    DirectCast(GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_MUSTER), frmMuster)?.UnbindImageList()
+                    DirectCast(GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_OCCUPANCY), frmOccupancy)?.UnbindImageList()
                     cSharedClientHelpers.DisposeSharedClientImageList()
                     cSharedClientHelpers.SetupSharedClientImageList(settings)
                 End If
