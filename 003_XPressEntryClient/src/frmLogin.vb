@@ -51,14 +51,14 @@ Public Class frmLogin
 
 
     Private Sub frmLogin_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The confirmation is asked only when no exit is already under way.
+        ' The confirmation is asked only when no exit is already under way, and again after a No.
         If Not g_bExitApp Then
             If MsgBox("Exit XPressEntry Client?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 e.Cancel = True
             End If
         End If
 
-        g_bExitApp = True
+        g_bExitApp = Not e.Cancel
     End Sub
 
     Private Sub frmLogin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
