@@ -43,8 +43,8 @@ Module modGuard
         New KeyValuePair(Of GUARD_PAGES, String)(GUARD_PAGES.GUARD_PAGE_ADDEDIT_INFO, "Add/Edit Info")}
 
     ''' <summary>
-    ''' The page a saved layout names by the last part of its persist string: the page's form, the
-    ''' form a user page hosts, or the guard desk's mode.
+    ''' The page a saved layout names by a part of its persist string (the first part that names
+    ''' one): the page's form, or after it the form a user page hosts or the guard desk's mode.
     ''' </summary>
     Private ReadOnly m_dicPersistNames As New Dictionary(Of String, GUARD_PAGES) From {
         {"frmActivity", GUARD_PAGES.GUARD_PAGE_ACTIVITY}, {"frmAlerts", GUARD_PAGES.GUARD_PAGE_ALERTS}, {"frmEvents", GUARD_PAGES.GUARD_PAGE_EVENTS},
@@ -180,10 +180,9 @@ Module modGuard
 
     ''' <summary>The page a saved layout names (see m_dicPersistNames), made anew; Nothing for one the role may not open.</summary>
     Public Function GetContentFromPersistString(ByVal sPersistString As String) As IDockContent
-        Dim sName As String = sPersistString.Split(","c).Last
-        sName = sName.Substring(sName.LastIndexOf("."c) + 1)
+        Dim sName As String = sPersistString.Split(","c).Select(Function(s) s.Substring(s.LastIndexOf("."c) + 1)).FirstOrDefault(Function(s) m_dicPersistNames.ContainsKey(s))
         Dim gp As GUARD_PAGES
-        If Not m_dicPersistNames.TryGetValue(sName, gp) OrElse (gp = GUARD_PAGES.GUARD_PAGE_ADDEDIT_INFO AndAlso Not LoggedInUser.IsAdmin) Then Return Nothing
+        If sName Is Nothing OrElse Not m_dicPersistNames.TryGetValue(sName, gp) OrElse (gp = GUARD_PAGES.GUARD_PAGE_ADDEDIT_INFO AndAlso Not LoggedInUser.IsAdmin) Then Return Nothing
         Return CreatePage(gp)
     End Function
 
