@@ -5,7 +5,7 @@ Imports XPressEntryClient
 ''' <summary>The client as it starts: the log-in form against the stand-in server, the main window and its pages.</summary>
 Public Class ClientTests
 	''' <summary>Runs the form messages until bDone is true or iSeconds have passed.</summary>
-	Private Shared Sub WaitFor(ByVal bDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 20)
+	Friend Shared Sub WaitFor(ByVal bDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 20)
 		Dim dtEnd As Date = Now.AddSeconds(iSeconds)
 		While Not bDone() AndAlso Now < dtEnd
 			Application.DoEvents()
