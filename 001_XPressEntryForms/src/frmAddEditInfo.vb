@@ -137,44 +137,49 @@ Public Class frmAddEditInfo
                     End If
                 End If
 
-                'now, we need to load...
-                Me.lbAllRecordsPaginated.BeginUpdate()
+                'now, we need to load... (a handheld reader into the handheld list, as btnSave_Click does)
+                Dim lbList As ListBox = If(TypeOf dat Is ReaderData AndAlso Not String.IsNullOrEmpty(DirectCast(dat, ReaderData).guid), lbHandhelds, lbAllRecordsPaginated)
+                lbList.BeginUpdate()
                 Dim bFound As Boolean = False
-                For i As Integer = 0 To Me.lbAllRecordsPaginated.Items.Count - 1
-                    If DirectCast(Me.lbAllRecordsPaginated.Items(i), BaseData).id = dat.id Then
+                For i As Integer = 0 To lbList.Items.Count - 1
+                    If DirectCast(lbList.Items(i), BaseData).id = dat.id Then
                         bFound = True
                         If dat.id = frm.ID Then
-                            Me.lbAllRecordsPaginated.Items(i) = dat
+                            lbList.Items(i) = dat
+                            ' The record shown is loaded again with the remote changes (Mono raises no
+                            ' SelectedIndexChanged for a replaced selected item as .NET does).
+                            RecordClean()
+                            LoadSelectedRecord(lbList)
                         Else
-                            Me.lbAllRecordsPaginated.Items(i) = dat
+                            lbList.Items(i) = dat
                             If Not Me.m_settings.BShowDeletedRecords AndAlso Not String.IsNullOrEmpty(dat.deleted_at) Then
-                                Me.lbAllRecordsPaginated.Items.RemoveAt(i)
+                                lbList.Items.RemoveAt(i)
                             End If
                         End If
                         Exit For
                     End If
                 Next
-                Me.lbAllRecordsPaginated.EndUpdate()
+                lbList.EndUpdate()
 
                 'need to add
                 If (Not bFound) AndAlso String.IsNullOrEmpty(Me.txtAddEditSearch.Text) Then
                     If m_iCurrentPage <= 0 Then
-                        If Me.lbAllRecordsPaginated.Items.Count < ((m_settings.IPagination * 2) - 1) Then
+                        If lbList.Items.Count < ((m_settings.IPagination * 2) - 1) Then
                             'look for the place to add
                             Dim i As Integer = 0
                             Dim str1 As String = dat.ToString
                             Dim str2 As String
-                            While i < Me.lbAllRecordsPaginated.Items.Count
-                                str2 = Me.lbAllRecordsPaginated.Items(i).ToString
+                            While i < lbList.Items.Count
+                                str2 = lbList.Items(i).ToString
                                 If String.Compare(str1, str2, True) < 0 Then
                                     Exit While
                                 Else
                                     i += 1
                                 End If
                             End While
-                            Me.lbAllRecordsPaginated.BeginUpdate()
-                            Me.lbAllRecordsPaginated.Items.Insert(i, dat)
-                            Me.lbAllRecordsPaginated.EndUpdate()
+                            lbList.BeginUpdate()
+                            lbList.Items.Insert(i, dat)
+                            lbList.EndUpdate()
                         End If
                     End If
                 End If
