@@ -38,7 +38,8 @@ Public Class frmDoors
         txtDoorGPSCoordinates.Text = ""
         nudDoorGPSRadius.Value = 0
 
-        m_badgedata = New BadgeData()
+        ' A new door has no badge, so any tag entered is a new one (see LoadRecord).
+        m_badgedata = Nothing
 
         m_doorData = New DoorData()
     End Sub
