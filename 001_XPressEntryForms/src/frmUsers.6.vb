@@ -225,7 +225,14 @@ Partial Public Class frmUsers
 
     Private Sub btnUserNTIDAddCurrent_Click(sender As Object, e As EventArgs) Handles btnUserNTIDAddCurrent.Click
         Dim windowsUserIdentiy As WindowsIdentity = WindowsIdentity.GetCurrent()
-        InsertWindowsIdentity(windowsUserIdentiy.Name, windowsUserIdentiy.User.Value)
+        Dim sSID As String
+        Try
+            sSID = windowsUserIdentiy.User.Value
+        Catch ex As NotImplementedException
+            ' Mono gives no SID here: the directory gives the account's, as for btnUserNTIDLookupUser.
+            sSID = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Domain), windowsUserIdentiy.Name).Sid.Value
+        End Try
+        InsertWindowsIdentity(windowsUserIdentiy.Name, sSID)
 
     End Sub
 
