@@ -32,8 +32,8 @@ Public Class cBadgePrinting
     End Function
 
     ''' <summary>
-    ''' The user's fields, then the badge's fields the user has not, by their names; the user's
-    ''' picture as "picture".
+    ''' The user's fields, then the badge's fields the user has not or leaves empty (the user's
+    ''' badge_no is only read with a badge), by their names; the user's picture as "picture".
     ''' </summary>
     Protected Overrides Function GetBadgeFieldValues(ByVal iBadgeID As Integer, ByVal iUserID As Integer, ByRef sErr As String) As Dictionary(Of String, Object)
         Dim user As BaseData = m_cXPEAPIService.GetDataObject(ApplicationDataTypes.UserData, iUserID, sErr)
@@ -45,7 +45,7 @@ Public Class cBadgePrinting
         Dim dicValues As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         For Each bd As BaseData In {user, badge}
             For Each fi As FieldInfo In bd.GetType().GetFields(BindingFlags.Public Or BindingFlags.Instance)
-                If fi.IsDefined(GetType(DataMemberAttribute), True) AndAlso Not dicValues.ContainsKey(fi.Name) Then dicValues(fi.Name) = fi.GetValue(bd)
+                If fi.IsDefined(GetType(DataMemberAttribute), True) AndAlso (Not dicValues.ContainsKey(fi.Name) OrElse "".Equals(If(dicValues(fi.Name), ""))) Then dicValues(fi.Name) = fi.GetValue(bd)
             Next
         Next
         Dim lstPictures As List(Of PictureData) = m_cXPEAPIService.GetPictures(New List(Of Integer) From {iUserID}, Nothing, True, False, False, sErr)

@@ -134,6 +134,8 @@ Public Class frmAlarms
         Dim iAlarmCount As Integer = m_iAPI.GetAlarmsCount(True, filter, sError)
 
         BuildCurrentAlarmsPagination(iAlarmCount)
+        ' A page past the end was pulled back, so the page asked for follows it.
+        filter.page = m_iPageLocation - 1
 
         UpdateBindingNavigatorsWithLocalVariables()
 

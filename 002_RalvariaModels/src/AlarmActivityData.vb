@@ -9,7 +9,7 @@ Imports System.Runtime.Serialization
 Public Class AlarmActivityData
 	Inherits BaseData
 	<DataMember> Public Property timestamp As Date
-	<DataMember> Public Property alarm_type As String
+	<DataMember, ComponentModel.Browsable(False)> Public Property alarm_type As String
 	<DataMember> Public Property source As String
 	<DataMember> Public Property description As String
 	<DataMember> Public Property acknowledged As Boolean

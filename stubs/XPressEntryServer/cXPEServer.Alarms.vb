@@ -5,8 +5,13 @@
 Partial Public Class cXPEServer
 	''' <summary>The alarms the filter selects, with its values from @p0 on.</summary>
 	Private Shared Function AlarmsWhere(ByVal filter As SearchFilterData, ByRef aValues() As Object) As String
-		aValues = {If(filter?.search_text, "").Trim, filter?.start_time, filter?.end_time}
+		aValues = {If(filter?.search_text, "").Trim, TimeBound(filter?.start_time), TimeBound(filter?.end_time)}
 		Return " WHERE deleted_at IS NULL AND " & TextMatch("@p0", "alarm_type", "source", "description") & " AND (@p1 IS NULL OR timestamp >= @p1) AND (@p2 IS NULL OR timestamp <= @p2)"
+	End Function
+
+	''' <summary>A bound of the span in UTC; none for Nothing or Date.MinValue, which the alarms page sends for an unchecked date.</summary>
+	Private Shared Function TimeBound(ByVal d As Date?) As Object
+		Return If(d.HasValue AndAlso d.Value > Date.MinValue, CObj(d.Value.ToUniversalTime), Nothing)
 	End Function
 
 	Public Function GetAlarms(ByVal filter As SearchFilterData, ByRef sErr As String) As List(Of AlarmActivityData) Implements IXPressEntryAPI.GetAlarms

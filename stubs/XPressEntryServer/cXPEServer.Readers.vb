@@ -35,8 +35,9 @@ Partial Public Class cXPEServer
 
 	''' <summary>
 	''' For the scan command: the reader's stream is connected now (its status gets the sync time and
-	''' sIPAddress) and the clients get OnReaderStreamConnected; the reader, or Nothing when there is
-	''' no live reader iReaderID.
+	''' sIPAddress) and the clients get OnReaderStreamConnected, then, while the settings queue reader
+	''' updates for the handheld status, OnReaderChanged with the new sync; the reader, or Nothing when
+	''' there is no live reader iReaderID.
 	''' </summary>
 	Friend Function ReaderStreamConnected(ByVal iReaderID As Integer, ByVal sIPAddress As String) As ReaderData
 		Dim rs As ReaderStatusData = If(TryCast(GetRecord(GetType(ReaderStatusData), iReaderID), ReaderStatusData), New ReaderStatusData With {.id = iReaderID})
@@ -47,6 +48,7 @@ Partial Public Class cXPEServer
 		SaveRecord(rs)
 		rd = ReadersWhere("r.id = @p0", iReaderID).First
 		Publish("OnReaderStreamConnected", rd)
+		If GetSettings("").QueueReaderUpdatesForHandheldStatus Then Publish("OnReaderChanged", rd)
 		Return rd
 	End Function
 
