@@ -32,6 +32,15 @@ Public Class frmPreRegistration
         m_lstControlsToValidate.Add(New KeyValuePair(Of Control, Control)(txtPreFirst, lblFirstName))
         m_lstControlsToValidate.Add(New KeyValuePair(Of Control, Control)(txtPreLast, lblLastName))
 
+        ' The sponsors offered are the hosts.
+        cboPreSponsor.Items.Clear()
+        Dim lstHosts As List(Of BaseData) = GetList(ApplicationDataTypes.UserData, " deleted_at IS NULL AND is_host <> 0 ", "last_name, first_name", sErr)
+        If lstHosts IsNot Nothing Then
+            For Each host As UserData In lstHosts
+                cboPreSponsor.Items.Add(New ItemWithID(host.ToString, host.id))
+            Next
+        End If
+
         Return True
     End Function
 
@@ -68,6 +77,7 @@ Public Class frmPreRegistration
         m_preRegData.visitor_email = txtPreEmail.Text.Trim()
         If cboPreSponsor.SelectedIndex > -1 Then
             m_preRegData.sponsor_id = ItemWithID.GetComboIDValue(cboPreSponsor, Nothing)
+            m_preRegData.sponsor_name = cboPreSponsor.Text ' searched by getFilterFields
         Else
             ' With no sponsor selected, -1 is stored as the sponsor id.
             m_preRegData.sponsor_id = -1

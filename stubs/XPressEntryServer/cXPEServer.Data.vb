@@ -30,7 +30,7 @@ Partial Public Class cXPEServer
 	Public Function GetDataObjectAndDepedencies(ByVal adt As ApplicationDataTypes, ByVal bShowDeletedRecords As Boolean, ByVal bRecordDeleted As Boolean, ByRef bd As BaseData, ByRef sErr As String) As Boolean Implements IXPressEntryAPI.GetDataObjectAndDepedencies
 		Dim t As Type = ModelTypeOf(adt)
 		Dim rec As BaseData = GetRecord(t, bd.id)
-		If rec Is Nothing OrElse Not (bRecordDeleted OrElse String.IsNullOrEmpty(rec.deleted_at)) Then
+		If rec Is Nothing OrElse Not (bRecordDeleted OrElse bShowDeletedRecords OrElse String.IsNullOrEmpty(rec.deleted_at)) Then
 			sErr = "There is no " & If(rec Is Nothing, "", "live ") & adt.ToString & " with id " & bd.id
 			Return False
 		End If
