@@ -535,7 +535,9 @@ Partial Public Class frmMuster
         Dim rowIndex As Integer = dgvMusterMissing.HitTest(e.X, e.Y).RowIndex
 
         Try
-            If (rowIndex <> -1) Then
+            ' Only the left button drags: a drag started by the right button would swallow the
+            ' click that opens the record menu.
+            If rowIndex <> -1 AndAlso e.Button = MouseButtons.Left Then
                 ' The cursor and source are set up before DoDragDrop because that call does not
                 ' return until the drop ends. GiveFeedback reads gcurDragDrop during the drag, and
                 ' the drop handler reads m_DragDropSource.

@@ -178,6 +178,9 @@ Public Class frmOccupancy
 
         lsvFilteredAct.Visible = m_MySettings("_display_filtered_activity_images")
         dgvFilteredAct.Visible = Not m_MySettings("_display_filtered_activity_images")
+        ' The settings box starts with the saved values: the images button saves it unopened.
+        cboFilteredTimeFilter.SelectedIndex = CInt(m_MySettings("_filter_activity_time_constant"))
+        txtFilteredMaxRecords.Text = m_MySettings("_filter_activity_max_records").ToString
 
         ' Cleared before a node is selected, so UpdateDisplay and the image toggle are live from
         ' here on.
@@ -432,10 +435,11 @@ Public Class frmOccupancy
                 ' is not reflected in the node itself (weird caching?). This only seems to affect
                 ' the ListView. However, refreshing the treeview whole-sale automatically picks
                 ' up any missed changes.
-                m_bReloadingTreeView = True
+                m_bReloadingTreeView = m_bLoadingForm
                 ' Every node is new, so none carries MenuHighlight and FindHighlightedMainNode
                 ' returns the root. A successful rebuild therefore always moves the selection to
-                ' All Zones, and the flag keeps AfterSelect from reloading the list.
+                ' All Zones, and AfterSelect reloads the list for it (except while the form loads,
+                ' whose Load fills the list), so the list never shows another node's records.
                 trvZonesDoors.SelectedNode = FindHighlightedMainNode()
                 m_bReloadingTreeView = False
             End If
@@ -626,7 +630,15 @@ Public Class frmOccupancy
     '----------------------------------------------------------------------------------------------------
     ' Updates the display every once in awhile
     '----------------------------------------------------------------------------------------------------
+    Public Delegate Sub UpdateDisplayDelegate(bForceUpdate As Boolean)
+    ''' <summary>
+    ''' Called from the service's thread when zone occupancies change; runs on the UI thread.
+    ''' </summary>
     Public Sub UpdateDisplay(Optional bForceUpdate As Boolean = False)
+        If InvokeRequired Then
+            BeginInvoke(New UpdateDisplayDelegate(AddressOf UpdateDisplay), bForceUpdate)
+            Exit Sub
+        End If
         Static bBusy As Boolean = False
         Static sOldSelectedNode As String = ""
 
@@ -881,11 +893,10 @@ Public Class frmOccupancy
     Private Sub UpdateUsersTimeInside_DataGridView()
         ' Function calculates the time in the zone, color changes triggered by occupancy times etc.
         If dgvFilteredAct.Visible Then
-            Dim dBackColor As Color
             If dgvFilteredAct.RowCount > 0 Then
                 For Each dgvr As DataGridViewRow In dgvFilteredAct.Rows
                     Dim u As UserData = dgvr.Tag
-                    dgvr.Cells(FilteredDGVColTimeInZone.Name).Value = BuildTimeInZoneAndColor(u.current_zone_timestamp, dBackColor)
+                    dgvr.Cells(FilteredDGVColTimeInZone.Name).Value = BuildTimeInZoneAndColor(u.current_zone_timestamp, dgvr.DefaultCellStyle.BackColor)
                 Next
             End If
         End If
