@@ -173,8 +173,9 @@ Public Class frmOccupancy
 
         SetupImageList()
 
-        ' Load up the initial zone and door data...
-        LoadActivityTreeView()
+        ' Load up the initial zone and door data (the zones fresh: the shared list is kept
+        ' between pages and only reloaded on request)...
+        LoadActivityTreeView(True)
 
         lsvFilteredAct.Visible = m_MySettings("_display_filtered_activity_images")
         dgvFilteredAct.Visible = Not m_MySettings("_display_filtered_activity_images")
@@ -1858,8 +1859,8 @@ Public Class frmOccupancy
 
             If (TypeOf (bd) Is DoorData) OrElse
                 (TypeOf (bd) Is ZoneData) Then
-                ' The tree is reloaded once for each door or zone in the list.
-                LoadActivityTreeView()
+                ' The tree is reloaded, zones too, once for each door or zone in the list.
+                LoadActivityTreeView(True)
             End If
         Next
     End Sub
@@ -1873,7 +1874,7 @@ Public Class frmOccupancy
         For Each bd As BaseData In lst
             If (TypeOf (bd) Is DoorData) OrElse
                    (TypeOf (bd) Is ZoneData) Then
-                LoadActivityTreeView()
+                LoadActivityTreeView(True)
             End If
         Next
     End Sub

@@ -233,6 +233,10 @@ Public Class MusterOccupancyTests
 				Dim sReport As String = Directory.GetFiles(Path.GetTempPath, "Current Occupany*.pdf").Except(lstBefore).Single
 				Assert.Contains("(Current Occupancy by Zone)", File.ReadAllText(sReport))
 				File.Delete(sReport)
+
+				srv.Connect().UpdateOrCreateDataObject(New ZoneData With {.name = "Lab"}, "") ' from another client
+				WaitFor(Function() frm.trvZonesDoors.Nodes(0).Nodes.Count = 3)
+				Assert.Equal("Lab (0)", frm.trvZonesDoors.Nodes(0).Nodes(0).Text)
 			End Sub)
 	End Sub
 
