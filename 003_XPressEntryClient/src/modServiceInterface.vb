@@ -293,6 +293,8 @@ Module modServiceInterface
 
     Private Sub DataObjectsChangedHandler(lst As List(Of BaseData))
         Dim frm As System.Windows.Forms.Form = Nothing
+        ' The live pages' shared lookups (users, companies, readers, zones, doors) first.
+        cSharedClientHelpers.DataObjectsChangedHandler(lst)
         ' if Occupancy form is loaded, tell it to update the badge activity
         frm = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_OCCUPANCY)
         If frm IsNot Nothing Then
@@ -324,6 +326,7 @@ Module modServiceInterface
     ''' </summary>
     Public Sub ActivityCreatedHandler(ByVal lst As List(Of ActivityData))
         Dim frm As System.Windows.Forms.Form = Nothing
+        cSharedClientHelpers.ActivityCreatedHandler(lst)
         'If the event handlers are loaded then call their handlers
         frm = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_ACTIVITY)
         If frm IsNot Nothing Then
@@ -354,6 +357,7 @@ Module modServiceInterface
     ''' </summary>
     Public Sub UserZoneChangedHandler(lst As List(Of UserLastZoneData))
         Dim frm As System.Windows.Forms.Form = Nothing
+        cSharedClientHelpers.UserZoneChangedHandler(lst)
         frm = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_MUSTER)
         If frm IsNot Nothing Then
             DirectCast(frm, frmMuster).UserZoneChangedHandler(lst)
