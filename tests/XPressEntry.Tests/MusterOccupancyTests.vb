@@ -46,19 +46,10 @@ Public Class MusterOccupancyTests
 		Return w
 	End Function
 
-	''' <summary>Runs the form messages until bDone is true or iSeconds have passed.</summary>
-	Private Shared Sub WaitFor(ByVal bDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 20)
-		Dim dtEnd As Date = Now.AddSeconds(iSeconds)
-		While Not bDone() AndAlso Now < dtEnd
-			Application.DoEvents()
-			Thread.Sleep(20)
-		End While
-	End Sub
-
 	''' <summary>
-	''' Logs in to a new stand-in server through frmLogin with the settings set by Settings, runs
-	''' Body on its world, and fails on any error the forms raised; then logs out and puts the
-	''' client's settings back to their defaults.
+	''' Logs in to a new stand-in server (ClientTests.LogIn) after Settings has set the client's
+	''' settings, runs Body on its world, and fails on any error the forms raised; then logs out
+	''' and puts the client's settings back to their defaults.
 	''' </summary>
 	Private Shared Sub WithClient(ByVal Settings As Action(Of cWorld), ByVal Body As Action(Of cTestServer, cWorld))
 		Dim lstErrors As New List(Of Exception)
@@ -66,28 +57,16 @@ Public Class MusterOccupancyTests
 		AddHandler Application.ThreadException, eh
 		Using srv As New cTestServer
 			Dim w As cWorld = World(srv.Connect())
-			Dim ms As XPressEntryClient.My.MySettings = XPressEntryClient.My.MySettings.Default
-			ms.SettingsUpdated = True ' else the log-in form's first start reloads the settings
-			ms.SynchronizerMachineName = "localhost:" & srv.Port
 			Settings?.Invoke(w)
-			Dim frm As New frmLogin
+			Dim frm As frmLogin = Nothing
 			Try
-				frm.Show()
-				WaitFor(Function() frm.btnLogin.Enabled)
-				frm.txtUserName.Text = "admin"
-				frm.txtPassword.Text = cTestServer.ADMIN_PASSWORD
-				frm.btnLogin.PerformClick()
-				WaitFor(Function() g_frmMDIHost IsNot Nothing AndAlso g_frmMDIHost.Visible)
+				frm = ClientTests.LogIn(srv)
 				Body(srv, w)
 				Assert.Empty(lstErrors)
 			Finally
 				RemoveHandler Application.ThreadException, eh
-				XPressEntryClient.modGuard.LogOut()
-				g_bExitApp = True
-				frm.Close()
-				g_cXPEAPIService?.Dispose()
-				g_cXPEAPIService = Nothing
-				ms.Reset()
+				If frm IsNot Nothing Then ClientTests.LogOut(frm)
+				XPressEntryClient.My.MySettings.Default.Reset()
 			End Try
 		End Using
 	End Sub
@@ -95,7 +74,7 @@ Public Class MusterOccupancyTests
 	''' <summary>The page of the View menu item sText, opened by its click.</summary>
 	Private Shared Function OpenPage(Of T As Form)(ByVal sText As String) As T
 		g_frmMDIHost.SwitchViewToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(mi) mi.Text = sText).PerformClick()
-		WaitFor(Function() False, 1)
+		ClientTests.WaitFor(Function() False, 1)
 		Return g_frmMDIHost.DockPanel1.Contents.OfType(Of T).Single
 	End Function
 
@@ -130,14 +109,14 @@ Public Class MusterOccupancyTests
 			Sub(srv, w)
 				Scan(srv, w.gate, "1003") ' Cy comes in through the gate
 				Dim frm As frmMuster = OpenPage(Of frmMuster)("Muster")
-				WaitFor(Function() Names(frm.dgvMusterMissing).Length = 3)
+				ClientTests.WaitFor(Function() Names(frm.dgvMusterMissing).Length = 3)
 				Assert.Equal({"Able, Ann", "Baker, Bob", "Cole, Cy"}, Names(frm.dgvMusterMissing))
 				Assert.EndsWith("Main Site", frm.lblMusterHeader.Text)
 
 				frm.btnStartMuster.PerformClick()
-				WaitFor(Function() Not frm.btnStartMuster.Enabled)
+				ClientTests.WaitFor(Function() Not frm.btnStartMuster.Enabled)
 				Scan(srv, w.handheld, "1001")
-				WaitFor(Function() Names(frm.dgvMusterScanned).Contains("Able, Ann"))
+				ClientTests.WaitFor(Function() Names(frm.dgvMusterScanned).Contains("Able, Ann"))
 				Assert.Equal({"Baker, Bob", "Cole, Cy"}, Names(frm.dgvMusterMissing))
 
 				Dim Row = Function(sName As String) frm.dgvMusterMissing.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = sName)
@@ -153,7 +132,7 @@ Public Class MusterOccupancyTests
 					{New DragEventArgs(New DataObject("UserData", Row("Cole, Cy").Tag), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
 				Assert.Empty(Names(frm.dgvMusterMissing))
 				Assert.Equal({"Able, Ann", "Baker, Bob", "Cole, Cy"}, Names(frm.dgvMusterScanned))
-				WaitFor(Function() frm.lblMusterHeaderUsersScanned.Text.EndsWith("(3)"))
+				ClientTests.WaitFor(Function() frm.lblMusterHeaderUsersScanned.Text.EndsWith("(3)"))
 				Assert.EndsWith("(0)", frm.lblMusterHeaderUsersMissing.Text)
 
 				AnswerNextDialog(Sub(dlg)
@@ -190,7 +169,7 @@ Public Class MusterOccupancyTests
 				frm.btnStartMuster.PerformClick()
 				For Each btn As Button In {frm.btnResetMusterEvent, frm.btnCancelMusterEvent}
 					Scan(srv, w.handheld, "1001")
-					WaitFor(Function() Names(frm.dgvMusterScanned).Length = 1)
+					ClientTests.WaitFor(Function() Names(frm.dgvMusterScanned).Length = 1)
 					AnswerNextDialog(Yes)
 					btn.PerformClick()
 					Assert.Empty(Names(frm.dgvMusterScanned))
@@ -213,7 +192,7 @@ Public Class MusterOccupancyTests
 				Assert.Equal({"Able, Ann FFFFFFE0", "Baker, Bob FFFFA500"}, Colours()) ' LightYellow after an hour, Orange after four
 
 				Scan(srv, w.gate, "1003")
-				WaitFor(Function() frm.lsvFilteredAct.Items.Count = 3)
+				ClientTests.WaitFor(Function() frm.lsvFilteredAct.Items.Count = 3)
 				Assert.Equal("Cole, Cy", Colours().Last.Substring(0, 8))
 				Assert.Equal(3, Colours().Distinct.Count)
 				Assert.Equal("Plant (3)", root.Nodes(0).Text)
@@ -226,7 +205,7 @@ Public Class MusterOccupancyTests
 				Assert.Equal("Plant", act.zone_end_name)
 				frm.btnFilterClear.PerformClick() ' back to all zones, with their occupants
 				Assert.Equal(3, frm.lsvFilteredAct.Items.Cast(Of ListViewItem).Count(Function(i) TypeOf i.Tag Is UserData))
-				WaitFor(Function() False, 2)
+				ClientTests.WaitFor(Function() False, 2)
 
 				Dim lstBefore As String() = Directory.GetFiles(Path.GetTempPath, "Current Occupany*.pdf")
 				frm.btnPrintCurrentOccupancy.PerformClick()
@@ -235,7 +214,7 @@ Public Class MusterOccupancyTests
 				File.Delete(sReport)
 
 				srv.Connect().UpdateOrCreateDataObject(New ZoneData With {.name = "Lab"}, "") ' from another client
-				WaitFor(Function() frm.trvZonesDoors.Nodes(0).Nodes.Count = 3)
+				ClientTests.WaitFor(Function() frm.trvZonesDoors.Nodes(0).Nodes.Count = 3)
 				Assert.Equal("Lab (0)", frm.trvZonesDoors.Nodes(0).Nodes(0).Text)
 			End Sub)
 	End Sub
