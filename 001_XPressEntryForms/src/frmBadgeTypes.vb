@@ -61,6 +61,7 @@ Public Class frmBadgeTypes
             ' in sErr.
             nudBadgeTypeAutoExituserInterval.Value = m_BadgeTypeData.auto_exit_interval
             chkBadgeTypeBadgeContainsBattery.Checked = m_BadgeTypeData.badges_contain_battery
+            chkUsesDefaultFacilityCode.Checked = m_BadgeTypeData.uses_default_facility_code
             nudBadgeTypeFacilityCode.Value = m_BadgeTypeData.default_facility_code
             cboWiegandFormat.Text = m_BadgeTypeData.wiegand_format_name
             ' FindStringExact returns -1 for a name not in the list, which leaves nothing
@@ -85,6 +86,7 @@ Public Class frmBadgeTypes
         m_BadgeTypeData.auto_exit_on_interval = chkBadgeTypeAutoCheckInOnInterval.Checked
         m_BadgeTypeData.auto_exit_interval = nudBadgeTypeAutoExituserInterval.Value
         m_BadgeTypeData.badges_contain_battery = chkBadgeTypeBadgeContainsBattery.Checked
+        m_BadgeTypeData.uses_default_facility_code = chkUsesDefaultFacilityCode.Checked ' read by the badge pages
         m_BadgeTypeData.default_facility_code = nudBadgeTypeFacilityCode.Value
         m_BadgeTypeData.wiegand_format_name = cboWiegandFormat.Text ' Format_Name
         Return m_BadgeTypeData

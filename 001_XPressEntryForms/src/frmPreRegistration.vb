@@ -58,6 +58,9 @@ Public Class frmPreRegistration
             txtPreLast.Text = m_preRegData.visitor_last_name
             txtPreEmail.Text = m_preRegData.visitor_email
             ItemWithID.SetComboEntry(cboPreSponsor, m_preRegData.sponsor_id, False)
+            ' A date or day count the pickers reject throws here, after the other fields are set.
+            dtpPreArrivalDate.Value = m_preRegData.arrival_date
+            nudPreDays.Value = m_preRegData.number_of_days
 
         Catch ex As Exception
             bRet = False
@@ -75,6 +78,8 @@ Public Class frmPreRegistration
         m_preRegData.visitor_first_name = txtPreFirst.Text.Trim()
         m_preRegData.visitor_last_name = txtPreLast.Text.Trim()
         m_preRegData.visitor_email = txtPreEmail.Text.Trim()
+        m_preRegData.arrival_date = dtpPreArrivalDate.Value.Date
+        m_preRegData.number_of_days = nudPreDays.Value
         If cboPreSponsor.SelectedIndex > -1 Then
             m_preRegData.sponsor_id = ItemWithID.GetComboIDValue(cboPreSponsor, Nothing)
             m_preRegData.sponsor_name = cboPreSponsor.Text ' searched by getFilterFields

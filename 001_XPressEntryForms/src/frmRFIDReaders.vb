@@ -298,6 +298,8 @@ Public Class frmRFIDReaders
         ' -1 is saved when no type is selected.
         If cboRFIDReaderTypes.SelectedIndex > -1 Then
             m_RFIDReader.rfid_reader_type_id = ItemWithID.GetComboIDValue(cboRFIDReaderTypes, Nothing)
+            ' The settings of the reader type's own tab, as LoadRecord reads them back.
+            m_RFIDReader.other_settings = FormatOtherSettingsForDBInsert()
         Else
             m_RFIDReader.rfid_reader_type_id = -1
         End If

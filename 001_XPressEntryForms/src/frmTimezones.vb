@@ -185,9 +185,9 @@ Public Class frmTimezones
                 strStart = tzi.start_time.ToString("HH:mm:ss")
                 strEnd = tzi.end_time.ToString("HH:mm:ss")
 
-                ' VB converts the id and the day flags to strings here. The check box cells
-                ' receive the text "True" or "False".
-                Dim row As String() = New String() {tzi.id, strStart, strEnd,
+                ' The day flags stay Boolean, so the check box cells show them (Mono draws the
+                ' text "True" as unchecked).
+                Dim row As Object() = New Object() {tzi.id, strStart, strEnd,
                                                 tzi.monday, tzi.tuesday, tzi.wednesday, tzi.thursday, tzi.friday, tzi.saturday, tzi.sunday}
 
                 dgvTZInfo.Rows.Add(row)
@@ -383,7 +383,7 @@ Public Class frmTimezones
             tzInterval.start_time = dtValue
             DateTime.TryParse(row.Cells("colEnd").Value, dtValue)
             tzInterval.end_time = dtValue
-            ' Cells hold either the text "True"/"False" or a CheckState written by
+            ' Cells hold either a Boolean or a CheckState written by
             ' chklbIntervalDay_ItemCheck.
             tzInterval.monday = row.Cells("colMon").Value
             tzInterval.tuesday = row.Cells("colTue").Value
@@ -442,10 +442,11 @@ Public Class frmTimezones
     Private Sub btnAddInterval_Click(sender As Object, e As EventArgs) Handles btnAddInterval.Click
 
         ' The id -1 marks a row with no saved interval yet.
-        Dim row As String() = New String() {-1, dtpIntervalStart.Value.ToString("HH:mm:ss"), dtpIntervalEnd.Value.ToString("HH:mm:ss"),
+        Dim row As Object() = New Object() {-1, dtpIntervalStart.Value.ToString("HH:mm:ss"), dtpIntervalEnd.Value.ToString("HH:mm:ss"),
                                                 chklbIntervalDay.GetItemChecked(0), chklbIntervalDay.GetItemChecked(1), chklbIntervalDay.GetItemChecked(2), chklbIntervalDay.GetItemChecked(3), chklbIntervalDay.GetItemChecked(4), chklbIntervalDay.GetItemChecked(5), chklbIntervalDay.GetItemChecked(6)}
 
         dgvTZInfo.Rows.Add(row)
+        If dgvTZInfo.Rows.Count = 1 Then LoadTZIntervalDetails() ' Mono selects a first row before it holds its values
     End Sub
 
     Private Sub btnDeleteInterval_Click(sender As Object, e As EventArgs) Handles btnDeleteInterval.Click
@@ -547,7 +548,7 @@ Public Class frmTimezones
     Private Sub chklbIntervalDay_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chklbIntervalDay.ItemCheck
         ' ItemCheck fires before the item's state changes, so e.NewValue is the state to store;
         ' GetItemChecked would still return the old one. The cell then holds a CheckState, not the
-        ' "True"/"False" text that row building writes.
+        ' Boolean that row building writes.
         If Not m_bRecordLoading AndAlso dgvTZInfo.SelectedRows.Count > 0 Then
             Select Case e.Index
                 Case 0
