@@ -18,7 +18,7 @@ Public Class AlarmsReaderStatusCameraTests
 	End Sub
 
 	''' <summary>Does act on the next form of the type named sType once it shows (a modal dialog, run by a timer inside its loop).</summary>
-	Private Shared Sub WhenShown(ByVal sType As String, ByVal act As Action(Of Form))
+	Friend Shared Sub WhenShown(ByVal sType As String, ByVal act As Action(Of Form))
 		Dim t As New Timer With {.Interval = 50}
 		AddHandler t.Tick, Sub()
 							   Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType.Name = sType AndAlso o.Visible)
@@ -30,7 +30,7 @@ Public Class AlarmsReaderStatusCameraTests
 	End Sub
 
 	''' <summary>Logs in, opens the page gp from the program and runs test on it; logs out.</summary>
-	Private Shared Sub OnPage(Of T As Form)(ByVal srv As cTestServer, ByVal gp As GUARD_PAGES, ByVal test As Action(Of T))
+	Friend Shared Sub OnPage(Of T As Form)(ByVal srv As cTestServer, ByVal gp As GUARD_PAGES, ByVal test As Action(Of T))
 		Dim frmLog As frmLogin = ClientTests.LogIn(srv)
 		Try
 			XPressEntryClient.modGuard.ShowForm(gp)

@@ -33,7 +33,7 @@ Public Class RecordFormsTests
 	End Function
 
 	''' <summary>Selects the page of adt (dropping the edits of the page before), starts a new record on it and gives its form.</summary>
-	Private Shared Function NewRecord(Of T As Form)(ByVal host As frmAddEditInfo, ByVal adt As ApplicationDataTypes) As T
+	Friend Shared Function NewRecord(Of T As Form)(ByVal host As frmAddEditInfo, ByVal adt As ApplicationDataTypes) As T
 		host.RecordClean()
 		host.tcCrud.SelectedTab = host.tcCrud.TabPages.Cast(Of TabPage).First(Function(p) adt.Equals(p.Tag))
 		Application.DoEvents()
