@@ -180,6 +180,8 @@ Public Class AddEditInfoRecordTypesTests
 							dlg.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
 							dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
 						End Sub)
+					' Mono's file dialog stops on a message box when the desktop folder is missing.
+					Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop, Environment.SpecialFolderOption.DoNotVerify))
 					frm.btnBrowseBadgeLayout.PerformClick()
 					Assert.NotNull(frm.pb.Image)
 					host.btnSave.PerformClick()
