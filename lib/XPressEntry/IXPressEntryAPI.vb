@@ -14,8 +14,8 @@ Public Interface IXPressEntryAPI
 	''' <summary>The record of adt with id iID, or Nothing.</summary>
 	Function GetDataObject(ByVal adt As ApplicationDataTypes, ByVal iID As Integer, ByRef sErr As String) As BaseData
 	''' <summary>
-	''' Reloads bd (by its id) with its dependent records in lstDependencies; bShowDeletedRecords also
-	''' brings deleted dependencies, bRecordDeleted finds bd although it is deleted.
+	''' Reloads bd (by its id) with its dependent records in lstDependencies; bRecordDeleted finds bd
+	''' although it is deleted, and with bShowDeletedRecords brings the dependencies deleted with it.
 	''' </summary>
 	Function GetDataObjectAndDepedencies(ByVal adt As ApplicationDataTypes, ByVal bShowDeletedRecords As Boolean, ByVal bRecordDeleted As Boolean, ByRef bd As BaseData, ByRef sErr As String) As Boolean
 	''' <summary>How many records of adt match sFilter, counting sCountField.</summary>

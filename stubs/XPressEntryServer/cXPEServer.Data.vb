@@ -40,7 +40,7 @@ Partial Public Class cXPEServer
 			For Each dep In deps
 				Dim iValue As Integer = CInt(t.GetField(dep.sParentField).GetValue(rec))
 				If iValue < 1 Then Continue For
-				For Each child As BaseData In ReadRecords(dep.t, "SELECT * FROM """ & TableOf(dep.t) & """ WHERE """ & dep.sColumn & """ = @p0" & If(bShowDeletedRecords, "", " AND deleted_at IS NULL") & " ORDER BY id", iValue)
+				For Each child As BaseData In ReadRecords(dep.t, "SELECT * FROM """ & TableOf(dep.t) & """ WHERE """ & dep.sColumn & """ = @p0" & If(bShowDeletedRecords AndAlso bRecordDeleted, "", " AND deleted_at IS NULL") & " ORDER BY id", iValue)
 					rec.lstDependencies.Add(New BaseDataDependency(child))
 				Next
 			Next
