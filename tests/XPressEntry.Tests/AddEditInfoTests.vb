@@ -178,6 +178,8 @@ Public Class AddEditInfoTests
 					frm.tabUserData.SelectedTab = frm.tabNTIDs
 					frm.btnUserNTIDAddCurrent.PerformClick()
 					host.btnSave.PerformClick()
+					Settle()
+					Assert.Equal(2, frm.dgvBadges.Rows.Count) ' loaded again without the badge removed
 
 					Dim Find = Function(adt As ApplicationDataTypes, sWhere As String) api.FindDataObjects(adt, sWhere & " AND deleted_at IS NULL", -1, -1, "", "")
 					Assert.Equal({"4000 Lost", "5001 "}, Find(ApplicationDataTypes.BadgeData, "user_id = " & ann.id).Cast(Of BadgeData).Select(Function(b) b.badge_no & " " & b.invalid).OrderBy(Function(s) s))
