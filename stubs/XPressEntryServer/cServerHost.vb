@@ -77,8 +77,12 @@ Public Class cServerHost
 		Dim ab As Byte() = Encoding.UTF8.GetBytes(sJson)
 		ctx.Response.ContentType = "application/json"
 		ctx.Response.ContentLength64 = ab.Length
-		ctx.Response.OutputStream.Write(ab, 0, ab.Length)
-		ctx.Response.Close()
+		Try
+			ctx.Response.OutputStream.Write(ab, 0, ab.Length)
+			ctx.Response.Close()
+		Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is HttpListenerException
+			' The client went away before its answer (which ended the server, on a pool thread).
+		End Try
 	End Sub
 
 	''' <summary>Runs one call (one at a time: the server has one database connection) and answers it.</summary>

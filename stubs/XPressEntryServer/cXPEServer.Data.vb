@@ -75,8 +75,9 @@ Partial Public Class cXPEServer
 	End Function
 
 	''' <summary>
-	''' Puts the record as now stored into the feed under sEvent (so no password travels), and the
-	''' live user-defined fields when it is one. False with sErr when there is no such record.
+	''' Puts the record as now stored into the feed under sEvent (so no password travels), an
+	''' event's id under OnEventModified, and the live user-defined fields when it is one. False
+	''' with sErr when there is no such record.
 	''' </summary>
 	Private Function Changed(ByVal t As Type, ByVal iID As Integer, ByVal sEvent As String, Optional ByRef sErr As String = "") As Boolean
 		Dim rec As BaseData = GetRecord(t, iID)
@@ -85,6 +86,7 @@ Partial Public Class cXPEServer
 			Return False
 		End If
 		Publish(sEvent, New List(Of BaseData) From {rec})
+		If TypeOf rec Is EventData Then Publish("OnEventModified", iID)
 		If TypeOf rec Is UDFData Then Publish("OnUDFsUpdated", ReadRecords(GetType(UDFData), "SELECT * FROM udfs WHERE deleted_at IS NULL ORDER BY display_index").Cast(Of UDFData).ToList)
 		Return True
 	End Function

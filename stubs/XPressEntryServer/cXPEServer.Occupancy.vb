@@ -19,13 +19,13 @@ Partial Public Class cXPEServer
 	End Property
 
 	''' <summary>
-	''' SELECT * of the table of t; a user comes with where it is (as GetDataObject's callers read
-	''' current_zone_id and the last seen reader), through subqueries so that the callers' filters
-	''' keep a single table.
+	''' SELECT * of the table of t; a user comes with its company's name and where it is (as
+	''' GetDataObject's callers read company_name, current_zone_id and the last seen reader), through
+	''' subqueries so that the callers' filters keep a single table.
 	''' </summary>
 	Friend Shared Function SelectAllFrom(ByVal t As Type) As String
 		If t IsNot GetType(UserData) Then Return "SELECT * FROM """ & TableOf(t) & """"
-		Return "SELECT *" & String.Concat({"current_zone_id", "current_zone_timestamp", "last_seen_reader_id", "last_seen_timestamp"}.Select(
+		Return "SELECT " & ColumnList(t, "users", "company_name") & ", (SELECT c.name FROM companies c WHERE c.id = users.company_id) AS company_name" & String.Concat({"current_zone_id", "current_zone_timestamp", "last_seen_reader_id", "last_seen_timestamp"}.Select(
 			Function(s) ", (SELECT l." & s & " FROM users_last_zones l WHERE l.id = users.id) AS " & s)) & " FROM ""users"""
 	End Function
 
