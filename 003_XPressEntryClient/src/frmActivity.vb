@@ -230,6 +230,10 @@ Public Class frmActivity
             ' If the call fails, m_dtActHistory keeps its previous table, which is Nothing on
             ' first load, and the grid keeps its old data.
             m_dtActHistory = g_cXPEAPIService.GetBadgeActivityDataTable(My.Settings.ActivityLimit, 0, where, lsShowVisible)
+            ' The server's times are UTC; the page shows and filters local time, as the live rows do.
+            For Each dr As DataRow In m_dtActHistory.Select("timestamp IS NOT NULL")
+                dr("timestamp") = CDate(dr("timestamp")).ToLocalTime
+            Next
         Catch ex As Exception
             AddToDatabaseLog(ex.Message, LOG_TYPE.Error, LOG_SOURCE.Client)
         End Try
@@ -580,7 +584,8 @@ Public Class frmActivity
 
                 For k As Integer = 0 To iLastCol - 1
 
-                    If Not k = dgvActHistory.Columns.Item("name").Index _
+                    ' Mono's DisplayedColumnCount counts the hidden columns too: they are left out.
+                    If dgvActHistory.Columns(k).Visible AndAlso Not k = dgvActHistory.Columns.Item("name").Index _
                      AndAlso Not k = dgvActHistory.Columns.Item("user_name").Index _
                     AndAlso Not k = dgvActHistory.Columns.Item("timestamp").Index Then
 

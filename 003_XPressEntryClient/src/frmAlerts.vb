@@ -108,11 +108,11 @@ Public Class frmAlerts
         Dim sDateFilter As String = ""
 
         If rbOn.Checked = True Then
-            ' Equal start and end values mean no date restriction. Only the date part of each
-            ' picker, as yyyy-MM-dd, goes into the filter.
+            ' Equal start and end values mean no date restriction. Each picker's date and time (from
+            ' Load, the start and the end of the day) go into the filter.
             If dtpStart.Value <> dtpEnd.Value Then
                 sDateFilter = "(([timestamp_local] >= Convert('{0}','System.DateTime')) And  ([timestamp_local] <= Convert('{1}','System.DateTime')) )"
-                sDateFilter = String.Format(sDateFilter, Format(dtpStart.Value, "yyyy-MM-dd"), Format(dtpEnd.Value, "yyyy-MM-dd"))
+                sDateFilter = String.Format(sDateFilter, Format(dtpStart.Value, "yyyy-MM-dd HH:mm:ss"), Format(dtpEnd.Value, "yyyy-MM-dd HH:mm:ss"))
             End If
 
 
@@ -155,7 +155,8 @@ Public Class frmAlerts
         rbOff.Checked = Not rbOn.Checked
         dtpEnd.Enabled = rbOn.Checked
         dtpStart.Enabled = rbOn.Checked
-
+        ' The radio buttons set each other, so this runs on every change of the date filter.
+        processFilters()
     End Sub
 
     Private Sub rbOff_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rbOff.CheckedChanged
@@ -209,10 +210,16 @@ Public Class frmAlerts
     End Sub
 
     Private Sub dgvAlerts_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvAlerts.CellContentClick
-        If m_bLoading = False Then
-            ' A checkbox cell's edit is otherwise committed only when the cell loses focus.
-            ' Committing on the click makes CellValueChanged fire straight away.
-            dgvAlerts.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        If m_bLoading = False AndAlso e.ColumnIndex = dgvAlerts.Columns("colAcknowledged").Index Then
+            ' A checkbox cell's edit is otherwise committed only when the cell loses focus. The
+            ' clicked value is set on the cell out of edit mode, within the row's own edit, so that
+            ' CellValueChanged fires straight away and the acknowledged filter hides the row only
+            ' after it. (Mono's grid commits into the row outside its edit: the filter dropped the
+            ' row mid-edit, no CellValueChanged came, and the value went to the next rows.)
+            Dim bValue As Boolean = dgvAlerts.Item(e.ColumnIndex, e.RowIndex).EditedFormattedValue
+            dgvAlerts.CancelEdit()
+            CType(dgvAlerts.Rows(e.RowIndex).DataBoundItem, DataRowView).BeginEdit()
+            dgvAlerts.Item(e.ColumnIndex, e.RowIndex).Value = bValue
         End If
     End Sub
 
@@ -231,10 +238,11 @@ Public Class frmAlerts
             Try
                 bHideRecord = g_cXPEAPIService.UpdateAlerts(val, id)
                 ' The row is removed only when the service returns True and the alert was checked.
-                ' Unchecking leaves it in place.
+                ' Unchecking leaves it in place. It is deleted from the bound view, which is what the
+                ' grid's RemoveAt does (Mono's RemoveAt of a row within its edit left the grid broken).
                 If bHideRecord = True Then
                     If val = True Then
-                        dgvAlerts.Rows.RemoveAt(e.RowIndex)
+                        CType(dgvAlerts.Rows(e.RowIndex).DataBoundItem, DataRowView).Delete()
                     End If
                 End If
 

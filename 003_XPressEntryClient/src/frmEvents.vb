@@ -46,7 +46,7 @@ Public Class frmEvents
         If it Is Nothing Then it = lsvEvents.Items.Add(iEventID.ToString, "", -1)
         it.SubItems.Clear()
         it.Text = ev.name
-        it.SubItems.AddRange({ev.start_date.ToString(m_Settings.TimestampDisplayFormat), ev.end_date.ToString(m_Settings.TimestampDisplayFormat), ev.description})
+        it.SubItems.AddRange({ev.start_date.ToLocalTime.ToString(m_Settings.TimestampDisplayFormat), ev.end_date.ToLocalTime.ToString(m_Settings.TimestampDisplayFormat), ev.description})
     End Sub
 
     ''' <summary>Reads the event iEventID again from the server.</summary>

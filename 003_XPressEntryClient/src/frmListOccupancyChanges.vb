@@ -21,7 +21,9 @@ Public Class frmListOccupancyChanges
     End Sub
 
     Private Sub frmListOccupancyChanges_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        lsvChanges.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
+        ' The list is empty here, so the columns fit their headers (fitting the content left them a
+        ' few pixels wide); once the page is shown, as Mono draws no header for columns sized in Load.
+        BeginInvoke(Sub() lsvChanges.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize))
     End Sub
     ''' <summary>
     ''' Returns "" when the zone is not found or the lookup fails.
