@@ -92,7 +92,8 @@ Public Class ActivityAlertsEventsChangesTests
 						Assert.All(Rows(), Sub(r) Assert.InRange(CDate(r("timestamp")), Now.AddMinutes(-1), Now))
 						Assert.Equal(Color.LimeGreen, frm.tlpDetails.BackColor)
 						Assert.Equal(120, frm.picUser.Image.Width)
-						Assert.Subset(Details().ToHashSet, {"Smith, Ann", "Acme", "Lobby"}.ToHashSet)
+						Assert.Equal({"Lobby", "Acme"}, {Rows()(0)("zone_name"), Rows()(0)("company")})
+						Assert.Contains("Smith, Ann", Details())
 						Assert.DoesNotContain("user_id", Details())
 						frm.dgvActHistory.ClearSelection()
 						frm.dgvActHistory.Rows(1).Selected = True
