@@ -32,6 +32,15 @@ Public Class frmPreRegistration
         m_lstControlsToValidate.Add(New KeyValuePair(Of Control, Control)(txtPreFirst, lblFirstName))
         m_lstControlsToValidate.Add(New KeyValuePair(Of Control, Control)(txtPreLast, lblLastName))
 
+        ' The sponsors offered are the hosts.
+        cboPreSponsor.Items.Clear()
+        Dim lstHosts As List(Of BaseData) = GetList(ApplicationDataTypes.UserData, " deleted_at IS NULL AND is_host <> 0 ", "last_name, first_name", sErr)
+        If lstHosts IsNot Nothing Then
+            For Each host As UserData In lstHosts
+                cboPreSponsor.Items.Add(New ItemWithID(host.ToString, host.id))
+            Next
+        End If
+
         Return True
     End Function
 
@@ -49,6 +58,9 @@ Public Class frmPreRegistration
             txtPreLast.Text = m_preRegData.visitor_last_name
             txtPreEmail.Text = m_preRegData.visitor_email
             ItemWithID.SetComboEntry(cboPreSponsor, m_preRegData.sponsor_id, False)
+            ' A date or day count the pickers reject throws here, after the other fields are set.
+            dtpPreArrivalDate.Value = m_preRegData.arrival_date
+            nudPreDays.Value = m_preRegData.number_of_days
 
         Catch ex As Exception
             bRet = False
@@ -66,8 +78,11 @@ Public Class frmPreRegistration
         m_preRegData.visitor_first_name = txtPreFirst.Text.Trim()
         m_preRegData.visitor_last_name = txtPreLast.Text.Trim()
         m_preRegData.visitor_email = txtPreEmail.Text.Trim()
+        m_preRegData.arrival_date = dtpPreArrivalDate.Value.Date
+        m_preRegData.number_of_days = nudPreDays.Value
         If cboPreSponsor.SelectedIndex > -1 Then
             m_preRegData.sponsor_id = ItemWithID.GetComboIDValue(cboPreSponsor, Nothing)
+            m_preRegData.sponsor_name = cboPreSponsor.Text ' searched by getFilterFields
         Else
             ' With no sponsor selected, -1 is stored as the sponsor id.
             m_preRegData.sponsor_id = -1
