@@ -108,11 +108,11 @@ Public Class frmAlerts
         Dim sDateFilter As String = ""
 
         If rbOn.Checked = True Then
-            ' Equal start and end values mean no date restriction. Only the date part of each
-            ' picker, as yyyy-MM-dd, goes into the filter.
+            ' Equal start and end values mean no date restriction. Each picker's date and time (from
+            ' Load, the start and the end of the day) go into the filter.
             If dtpStart.Value <> dtpEnd.Value Then
                 sDateFilter = "(([timestamp_local] >= Convert('{0}','System.DateTime')) And  ([timestamp_local] <= Convert('{1}','System.DateTime')) )"
-                sDateFilter = String.Format(sDateFilter, Format(dtpStart.Value, "yyyy-MM-dd"), Format(dtpEnd.Value, "yyyy-MM-dd"))
+                sDateFilter = String.Format(sDateFilter, Format(dtpStart.Value, "yyyy-MM-dd HH:mm:ss"), Format(dtpEnd.Value, "yyyy-MM-dd HH:mm:ss"))
             End If
 
 
@@ -155,7 +155,8 @@ Public Class frmAlerts
         rbOff.Checked = Not rbOn.Checked
         dtpEnd.Enabled = rbOn.Checked
         dtpStart.Enabled = rbOn.Checked
-
+        ' The radio buttons set each other, so this runs on every change of the date filter.
+        processFilters()
     End Sub
 
     Private Sub rbOff_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rbOff.CheckedChanged
@@ -175,7 +176,6 @@ Public Class frmAlerts
 
     Private Sub cbShowAcknowledged_CheckedChanged(sender As Object, e As EventArgs) Handles cbShowAcknowledged.CheckedChanged
         processFilters()
-        Ralvaria.Utilities.Logging.DatabaseLogger.AddToDatabaseLog("This Is a message", Ralvaria.Utilities.Logging.LOG_TYPE.LOG_ERROR, Ralvaria.Utilities.Logging.LOG_SOURCE.LOG_LOCAL)
     End Sub
 
     Private Sub btnAcknowledgeAll_Click(sender As Object, e As EventArgs) Handles btnAcknowledgeAll.Click
@@ -210,10 +210,16 @@ Public Class frmAlerts
     End Sub
 
     Private Sub dgvAlerts_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvAlerts.CellContentClick
-        If m_bLoading = False Then
-            ' A checkbox cell's edit is otherwise committed only when the cell loses focus.
-            ' Committing on the click makes CellValueChanged fire straight away.
-            dgvAlerts.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        If m_bLoading = False AndAlso e.ColumnIndex = dgvAlerts.Columns("colAcknowledged").Index Then
+            ' A checkbox cell's edit is otherwise committed only when the cell loses focus. The
+            ' clicked value is set on the cell out of edit mode, within the row's own edit, so that
+            ' CellValueChanged fires straight away and the acknowledged filter hides the row only
+            ' after it. (Mono's grid commits into the row outside its edit: the filter dropped the
+            ' row mid-edit, no CellValueChanged came, and the value went to the next rows.)
+            Dim bValue As Boolean = dgvAlerts.Item(e.ColumnIndex, e.RowIndex).EditedFormattedValue
+            dgvAlerts.CancelEdit()
+            CType(dgvAlerts.Rows(e.RowIndex).DataBoundItem, DataRowView).BeginEdit()
+            dgvAlerts.Item(e.ColumnIndex, e.RowIndex).Value = bValue
         End If
     End Sub
 
@@ -232,10 +238,11 @@ Public Class frmAlerts
             Try
                 bHideRecord = g_cXPEAPIService.UpdateAlerts(val, id)
                 ' The row is removed only when the service returns True and the alert was checked.
-                ' Unchecking leaves it in place.
+                ' Unchecking leaves it in place. It is deleted from the bound view, which is what the
+                ' grid's RemoveAt does (Mono's RemoveAt of a row within its edit left the grid broken).
                 If bHideRecord = True Then
                     If val = True Then
-                        dgvAlerts.Rows.RemoveAt(e.RowIndex)
+                        CType(dgvAlerts.Rows(e.RowIndex).DataBoundItem, DataRowView).Delete()
                     End If
                 End If
 
@@ -275,20 +282,24 @@ Public Class frmAlerts
         dtAlerts.Columns.Add("alert_source")
         dtAlerts.Columns.Add("timestamp_local")
         dtAlerts.Columns.Add("acknowledged_flags")
+        dtAlerts.Columns.Add("id")
+        dtAlerts.Columns.Add("alert_type")
 
         If Not lstAlerts Is Nothing Then
             For Each alertData As AlertData In lstAlerts
                 ' Any positive flag value counts as acknowledged.
                 Dim alert As Boolean = alertData.acknowledged_flags > 0
 
-                Dim row(4) As String
+                Dim row(6) As String
 
                 row(0) = alertData.name
                 row(1) = alertData.description
                 row(2) = alertData.alert_source
-                row(3) = alertData.timestamp.ToString
+                row(3) = alertData.timestamp.ToLocalTime.ToString
                 ' The Boolean becomes "True" or "False" in the String array.
                 row(4) = alert
+                row(5) = alertData.id
+                row(6) = alertData.alert_source_type
 
                 dtAlerts.Rows.Add(row)
             Next
@@ -326,6 +337,8 @@ Public Class frmAlerts
                     row("alert_source") = alertData.alert_source
                     row("acknowledged_flags") = alert
                     row("timestamp_local") = alertData.timestamp.ToLocalTime.ToString()
+                    row("id") = alertData.id
+                    row("alert_type") = alertData.alert_source_type
 
                     ' Each row goes in at index 0, so the last alert in lstAlerts ends up at the
                     ' top. For a list A, B, C the order is C, B, A.

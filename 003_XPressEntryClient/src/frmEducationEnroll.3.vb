@@ -262,7 +262,7 @@ Partial Public Class frmEducationEnroll
 
         Dim sErr As String = ""
 
-        ' Nothing changes when the user answered No or the delete failed.
+        ' Nothing changes when the user declines or the delete fails.
         If Not DeleteUser(sErr) Then Return
         ' The flag is raised while clearing so that cboRoles_SelectedIndexChanged does not treat
         ' the reset as a user edit and change the access group.

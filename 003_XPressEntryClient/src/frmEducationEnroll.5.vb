@@ -49,10 +49,11 @@ Partial Public Class frmEducationEnroll
 		Try
 			bGoodData = g_cXPEAPIService.UpdateOrCreateDataObject(m_uData, sErr)
 		Catch ex As Exception
+			bGoodData = False
 			DatabaseLogger.AddToDatabaseLog(sErr)
 		End Try
 
-		' The group needs the user's id: a new user gets it below, with its badge.
+		' A new user gets the access group with the badge below, once the user has an id.
 		If m_uiModeCurrent = UI_MODES.UPDATING AndAlso cboAccessGroup.SelectedIndex > -1 AndAlso bGoodData Then
 			bGoodData = AddAsSingleAccessGroup(m_uData, sErr)
 		End If
@@ -158,7 +159,6 @@ Partial Public Class frmEducationEnroll
 	Private Function AddBadge(ByRef bData As Ralvaria.Models.BadgeData, ByRef sErr As String) As Boolean
 		' An empty badge number counts as success and nothing is saved.
 		If String.IsNullOrEmpty(bData.badge_no) Then Return True
-		' False when the badge was not saved.
 		Try
 			If Not g_cXPEAPIService.UpdateOrCreateDataObject(bData, sErr) Then Return False
 		Catch ex As Exception

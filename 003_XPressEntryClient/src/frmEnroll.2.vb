@@ -420,8 +420,9 @@ Partial Public Class frmEnroll
                     sActiveDate = ""
                 End If
 
-                ' The values must follow the grid's column order, as in FillBadgesGrid.
-                Dim bdRow() As String = {bd.external_id, bd.id, bd.badge_no, bd.badge_field_data_1, bd.badge_field_data_2, bd.badge_field_data_3, sActiveDate, sExpiredDate, bd.invalid, "", bd.facility_code}
+                ' The first values follow the grid's column order (external id, row id, badge); the
+                ' columns after them are written again by name below.
+                Dim bdRow() As String = {bd.external_id, bd.id, bd.badge_no, sActiveDate, sExpiredDate, bd.invalid, "", bd.facility_code}
 
 
                 ' The handler is detached while the new row is filled so these programmatic cell

@@ -358,23 +358,27 @@ Partial Public Class frmEnroll
 
     Private Sub dgvBadges_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvBadges.CellValueChanged
         If m_bAllowUpdateBadge Then
-            If m_bLoadingRecord = False Then
-                RecordIsDirty()
+            If m_bLoadingRecord = False And m_bRecordDirty = False Then
+                If m_uiModeCurrent = UI_MODES.SELECTING Then UpdateUIForMode(UI_MODES.UPDATING)
 
-                'mark the dataobject as dirty and create a edit (for each change, not only the first)
-                If e.RowIndex <> -1 Then
-                    Dim vBadgeData As BadgeData = GetBadgeDataFromRow(e.RowIndex)
+                m_bRecordDirty = True
 
-                    ' GetBadgeDataFromRow does not read a user id from the grid, so the loaded
-                    ' user's id is set here.
-                    vBadgeData.user_id = m_uData.id
+                RaiseEvent RecordDirty(True)
+            End If
 
-                    ' The row keeps its queued edit, which a later change of the row replaces.
-                    m_lBadgeDataToEdit.Remove(dgvBadges.Rows(e.RowIndex).Tag)
-                    dgvBadges.Rows(e.RowIndex).Tag = vBadgeData
-                    m_lBadgeDataToEdit.Add(vBadgeData)
+            'mark the dataobject as dirty and create a edit (every edit, not only the first one)
+            If m_bLoadingRecord = False AndAlso e.RowIndex <> -1 Then
+                Dim vBadgeData As BadgeData = GetBadgeDataFromRow(e.RowIndex)
 
-                End If
+                ' GetBadgeDataFromRow does not read a user id from the grid, so the loaded
+                ' user's id is set here.
+                vBadgeData.user_id = m_uData.id
+
+                ' The row keeps its queued edit, which a later change of the row replaces.
+                m_lBadgeDataToEdit.Remove(dgvBadges.Rows(e.RowIndex).Tag)
+                dgvBadges.Rows(e.RowIndex).Tag = vBadgeData
+                m_lBadgeDataToEdit.Add(vBadgeData)
+
             End If
         End If
     End Sub

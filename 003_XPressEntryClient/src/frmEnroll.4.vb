@@ -68,7 +68,7 @@ Partial Public Class frmEnroll
         'ADD USER!
         Try
             ' The steps below read m_uData.id for the UDF values, picture, badge, access group and
-            ' zones, so the user record is written first, and they run only when it was.
+            ' zones, so the user record is written first.
             bRes = g_cXPEAPIService.UpdateOrCreateDataObject(m_uData, sErr)
         Catch ex As Exception
             bRes = False

@@ -162,9 +162,9 @@ Public Class frmHostUsers
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         Call LoadUserList()
         Call LoadRolesCombo()
-        ' The first user is selected once the page has its docked size: Mono scrolls a list not yet
-        ' laid out past the item it selects.
-        BeginInvoke(Sub() If lstRecords.Items.Count > 0 Then lstRecords.SelectedIndex = 0)
+        If lstRecords.Items.Count > 0 Then
+            lstRecords.SelectedIndex = 0
+        End If
         m_bLoading = False
     End Sub
     Private Sub lstRecords_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstRecords.SelectedIndexChanged
@@ -216,9 +216,8 @@ Public Class frmHostUsers
             Try
                 If IsNumeric(ToolStripTextBoxCurrentRecord.Text) Then
                     Dim iTextBoxValue As Integer = CInt(ToolStripTextBoxCurrentRecord.Text)
-                    ' The page of ILIMIT records that holds the record: entering 1500 gives page 1
-                    ' (records 1001 to 2000), entering 1000 gives page 0.
-                    m_iCurrentPage = (iTextBoxValue - 1) \ ILIMIT
+                    ' The page of ILIMIT users that holds the typed record number (1 is the first).
+                    m_iCurrentPage = Math.Max(iTextBoxValue - 1, 0) \ ILIMIT
 
                 End If
                 LoadUserList()

@@ -148,13 +148,13 @@ Module modServiceInterface
             UpdateSettingsFromEvent(settings)
 
             Dim frm As System.Windows.Forms.Form = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_ACTIVITY)
-            ' Only a change to TileImageSize rebuilds the shared image list. The image list is
-            ' unbound before the shared list is disposed and set up again. Any exception here is
+            ' Only a change to TileImageSize rebuilds the shared image list. The open muster and
+            ' occupancy pages unbind it before the shared list is disposed and set up again. Any exception here is
             ' swallowed so that the page notifications below still run.
             Try
                 If settings.GetChangedSettings.ContainsKey("TileImageSize") Then
-                    DirectCast(frm, frmMuster).UnbindImageList()
-                    DirectCast(frm, frmOccupancy).UnbindImageList()
+                    DirectCast(GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_MUSTER), frmMuster)?.UnbindImageList()
+                    DirectCast(GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_OCCUPANCY), frmOccupancy)?.UnbindImageList()
                     cSharedClientHelpers.DisposeSharedClientImageList()
                     cSharedClientHelpers.SetupSharedClientImageList(settings)
                 End If
@@ -293,6 +293,8 @@ Module modServiceInterface
 
     Private Sub DataObjectsChangedHandler(lst As List(Of BaseData))
         Dim frm As System.Windows.Forms.Form = Nothing
+        ' The live pages' shared lookups (users, companies, readers, zones, doors) first.
+        cSharedClientHelpers.DataObjectsChangedHandler(lst)
         ' if Occupancy form is loaded, tell it to update the badge activity
         frm = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_OCCUPANCY)
         If frm IsNot Nothing Then
@@ -324,6 +326,7 @@ Module modServiceInterface
     ''' </summary>
     Public Sub ActivityCreatedHandler(ByVal lst As List(Of ActivityData))
         Dim frm As System.Windows.Forms.Form = Nothing
+        cSharedClientHelpers.ActivityCreatedHandler(lst)
         'If the event handlers are loaded then call their handlers
         frm = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_ACTIVITY)
         If frm IsNot Nothing Then
@@ -354,6 +357,7 @@ Module modServiceInterface
     ''' </summary>
     Public Sub UserZoneChangedHandler(lst As List(Of UserLastZoneData))
         Dim frm As System.Windows.Forms.Form = Nothing
+        cSharedClientHelpers.UserZoneChangedHandler(lst)
         frm = GetExistingForm(XPressEntry.modGuardSharedEnums.GUARD_PAGES.GUARD_PAGE_MUSTER)
         If frm IsNot Nothing Then
             DirectCast(frm, frmMuster).UserZoneChangedHandler(lst)

@@ -30,7 +30,7 @@ Partial Public Class cXPEServer
 	Public Function GetDataObjectAndDepedencies(ByVal adt As ApplicationDataTypes, ByVal bShowDeletedRecords As Boolean, ByVal bRecordDeleted As Boolean, ByRef bd As BaseData, ByRef sErr As String) As Boolean Implements IXPressEntryAPI.GetDataObjectAndDepedencies
 		Dim t As Type = ModelTypeOf(adt)
 		Dim rec As BaseData = GetRecord(t, bd.id)
-		If rec Is Nothing OrElse Not (bRecordDeleted OrElse String.IsNullOrEmpty(rec.deleted_at)) Then
+		If rec Is Nothing OrElse Not (bRecordDeleted OrElse bShowDeletedRecords OrElse String.IsNullOrEmpty(rec.deleted_at)) Then
 			sErr = "There is no " & If(rec Is Nothing, "", "live ") & adt.ToString & " with id " & bd.id
 			Return False
 		End If
@@ -40,7 +40,7 @@ Partial Public Class cXPEServer
 			For Each dep In deps
 				Dim iValue As Integer = CInt(t.GetField(dep.sParentField).GetValue(rec))
 				If iValue < 1 Then Continue For
-				For Each child As BaseData In ReadRecords(dep.t, "SELECT * FROM """ & TableOf(dep.t) & """ WHERE """ & dep.sColumn & """ = @p0" & If(bShowDeletedRecords, "", " AND deleted_at IS NULL") & " ORDER BY id", iValue)
+				For Each child As BaseData In ReadRecords(dep.t, "SELECT * FROM """ & TableOf(dep.t) & """ WHERE """ & dep.sColumn & """ = @p0" & If(bShowDeletedRecords AndAlso bRecordDeleted, "", " AND deleted_at IS NULL") & " ORDER BY id", iValue)
 					rec.lstDependencies.Add(New BaseDataDependency(child))
 				Next
 			Next
@@ -75,8 +75,9 @@ Partial Public Class cXPEServer
 	End Function
 
 	''' <summary>
-	''' Puts the record as now stored into the feed under sEvent (so no password travels), and the
-	''' live user-defined fields when it is one. False with sErr when there is no such record.
+	''' Puts the record as now stored into the feed under sEvent (so no password travels), an
+	''' event's id under OnEventModified, and the live user-defined fields when it is one. False
+	''' with sErr when there is no such record.
 	''' </summary>
 	Private Function Changed(ByVal t As Type, ByVal iID As Integer, ByVal sEvent As String, Optional ByRef sErr As String = "") As Boolean
 		Dim rec As BaseData = GetRecord(t, iID)
@@ -85,6 +86,7 @@ Partial Public Class cXPEServer
 			Return False
 		End If
 		Publish(sEvent, New List(Of BaseData) From {rec})
+		If TypeOf rec Is EventData Then Publish("OnEventModified", iID)
 		If TypeOf rec Is UDFData Then Publish("OnUDFsUpdated", ReadRecords(GetType(UDFData), "SELECT * FROM udfs WHERE deleted_at IS NULL ORDER BY display_index").Cast(Of UDFData).ToList)
 		Return True
 	End Function
