@@ -327,15 +327,15 @@ Public Class frmHostUsers
         Dim iNewTotal As Integer = 0
         Dim iReturnCode As String = ""
         Dim iRecs As List(Of UserData) = Nothing
-        Dim iLimit As Int32 = -1
+        Dim iOffset As Int32 = -1
 
         ' GetUsers takes a record offset: page 2 becomes 2000.
-        iLimit = CInt(m_iCurrentPage * ILIMIT)
+        iOffset = CInt(m_iCurrentPage * ILIMIT)
         Try
 
             Dim sFilter As String = BuildFilterString()
 
-            iRecs = g_cXPEAPIService.GetUsers(ILIMIT, iLimit, iUserID, iReturnCode, sFilter, iNewTotal, False)
+            iRecs = g_cXPEAPIService.GetUsers(ILIMIT, iOffset, iUserID, iReturnCode, sFilter, iNewTotal, False)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(ex.Message, LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
 
