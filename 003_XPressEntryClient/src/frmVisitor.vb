@@ -162,7 +162,7 @@ Public Class frmVisitor
             Dim listOfBadges As New List(Of String)
             Dim sErr As String = ""
 
-            If numSelected >= 0 Then
+            If numSelected > 0 Then
 
                 If MsgBox("Are you sure you want to delete " & numSelected & " badge(s) from " & name & "?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
@@ -243,7 +243,7 @@ Public Class frmVisitor
                             bRes = g_cXPEAPIService.AddVisitorToUser(uID, sFirstName, sLastName, iBadge, vd, sErr)
                             If bRes And vd IsNot Nothing Then
                                 Dim u As New ItemWithID(vd.full_name(), vd.id)
-                                RaiseEvent UserUpdated(vd.id, vd.full_name())
+                                RaiseEvent UserAdded(vd.id)
                             End If
                         Else
                             bRes = g_cXPEAPIService.SetTempBadgeToUser(uID, iBadge, sErr)
@@ -316,8 +316,8 @@ Public Class frmVisitor
                     Exit Sub
                 End If
             Else
-                ' Passing -1 as the user unassigns the badge. The loop stops at the first failure
-                ' and leaves the grid as it was; nothing here reloads it.
+                ' Passing -1 as the user unassigns the badge. The loop stops at the first failure;
+                ' the grid is then reloaded.
                 For iRow As Integer = dgvBadges.Rows.Count - 1 To 0 Step -1
                     If bCanBeVisitor Or dgvBadges.Rows.Item(iRow).Selected Then
                         iBadge = CInt(dgvBadges.Rows.Item(iRow).Cells("colBadgeId").Value)
@@ -332,6 +332,7 @@ Public Class frmVisitor
                         End If
                     End If
                 Next
+                LoadSelectedUserRecord(uID)
             End If
         End If
     End Sub
@@ -355,7 +356,7 @@ Public Class frmVisitor
 
                 ' The date is turned into a string and parsed back with Unspecified kind, which
                 ' ToLocalTime treats as UTC. The stored value is therefore assumed to be UTC.
-                Dim sActivateDate As String = badge.activation_date
+                Dim sActivateDate As String = badge.activation_date.ToString
                 If Not String.IsNullOrEmpty(sActivateDate) Then
                     Dim dUTC As DateTime = Convert.ToDateTime(sActivateDate)
                     Dim dLCL As DateTime = dUTC.ToLocalTime
@@ -371,7 +372,7 @@ Public Class frmVisitor
                     badge.expiration_date = New DateTime(2030, 1, 1).ToUniversalTime
                 End If
 
-                Dim sExpirationDate As String = badge.expiration_date
+                Dim sExpirationDate As String = badge.expiration_date.ToString
                 If Not String.IsNullOrEmpty(sExpirationDate) Then
                     Dim dUTC As DateTime = Convert.ToDateTime(sExpirationDate)
                     Dim dLCL As DateTime = dUTC.ToLocalTime

@@ -112,8 +112,9 @@ Partial Public Class cXPEServer
 	End Function
 
 	''' <summary>
-	''' Checks in a visitor of the host iUserID: a new user (is_visitor, host_id, start_date now)
-	''' named sFirstName sLastName, given the badge iBadgeID. vd is the visitor.
+	''' Checks in a visitor of the host iUserID: a new user (is_visitor, host_id, start_date now, the
+	''' host's role, so the pages that list users by role list it) named sFirstName sLastName, given
+	''' the badge iBadgeID. vd is the visitor.
 	''' </summary>
 	Public Function AddVisitorToUser(ByVal iUserID As Integer, ByVal sFirstName As String, ByVal sLastName As String, ByVal iBadgeID As Integer, ByRef vd As VisitorData, ByRef sErr As String) As Boolean
 		Dim host As UserData = GetRecord(GetType(UserData), iUserID)
@@ -121,7 +122,7 @@ Partial Public Class cXPEServer
 			sErr = "There is no host with id " & iUserID
 			Return False
 		End If
-		Dim visitor As New VisitorData With {.first_name = sFirstName, .last_name = sLastName, .is_visitor = True, .host_id = iUserID, .start_date = Date.UtcNow}
+		Dim visitor As New VisitorData With {.first_name = sFirstName, .last_name = sLastName, .is_visitor = True, .host_id = iUserID, .role_id = host.role_id, .start_date = Date.UtcNow}
 		UpdateOrCreateDataObject(visitor, sErr)
 		If Not SetTempBadgeToUser(visitor.id, iBadgeID, sErr) Then Return False
 		vd = visitor
