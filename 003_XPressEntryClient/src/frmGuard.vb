@@ -25,10 +25,6 @@ Public Class frmGuard
     ''' </summary>
     Dim m_liAllUsers As New List(Of ItemWithID)
     Dim m_liAllFields As New List(Of ItemWithIDAndType)
-    ''' <summary>
-    ''' Used only by the record-number jump.
-    ''' </summary>
-    Dim m_iPageSize As Integer = 200
     Dim m_bLoading As Object = True
     ''' <summary>
     ''' Only the constructor switches this to ISSUE_BADGE. The visitor buttons are toggled per
@@ -128,7 +124,7 @@ Public Class frmGuard
 
                 'start date
                 dtpCheckInTime.SuspendLayout()
-                If Not String.IsNullOrEmpty(selectedUserInfo.start_date) Then
+                If selectedUserInfo.start_date.HasValue AndAlso Not String.IsNullOrEmpty(selectedUserInfo.start_date) Then
                     ' A start date on or before 1 Jan 1970 is shown as the current time.
                     If selectedUserInfo.start_date <= New DateTime(1970, 1, 1) Then
                         selectedUserInfo.start_date = DateTime.Now
@@ -146,7 +142,7 @@ Public Class frmGuard
 
                 'end date
                 dtpCheckOutTime.SuspendLayout()
-                If Not String.IsNullOrEmpty(selectedUserInfo.end_date) Then
+                If selectedUserInfo.end_date.HasValue AndAlso Not String.IsNullOrEmpty(selectedUserInfo.end_date) Then
                     If selectedUserInfo.end_date <= New DateTime(1970, 1, 1) Then
                         ' An end date on or before 1 Jan 1970 is shown as 1 Jan 2030.
                         selectedUserInfo.end_date = New DateTime(2030, 1, 1)
@@ -252,7 +248,7 @@ Public Class frmGuard
             For Each badge In listOfBadges
                 Dim dtActivated As DateTime
                 Dim dtExpired As DateTime
-                Dim activation_date As String = badge.activation_date.Value
+                Dim activation_date As String = badge.activation_date.ToString
                 If Not String.IsNullOrEmpty(activation_date) Then
                     dtActivated = Convert.ToDateTime(activation_date)
                     activation_date = dtActivated.ToLocalTime().ToLongDateString()
@@ -265,7 +261,7 @@ Public Class frmGuard
                     badge.expiration_date = New DateTime(2030, 1, 1).ToUniversalTime
                 End If
 
-                expired_date = badge.expiration_date.Value
+                expired_date = badge.expiration_date.ToString
                 If Not String.IsNullOrEmpty(expired_date) Then
                     dtExpired = Convert.ToDateTime(expired_date)
                     expired_date = dtExpired.ToLocalTime().ToLongDateString()
@@ -314,7 +310,7 @@ Public Class frmGuard
             Dim dtCheckInTime As Date
             Dim dtCheckOutTime As Date
             ' A blank picker means no date. Check-in then defaults to now, and check-out to
-            ' DateTime.MinValue, which is later sent as an empty expiration string.
+            ' DateTime.MinValue, which later leaves the expiration empty.
             If dtpCheckInTime.Text.Trim <> "" Then 'Does control have a text = date set
                 dtCheckInTime = dtpCheckInTime.Value
             Else
@@ -342,7 +338,7 @@ Public Class frmGuard
 
             newBadge.user_id = selectedItemWithID.ID
             newBadge.activation_date = checkintime
-            newBadge.expiration_date = checkouttime
+            If checkouttime <> "" Then newBadge.expiration_date = checkouttime
             newBadge.badge_no = sNewBadgeNo
             newBadge.badge_type_id = BADGE_TYPES.PERMANENT
             Dim bSaved As Boolean
@@ -402,7 +398,7 @@ Public Class frmGuard
             Dim liBadgesToNotDelete As New List(Of String)
 
             'Confirm that user wants to delete the badge in regards
-            If iNumSelected >= 0 Then
+            If iNumSelected > 0 Then
                 If MsgBox("Are you sure you want to delete " & iNumSelected & " badge(s) from " & sUsersName & "?", vbYesNo) = vbYes Then
                     ' Rows are walked from last to first so RemoveAt does not shift rows that are
                     ' still to be visited. The loop stops once as many badges have been deleted as
@@ -445,8 +441,9 @@ Public Class frmGuard
                     'reload user list
                     LoadUserList()
                     ' Reselects by position after the rebuilt, sorted list is loaded, not by user
-                    ' id.
-                    lstRecords.SelectedIndex = iSelectedIndex
+                    ' id, when the list still reaches that position (a search by the deleted
+                    ' badge's number no longer lists its owner).
+                    If iSelectedIndex < lstRecords.Items.Count Then lstRecords.SelectedIndex = iSelectedIndex
                     Update()
                 End If 'message
             End If
@@ -464,8 +461,8 @@ Public Class frmGuard
 
 
     ''' <summary>
-    ''' Clears both search lists and the detail panel. Then it loads users up to the saved limit,
-    ''' their UDF values, and all badge numbers, and finally repopulates the list.
+    ''' Clears both search lists and the detail panel. Then it loads the current page of users (the
+    ''' saved limit a page), their UDF values, and all badge numbers, and finally repopulates the list.
     ''' </summary>
     Private Sub LoadUserList()
         m_liAllUsers.Clear()
@@ -485,10 +482,11 @@ Public Class frmGuard
         Dim lUserList As List(Of UserData) = Nothing
         Try
             Dim filters As String = ""
+            If m_iCurrentPage < 0 Then m_iCurrentPage = 0
             If Not chkShowUsersWOBadge.Checked Then
-                filters &= "(SELECT TOP 1 id as badge_id FROM badges WHERE u.id = user_id AND deleted_at IS NOT NULL) <> NULL"
+                filters &= "(SELECT TOP 1 id as badge_id FROM badges WHERE u.id = user_id AND deleted_at IS NULL) IS NOT NULL"
             End If
-            lUserList = g_cXPEAPIService.GetUsers(My.Settings.UserLimit, iBadgeTypeId, iUserID, sException, filters, -1, False)
+            lUserList = g_cXPEAPIService.GetUsers(My.Settings.UserLimit, m_iCurrentPage * My.Settings.UserLimit, iUserID, sException, filters, -1, True)
 
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(ex.Message, LOG_TYPE.CRITICAL, LOG_SOURCE.SYSTEM)
@@ -520,7 +518,7 @@ Public Class frmGuard
                         Next
 
                         'add to m_liAllFields
-                        m_liAllFields.Add(New ItemWithIDAndType(udf.value, user.id, udfinfo.name))
+                        If udfinfo IsNot Nothing Then m_liAllFields.Add(New ItemWithIDAndType(udf.value, user.id, udfinfo.name))
                     Next udf
                 End If
 
@@ -687,15 +685,11 @@ Public Class frmGuard
                 Try
                     If IsNumeric(Me.ToolStripTextBoxCurrentRecord.Text) Then 'have to be a numeric value
                         Dim ilndex As Integer = CType(Me.ToolStripTextBoxCurrentRecord.Text, Integer)
-                        ' Rounds the typed record number down to a page boundary, then turns it
-                        ' into a page index. With a page size of 200, entering 450 gives 400, then
-                        ' 401, then 401 / 200 - 1 = 1.005, which is stored as 1. Text that is not
-                        ' numeric leaves the page unchanged, but the list still reloads.
-                        ilndex -= ilndex Mod m_iPageSize
-                        ilndex += 1
-
-                        'Page to set current offset to
-                        m_iCurrentPage = (ilndex / m_iPageSize) - 1
+                        ' The page that holds the typed record number; a page holds the saved
+                        ' user limit. With a limit of 200, entering 450 gives page 2 (records 401
+                        ' to 600). Text that is not numeric leaves the page unchanged, but the
+                        ' list still reloads.
+                        m_iCurrentPage = (ilndex - 1) \ My.Settings.UserLimit
                     End If
 
                     LoadUserList()
@@ -843,6 +837,7 @@ Public Class frmGuard
                     ' After removal, the item now at the same position is selected; otherwise the
                     ' last item, otherwise nothing.
                     lstRecords.Items.Remove(userItem)
+                    m_liAllUsers.Remove(userItem)
                     'reselect an item
                     If lstRecords.Items.Count > iIndex Then
                         lstRecords.SelectedItem = lstRecords.Items(iIndex)
