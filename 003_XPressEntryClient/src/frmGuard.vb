@@ -486,6 +486,7 @@ Public Class frmGuard
             If Not chkShowUsersWOBadge.Checked Then
                 filters &= "(SELECT TOP 1 id as badge_id FROM badges WHERE u.id = user_id AND deleted_at IS NULL) IS NOT NULL"
             End If
+            ' The paging buttons choose the page of UserLimit users.
             lUserList = g_cXPEAPIService.GetUsers(My.Settings.UserLimit, m_iCurrentPage * My.Settings.UserLimit, iUserID, sException, filters, -1, True)
 
         Catch ex As Exception

@@ -243,7 +243,7 @@ Public Class frmVisitor
                             bRes = g_cXPEAPIService.AddVisitorToUser(uID, sFirstName, sLastName, iBadge, vd, sErr)
                             If bRes And vd IsNot Nothing Then
                                 Dim u As New ItemWithID(vd.full_name(), vd.id)
-                                RaiseEvent UserAdded(vd.id)
+                                RaiseEvent ReloadUserList()
                             End If
                         Else
                             bRes = g_cXPEAPIService.SetTempBadgeToUser(uID, iBadge, sErr)
@@ -317,7 +317,7 @@ Public Class frmVisitor
                 End If
             Else
                 ' Passing -1 as the user unassigns the badge. The loop stops at the first failure;
-                ' the grid is then reloaded.
+                ' the record is then read again, so the grid shows the badges still held.
                 For iRow As Integer = dgvBadges.Rows.Count - 1 To 0 Step -1
                     If bCanBeVisitor Or dgvBadges.Rows.Item(iRow).Selected Then
                         iBadge = CInt(dgvBadges.Rows.Item(iRow).Cells("colBadgeId").Value)
@@ -332,7 +332,7 @@ Public Class frmVisitor
                         End If
                     End If
                 Next
-                LoadSelectedUserRecord(uID)
+                LoadSelectedUserRecord(m_uData.id)
             End If
         End If
     End Sub

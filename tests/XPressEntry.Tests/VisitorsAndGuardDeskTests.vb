@@ -62,14 +62,6 @@ Public Class VisitorsAndGuardDeskTests
 		o.GetType.GetMethod(sMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
 	End Sub
 
-	Private Shared Sub WaitFor(ByVal bDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 20)
-		Dim dtEnd As Date = Now.AddSeconds(iSeconds)
-		While Not bDone() AndAlso Now < dtEnd
-			Application.DoEvents()
-			Thread.Sleep(20)
-		End While
-	End Sub
-
 	Private Shared Function Names(ByVal lst As ListBox) As String()
 		Return lst.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray
 	End Function
@@ -117,27 +109,15 @@ Public Class VisitorsAndGuardDeskTests
 		m_tmr = New Windows.Forms.Timer With {.Interval = 50}
 		m_tmr.Start()
 		AddHandler Application.ThreadException, m_ehErrors
-		XPressEntryClient.My.MySettings.Default.SettingsUpdated = True
-		XPressEntryClient.My.MySettings.Default.SynchronizerMachineName = "localhost:" & srv.Port
 		XPressEntryClient.My.MySettings.Default.FormLocations = "" ' no pages docked again from an earlier layout
-		Dim frm As New frmLogin
-		frm.Show()
-		WaitFor(Function() frm.btnLogin.Enabled)
-		frm.txtUserName.Text = "admin"
-		frm.txtPassword.Text = cTestServer.ADMIN_PASSWORD
-		frm.btnLogin.PerformClick()
-		WaitFor(Function() g_frmMDIHost IsNot Nothing AndAlso g_frmMDIHost.Visible)
-		Return frm
+		Return ClientTests.LogIn(srv)
 	End Function
 
 	Private Sub StopClient(ByVal frm As frmLogin)
 		m_tmr.Dispose()
 		RemoveHandler Application.ThreadException, m_ehErrors
 		XPressEntryClient.My.MySettings.Default.UserLimit = 1000
-		XPressEntryClient.modGuard.LogOut()
-		g_bExitApp = True
-		frm.Close()
-		g_cXPEAPIService = Nothing
+		ClientTests.LogOut(frm)
 	End Sub
 
 	Private Shared Function OpenPage(ByVal gp As GUARD_PAGES, ByVal sMenuText As String) As Form
@@ -174,7 +154,8 @@ Public Class VisitorsAndGuardDeskTests
 				PickTempBadge("T2", "Vera", "Guest")
 				v.btnCheckInVisitor.PerformClick()
 				Assert.Equal({"Guest, Vera", "Host, Alice", "Jones, Carol", "Smith, Bob"}, Names(host.lstRecords))
-				Assert.Equal("Guest, Vera", host.lstRecords.SelectedItem.ToString)
+				Assert.Equal("Host, Alice", host.lstRecords.SelectedItem.ToString)
+				host.lstRecords.SelectedIndex = 0
 				Assert.Contains("Host:Host, Alice", v.txtOtherInfo.Text)
 				Assert.Equal({"T2"}, Badges(v.dgvBadges))
 				Answer(DialogResult.Yes)
