@@ -356,7 +356,7 @@ Public Class frmVisitor
 
                 ' The date is turned into a string and parsed back with Unspecified kind, which
                 ' ToLocalTime treats as UTC. The stored value is therefore assumed to be UTC.
-                Dim sActivateDate As String = badge.activation_date
+                Dim sActivateDate As String = badge.activation_date.ToString
                 If Not String.IsNullOrEmpty(sActivateDate) Then
                     Dim dUTC As DateTime = Convert.ToDateTime(sActivateDate)
                     Dim dLCL As DateTime = dUTC.ToLocalTime
@@ -372,7 +372,7 @@ Public Class frmVisitor
                     badge.expiration_date = New DateTime(2030, 1, 1).ToUniversalTime
                 End If
 
-                Dim sExpirationDate As String = badge.expiration_date
+                Dim sExpirationDate As String = badge.expiration_date.ToString
                 If Not String.IsNullOrEmpty(sExpirationDate) Then
                     Dim dUTC As DateTime = Convert.ToDateTime(sExpirationDate)
                     Dim dLCL As DateTime = dUTC.ToLocalTime
