@@ -1,7 +1,6 @@
 Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
-Imports System.Threading
 Imports System.Windows.Forms
 Imports Ralvaria.Models.modXPEModelDataTypes
 Imports XPressEntry
@@ -17,15 +16,13 @@ Public Class UsersTests
 	''' <summary>The client logged in as admin against srv, its main window shown; Dispose logs out.</summary>
 	Private Class cClient
 		Implements IDisposable
-		Private ReadOnly m_frmLogin As New frmLogin
+		Private ReadOnly m_frmLogin As frmLogin
 		''' <summary>Closes a message box no test answers (a broken job then fails its test, not hangs it).</summary>
 		Private ReadOnly m_tmrUnanswered As New System.Windows.Forms.Timer With {.Interval = 2000}
 		Private m_lstSeen As New List(Of Form)
 
 		Public Sub New(ByVal srv As cTestServer)
 			With XPressEntryClient.My.MySettings.Default
-				.SettingsUpdated = True
-				.SynchronizerMachineName = "localhost:" & srv.Port
 				.LastRoleAdded = -1
 				.LastCompanyAdded = -1
 				.LastAccessGroupAdded = -1
@@ -39,56 +36,22 @@ Public Class UsersTests
 												  m_lstSeen = lstBoxes
 											  End Sub
 			m_tmrUnanswered.Start()
-			m_frmLogin.Show()
-			WaitFor(Function() m_frmLogin.btnLogin.Enabled)
-			m_frmLogin.txtUserName.Text = "admin"
-			m_frmLogin.txtPassword.Text = cTestServer.ADMIN_PASSWORD
-			m_frmLogin.btnLogin.PerformClick()
-			WaitFor(Function() g_frmMDIHost IsNot Nothing AndAlso g_frmMDIHost.Visible)
+			m_frmLogin = ClientTests.LogIn(srv)
 		End Sub
 
 		''' <summary>Opens the page of the View menu item sMenu and gives it once its first user is shown.</summary>
 		Public Function Page(ByVal sMenu As String, ByVal gp As GUARD_PAGES) As frmHostUsers
 			g_frmMDIHost.SwitchViewToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(mi) mi.Text = sMenu).PerformClick()
 			Dim host As frmHostUsers = GetExistingForm(gp)
-			WaitFor(Function() host.lstRecords.SelectedIndex >= 0)
+			ClientTests.WaitFor(Function() host.lstRecords.SelectedIndex >= 0)
 			Return host
 		End Function
 
 		Public Sub Dispose() Implements IDisposable.Dispose
 			m_tmrUnanswered.Dispose()
-			XPressEntryClient.modGuard.LogOut()
-			g_bExitApp = True
-			m_frmLogin.Close()
-			g_cXPEAPIService = Nothing
+			ClientTests.LogOut(m_frmLogin)
 		End Sub
 	End Class
-
-	Private Shared Sub WaitFor(ByVal bDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 10)
-		Dim dtEnd As Date = Now.AddSeconds(iSeconds)
-		While Not bDone() AndAlso Now < dtEnd
-			Application.DoEvents()
-			Thread.Sleep(20)
-		End While
-	End Sub
-
-	''' <summary>Runs act on the next window that opens (the modal dialog of the action that follows).</summary>
-	Private Shared Sub Answer(ByVal act As Action(Of Form))
-		Dim lstBefore As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
-		Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
-		AddHandler t.Tick, Sub()
-							   Dim frm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not lstBefore.Contains(f))
-							   If frm Is Nothing Then Return
-							   t.Dispose()
-							   Try
-								   act(frm)
-							   Catch ex As Exception
-								   Console.WriteLine("Answering " & frm.Text & ": " & ex.ToString)
-								   frm.Close() ' the test goes on and fails, not hangs
-							   End Try
-						   End Sub
-		t.Start()
-	End Sub
 
 	Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
 		Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
@@ -99,12 +62,17 @@ Public Class UsersTests
 		AllControls(frm).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = sText).PerformClick()
 	End Sub
 
+	''' <summary>Does act on the next window of the type named sType (a modal dialog).</summary>
+	Private Shared Sub Answer(ByVal sType As String, ByVal act As Action(Of Form))
+		AlarmsReaderStatusCameraTests.WhenShown(sType, act)
+	End Sub
+
 	''' <summary>Answers the badge dialog (frmAddBadge) of the next action with badge number sNo.</summary>
 	Private Shared Sub AnswerBadge(ByVal sNo As String)
-		Answer(Sub(d)
-				   DirectCast(d, XPressEntryForms.frmAddBadge).txtBadge.Text = sNo
-				   DirectCast(d, XPressEntryForms.frmAddBadge).btnOK.PerformClick()
-			   End Sub)
+		Answer("frmAddBadge", Sub(d)
+								  DirectCast(d, XPressEntryForms.frmAddBadge).txtBadge.Text = sNo
+								  DirectCast(d, XPressEntryForms.frmAddBadge).btnOK.PerformClick()
+							  End Sub)
 	End Sub
 
 	Private Shared Sub SelectByName(ByVal cbo As ComboBox, ByVal sName As String)
@@ -158,7 +126,7 @@ Public Class UsersTests
 				frm.btnAdd.PerformClick()
 				frm.txtFirstName.Text = "Carl"
 				frm.txtLastName.Text = "Diaz"
-				Answer(Sub(d)
+				Answer("frmInputBox", Sub(d)
 						   AllControls(d).OfType(Of TextBox).First.Text = "Globex"
 						   Press(d, "OK")
 					   End Sub)
@@ -169,7 +137,7 @@ Public Class UsersTests
 				frm.flpUDF.Controls.Cast(Of Control).First(Function(c) locker.id.Equals(TryCast(c.Tag, UDFData)?.id)).Controls.OfType(Of TextBox).First(Function(t) "VALUE".Equals(t.Tag)).Text = "L-12"
 				frm.txtBadgeNumber.Text = "2002"
 				frm.CaptureNewImageToolStripMenuItem.PerformClick()
-				WaitFor(Function() frm.picVideoPreview.Image IsNot Nothing)
+				ClientTests.WaitFor(Function() frm.picVideoPreview.Image IsNot Nothing)
 				frm.btnCapture.PerformClick() ' snap
 				frm.btnSave.PerformClick()
 
@@ -189,11 +157,12 @@ Public Class UsersTests
 				frm.btnAddUserBadge.PerformClick()
 				AnswerBadge("3004")
 				frm.btnAddUserBadge.PerformClick()
+				frm.dgvBadges.Rows(2).Cells("colInvalid").Value = "Spare" ' a new badge edited again before the save
 				frm.dgvBadges.ClearSelection()
 				frm.dgvBadges.Rows(0).Selected = True
-				Answer(Sub(d) Press(d, "Yes"))
+				Answer("MessageBoxForm", Sub(d) Press(d, "Yes"))
 				frm.btnRemoveUserBadge.PerformClick()
-				Answer(Sub(d)
+				Answer("frmCropImage", Sub(d)
 						   Dim pic As PictureBox = AllControls(d).OfType(Of PictureBox).First
 						   For Each s In {"picImage_MouseDown", "picImage_MouseMove"}
 							   d.GetType.GetMethod(s, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {pic, New MouseEventArgs(MouseButtons.Left, 1, pic.Width \ 2 + If(s.EndsWith("Down"), -40, 40), pic.Height \ 2 + If(s.EndsWith("Down"), -40, 40), 0)})
@@ -217,7 +186,7 @@ Public Class UsersTests
 				File.Delete(sBadgeFile)
 				frm.btnPrintBadge.PerformClick()
 				Assert.True(File.Exists(sBadgeFile))
-				Answer(Sub(d) Press(d, "Yes"))
+				Answer("MessageBoxForm", Sub(d) Press(d, "Yes"))
 				frm.btnDelete.PerformClick()
 				Assert.False(String.IsNullOrEmpty(CType(api.GetDataObject(ApplicationDataTypes.UserData, carl.id, ""), UserData).deleted_at))
 				Assert.Empty(Find(Of BadgeData)(api, "deleted_at IS NULL AND user_id = " & carl.id))
@@ -252,7 +221,7 @@ Public Class UsersTests
 				Assert.Equal("Student", frm.cboAccessGroup.Text)
 				frm.txtBadgeNumber.Text = "5005"
 				Environment.SetEnvironmentVariable("XDG_PICTURES_DIR", sPictures) ' the dialog starts in My Pictures, which must exist
-				Answer(Sub(d) ' Mono's file dialog: the file name box is the combo box beside "File name:"
+				Answer("DialogForm", Sub(d) ' Mono's file dialog: the file name box is the combo box beside "File name:"
 						   Dim lbl As Label = AllControls(d).OfType(Of Label).First(Function(c) c.Text = "File name:")
 						   AllControls(d).OfType(Of ComboBox).First(Function(c) Math.Abs(c.Top - lbl.Top) < 15).Text = sPng
 						   Press(d, "Open")
@@ -277,7 +246,7 @@ Public Class UsersTests
 				Assert.Equal("Lost", Find(Of BadgeData)(api, "user_id = " & dan.id).Single.invalid)
 
 				host.lstRecords.SelectedIndex = 1
-				Answer(Sub(d) Press(d, "No"))
+				Answer("MessageBoxForm", Sub(d) Press(d, "No"))
 				frm.btnDelete.PerformClick()
 				Assert.Equal("Zed", frm.txtFirstName.Text)
 				Assert.True(String.IsNullOrEmpty(CType(api.GetDataObject(ApplicationDataTypes.UserData, zed.id, ""), UserData).deleted_at))
