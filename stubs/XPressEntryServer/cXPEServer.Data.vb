@@ -57,6 +57,11 @@ Partial Public Class cXPEServer
 	''' <summary>Saves bd (bd.id is set when it is created) and tells the clients; a changed user-defined field sends the fields too.</summary>
 	Public Function UpdateOrCreateDataObject(ByVal bd As BaseData, ByRef sErr As String) As Boolean Implements IXPressEntryAPI.UpdateOrCreateDataObject
 		If TypeOf bd Is ReaderData Then ApplyReaderCommands(bd)
+		If TypeOf bd Is UsersUDFsData AndAlso bd.id < 1 Then
+			' A person holds one value per user-defined field: a new value replaces the live one.
+			Dim dt As DataTable = Query("SELECT id FROM users_udfs WHERE user_id = @p0 AND udf_id = @p1 AND deleted_at IS NULL", CType(bd, UsersUDFsData).user_id, CType(bd, UsersUDFsData).udf_id)
+			If dt.Rows.Count > 0 Then bd.id = CInt(dt.Rows(0)("id"))
+		End If
 		SaveRecord(bd)
 		Changed(bd.GetType, bd.id, "DataObjectsChanged")
 		Return True

@@ -49,6 +49,10 @@ Public Class ServerTests
 			Assert.True(user.id > 1)
 			api.UpdateOrCreateDataObject(New BadgeData With {.badge_no = "12345", .user_id = user.id}, sErr)
 			api.UpdateOrCreateDataObject(New UserData With {.first_name = "Bob", .last_name = "Jones"}, sErr)
+			' A person holds one value per user-defined field: a value saved without its id replaces the stored one.
+			api.UpdateOrCreateDataObject(New UsersUDFsData With {.user_id = user.id, .udf_id = 1, .value = "old"}, sErr)
+			api.UpdateOrCreateDataObject(New UsersUDFsData With {.user_id = user.id, .udf_id = 1, .value = "blue"}, sErr)
+			Assert.Equal({"blue"}, api.FindDataObjects(ApplicationDataTypes.UsersUDFsData, "user_id = " & user.id, -1, -1, "", sErr).Select(Function(v) CType(v, UsersUDFsData).value))
 
 			' frmAddEditInfo's user search: frmUsers' filter fields ORed, then the company, badge and UDF EXISTS.
 			Dim Search = Function(s As String) " users.deleted_at IS NULL  AND ( " &
