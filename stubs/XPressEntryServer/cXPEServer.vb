@@ -238,11 +238,6 @@ Partial Public Class cXPEServer
 		Return If(s = "", "", " WHERE " & s)
 	End Function
 
-	''' <summary>The error of a member the stand-in does not answer yet.</summary>
-	Friend Shared Function NotYet(ByVal sMember As String) As Exception
-		Return New NotImplementedException(sMember & " is not yet answered by the stand-in XPressEntry server")
-	End Function
-
 	''' <summary>Salted SHA-256: salt and hash, Base64, joined by ':'.</summary>
 	Private Shared Function HashPassword(ByVal sPassword As String, Optional ByVal abSalt As Byte() = Nothing) As String
 		If abSalt Is Nothing Then
