@@ -205,7 +205,7 @@ Partial Public Class cXPressEntryAPIServiceInterface
 			Try
 				feed = cWireFormat.Parse(Send("feed?after=" & m_lFeedSeq, Nothing))
 			Catch ex As Exception When TypeOf ex Is WebException OrElse TypeOf ex Is Newtonsoft.Json.JsonReaderException
-				' No answer, or an empty one from a server going down: the connection is lost (unhandled on the timer's thread, it ended the program).
+				' No answer, or an empty one from a server going down: the connection is lost (unhandled on the timer's thread, it would end the program).
 				SetConnected(False, CONNECTION_STATUS.FAILED, ex.Message)
 				Return
 			End Try

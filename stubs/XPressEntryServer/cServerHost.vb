@@ -81,7 +81,7 @@ Public Class cServerHost
 			ctx.Response.OutputStream.Write(ab, 0, ab.Length)
 			ctx.Response.Close()
 		Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is HttpListenerException
-			' The client went away before its answer (which ended the server, on a pool thread).
+			' The client went away before its answer (unhandled on a pool thread, it would end the server).
 		End Try
 	End Sub
 
