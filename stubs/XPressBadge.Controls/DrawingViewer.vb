@@ -17,13 +17,12 @@ Imports System.Windows.Forms
 Imports System.Xml.Linq
 
 ''' <summary>
-''' A control that holds one badge layout, draws it, and renders it to a bitmap.
+''' A control that holds one badge layout and renders it to a bitmap.
 ''' </summary>
 Public Class DrawingViewer
     Inherits Control
 
     Private m_xBadge As XElement = Nothing
-    Private m_bmpPreview As Bitmap = Nothing
 
     ''' <summary>
     ''' Field values by name (case ignored) filled into the layout; Nothing shows the fields as
@@ -32,7 +31,6 @@ Public Class DrawingViewer
     Friend Property FieldValues As Dictionary(Of String, Object) = Nothing
 
     Public Sub InitializeComponent()
-        SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
         BackColor = Color.Gray
         Size = New Size(213, 338)
     End Sub
@@ -42,12 +40,12 @@ Public Class DrawingViewer
     ''' False is returned.
     ''' </summary>
     Public Function Parse(sXml As String, ByRef sErr As String) As Boolean
-        SetLayout(Nothing)
+        m_xBadge = Nothing
         Try
             Dim xBadge As XElement = XElement.Parse(sXml)
             If xBadge.Name.LocalName <> "badge" Then Throw New FormatException("The layout's root element must be <badge>.")
             If ReadInt(xBadge, "width", 0) <= 0 OrElse ReadInt(xBadge, "height", 0) <= 0 Then Throw New FormatException("The badge needs a positive width and height.")
-            SetLayout(xBadge)
+            m_xBadge = xBadge
             Return True
         Catch ex As Exception
             sErr = "Badge layout not readable: " & ex.Message
@@ -183,26 +181,6 @@ Public Class DrawingViewer
         Dim iW As Integer = CInt(szImage.Width * dScale), iH As Integer = CInt(szImage.Height * dScale)
         Return New Rectangle(rc.X + (rc.Width - iW) \ 2, rc.Y + (rc.Height - iH) \ 2, iW, iH)
     End Function
-
-    Private Sub SetLayout(xBadge As XElement)
-        m_xBadge = xBadge
-        If m_bmpPreview IsNot Nothing Then m_bmpPreview.Dispose()
-        m_bmpPreview = Nothing
-        Invalidate()
-    End Sub
-
-    Protected Overrides Sub OnPaint(e As PaintEventArgs)
-        MyBase.OnPaint(e)
-        If m_xBadge Is Nothing Then Return
-        If m_bmpPreview Is Nothing Then m_bmpPreview = ToBitmap(True, 96)
-        e.Graphics.DrawImage(m_bmpPreview, FitInto(m_bmpPreview.Size, ClientRectangle))
-    End Sub
-
-    Protected Overrides Sub Dispose(bDisposing As Boolean)
-        If bDisposing AndAlso m_bmpPreview IsNot Nothing Then m_bmpPreview.Dispose()
-        m_bmpPreview = Nothing
-        MyBase.Dispose(bDisposing)
-    End Sub
 
     Private Shared Function ReadInt(xItem As XElement, sName As String, iDefault As Integer) As Integer
         Return CInt(Math.Round(ReadSingle(xItem, sName, iDefault)))
