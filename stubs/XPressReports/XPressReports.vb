@@ -33,11 +33,10 @@ Public Class XPRReportValues
 End Class
 
 ''' <summary>
-''' A report: its name, the folder it was loaded from, and its filters with their default values.
+''' A report: its name and its filters with their default values.
 ''' </summary>
 Public Class ReportInformation
     Public name As String
-    Public folder As String
     Public lstFilters As New List(Of XPRFilter)
 
     ''' <summary>
@@ -112,7 +111,7 @@ Public Class XPressReports
     ''' </summary>
     Public Function LoadReportByName(sReportName As String, sFolder As String) As ReportInformation Implements IXPressReports.LoadReportByName
         If m_bShutDown OrElse String.IsNullOrWhiteSpace(sReportName) Then Return Nothing
-        Return New ReportInformation With {.name = sReportName.Trim(), .folder = sFolder}
+        Return New ReportInformation With {.name = sReportName.Trim()}
     End Function
 
     ''' <summary>
