@@ -190,7 +190,7 @@ Partial Public Class frmEnroll
         Dim lBadges As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, sWhere, -1, -1, "", sErr)
         Dim lReturnCards As List(Of BaseData) = g_cXPEAPIService.FindDataObjects(ApplicationDataTypes.BadgeData, sWhere, 1, -1, "", sErr)
 
-        ' Card reader records only choose the warning text; only badge records are deleted below.
+        ' The return cards (the person's badges again) only choose the warning text; only lBadges are deleted below.
         If (Not lBadges Is Nothing AndAlso lBadges.Count > 0) Or (Not lReturnCards Is Nothing AndAlso lReturnCards.Count > 0) Then
 
             sErr = GetLocalizedResource("frmMain_8100_This_Record_has_dependent_records__Are_you_sure_you_want_to_delete_it") '"This Record has dependent records.  Are you sure you want to delete it?"
