@@ -337,7 +337,12 @@ Partial Public Class frmEducationEnroll
             MsgBox("Only administrators can delete pictures")
             Exit Sub
         End If
-        MsgBox(GetLocalizedResource("frmMain_5958_Delete_this_image"), vbYesNo)
+        If MsgBox(GetLocalizedResource("frmMain_5958_Delete_this_image"), vbYesNo) = MsgBoxResult.No Then Exit Sub
+        ' The save stores the person without a picture; the blank face shown in its place is not stored.
+        m_uData.picture_id = -1
+        m_bImageChanged = False
+        setImageIntoPicRect(My.Resources.blank_face, Me.picEmp, m_picEmpRect)
+        RecordIsDirty(Nothing, Nothing)
     End Sub
 
     Private Sub btnPicCrop_Click(sender As Object, e As EventArgs) Handles btnPicCrop.Click

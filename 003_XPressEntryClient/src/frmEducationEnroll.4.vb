@@ -105,7 +105,7 @@ Partial Public Class frmEducationEnroll
         txtPhoneCell.Text = ""
         txtEmail.Text = ""
 
-        ClearUDFFields()
+        ClearUDFValues()
 
         m_liBadgesToRemove.Clear()
         m_lBadgeDataToEdit.Clear()

@@ -271,6 +271,11 @@ Partial Public Class frmEnroll
         If MsgBox(GetLocalizedResource("frmMain_5958_Delete_this_image"), MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
         End If
+        ' The save stores the person without a picture; the blank face shown in its place is not stored.
+        m_uData.picture_id = -1
+        m_bImageChanged = False
+        setImageIntoPicRect(My.Resources.blank_face, picEmp, m_picEmpRect)
+        RecordIsDirty()
     End Sub
 
     Private Sub btnPicCrop_Click(sender As System.Object, e As System.EventArgs) Handles btnPicCrop.Click

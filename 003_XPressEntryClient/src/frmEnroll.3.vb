@@ -144,7 +144,7 @@ Partial Public Class frmEnroll
         txtAddressState.Text = ""
         txtAddressZip.Text = ""
 
-        ClearUDFFields()
+        ClearUDFValues()
         monthCalUserUDF.Hide()
 
         m_liBadgesToRemove.Clear()

@@ -398,7 +398,7 @@ Partial Public Class frmEnroll
 
         End If
 
-        If cboRoles.SelectedIndex < 0 Then
+        If ItemWithID.GetComboIDValue(cboRoles, -1) = -1 Then
             lblErrRole.Visible = True
             If bRes Then
                 cboRoles.Focus()

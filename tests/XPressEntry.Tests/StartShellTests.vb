@@ -44,7 +44,7 @@ Public Class StartShellTests
 	End Sub
 
 	''' <summary>Answers the next message box with the button sButton and puts its text into lstTexts (Mono's message box form).</summary>
-	Private Shared Sub AnswerMessageBox(ByVal sButton As String, ByVal lstTexts As List(Of String))
+	Friend Shared Sub AnswerMessageBox(ByVal sButton As String, ByVal lstTexts As List(Of String))
 		Dim tmr As New Timer With {.Interval = 50}
 		AddHandler tmr.Tick, Sub()
 								 Dim frmBox As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")

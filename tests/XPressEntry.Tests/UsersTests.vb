@@ -95,6 +95,10 @@ Public Class UsersTests
 		End Using
 	End Function
 
+	Private Shared Function Values(ByVal api As cXPressEntryAPIServiceInterface, ByVal ud As UserData) As String
+		Return String.Join(";", Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & ud.id).Select(Function(v) v.value).OrderBy(Function(v) v))
+	End Function
+
 	Private Shared Function Names(ByVal host As frmHostUsers) As String
 		Return String.Join(";", host.lstRecords.Items.Cast(Of Object))
 	End Function
@@ -187,6 +191,10 @@ Public Class UsersTests
 				frm.btnPrintBadge.PerformClick()
 				Assert.True(File.Exists(sBadgeFile))
 				Answer("MessageBoxForm", Sub(d) Press(d, "Yes"))
+				frm.btnPicDelete.PerformClick()
+				frm.btnSave.PerformClick()
+				Assert.Equal(-1, CType(api.GetDataObject(ApplicationDataTypes.UserData, carl.id, ""), UserData).picture_id)
+				Answer("MessageBoxForm", Sub(d) Press(d, "Yes"))
 				frm.btnDelete.PerformClick()
 				Assert.False(String.IsNullOrEmpty(CType(api.GetDataObject(ApplicationDataTypes.UserData, carl.id, ""), UserData).deleted_at))
 				Assert.Empty(Find(Of BadgeData)(api, "deleted_at IS NULL AND user_id = " & carl.id))
@@ -205,6 +213,10 @@ Public Class UsersTests
 			Save(api, New GroupData With {.name = "Student"})
 			Save(api, New BadgeInvalidStatusesData With {.name = "Lost"})
 			Dim zed = Save(api, New UserData With {.first_name = "Zed", .last_name = "Zulu", .role_id = student.id})
+			Dim locker = Save(api, New UDFData With {.name = "Locker", .udf_type = UDFData.UDFDataTypes.CHAR64_TYPE})
+			Dim since = Save(api, New UDFData With {.name = "Since", .udf_type = UDFData.UDFDataTypes.DATE_TYPE})
+			Save(api, New UsersUDFsData With {.user_id = zed.id, .udf_id = locker.id, .value = "L-1"})
+			Save(api, New UsersUDFsData With {.user_id = zed.id, .udf_id = since.id, .value = "2020-01-02"})
 			Dim sPictures As String = Directory.CreateDirectory(Path.Combine(srv.DataDir, "Pictures")).FullName
 			Dim sPng As String = Path.Combine(srv.DataDir, "face.png") ' not in the dialog's folder: Mono's thumbnails of it hang a dialog closed at once
 			Using bmp As New Bitmap(120, 160)
@@ -214,6 +226,7 @@ Public Class UsersTests
 				Dim host As frmHostUsers = client.Page("Advanced User Search", GUARD_PAGES.GUARD_PAGE_ADVANCED_USERSEARCH)
 				Dim frm As frmEducationEnroll = host.GetChildForm()
 				frm.btnAdd.PerformClick()
+				Assert.All(frm.flpCustomFields.Controls.Cast(Of Control).Where(Function(c) TypeOf c.Tag Is UDFData).Select(Function(c) c.Controls.OfType(Of TextBox).First), Sub(t) Assert.Equal("", t.Text))
 				frm.txtFirstName.Text = "Dan"
 				frm.txtLastName.Text = "Evans"
 				SelectByName(frm.cboRoles, "Staff")
@@ -233,6 +246,12 @@ Public Class UsersTests
 				Assert.Equal(dan.id, link.user_id)
 				Assert.Equal("Student", api.GetDataObject(ApplicationDataTypes.GroupData, link.group_id, "").ToString)
 				Assert.Equal(120, PictureWidth(api, dan))
+				Assert.Equal({"2020-01-02", "L-1"}, Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & zed.id).Select(Function(v) v.value).OrderBy(Function(v) v))
+				Assert.Empty(Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & dan.id))
+				Answer("MessageBoxForm", Sub(d) Press(d, "Yes"))
+				frm.btnPicDelete.PerformClick()
+				frm.btnSave.PerformClick()
+				Assert.Equal(-1, CType(api.GetDataObject(ApplicationDataTypes.UserData, dan.id, ""), UserData).picture_id)
 
 				SelectByName(frm.cboAccessGroup, "Staff")
 				frm.btnSave.PerformClick()
@@ -260,9 +279,14 @@ Public Class UsersTests
 			Dim api As cXPressEntryAPIServiceInterface = srv.Connect()
 			Dim staff = Save(api, New RoleData With {.name = "Staff"})
 			Dim parking = Save(api, New UDFData With {.name = "Parking", .udf_type = UDFData.UDFDataTypes.BOOL_TYPE})
+			Dim locker = Save(api, New UDFData With {.name = "Locker", .udf_type = UDFData.UDFDataTypes.CHAR64_TYPE})
+			Dim since = Save(api, New UDFData With {.name = "Since", .udf_type = UDFData.UDFDataTypes.DATE_TYPE})
 			Dim ann = Save(api, New UserData With {.first_name = "Ann", .last_name = "Aaa", .role_id = staff.id})
 			Dim carl = Save(api, New UserData With {.first_name = "Carl", .last_name = "Bbb", .role_id = staff.id})
 			Save(api, New UsersUDFsData With {.user_id = carl.id, .udf_id = parking.id, .value = "TRUE"})
+			Save(api, New UsersUDFsData With {.user_id = carl.id, .udf_id = locker.id, .value = "L-1"})
+			Save(api, New UsersUDFsData With {.user_id = carl.id, .udf_id = since.id, .value = "2020-01-02"})
+			Dim sCarlsValues As String = "2020-01-02;L-1;TRUE"
 			Using client As New cClient(srv)
 				Dim host As frmHostUsers = client.Page("Users", GUARD_PAGES.GUARD_PAGE_USERS)
 				Dim frm As frmEnroll = host.GetChildForm()
@@ -272,11 +296,29 @@ Public Class UsersTests
 				host.lstRecords.SelectedIndex = 0
 				chk.Checked = True
 				frm.btnSave.PerformClick()
-				Assert.Single(Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & carl.id))
+				Assert.Equal(sCarlsValues, Values(api, carl))
 				Assert.Single(Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & ann.id))
 				chk.Checked = False
 				frm.btnSave.PerformClick()
 				Assert.Empty(Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & ann.id))
+
+				' New after a person with values: empty fields, no role refused, the new person's value only.
+				host.lstRecords.SelectedIndex = 1
+				frm.btnAdd.PerformClick()
+				Dim txtLocker As TextBox = frm.flpUDF.Controls.Cast(Of Control).First(Function(c) locker.id.Equals(TryCast(c.Tag, UDFData)?.id)).Controls.OfType(Of TextBox).First(Function(t) "VALUE".Equals(t.Tag))
+				Assert.Equal("", txtLocker.Text)
+				frm.txtFirstName.Text = "Dee"
+				frm.txtLastName.Text = "Ccc"
+				frm.cboRoles.SelectedIndex = 0 ' "Not Selected"
+				Dim lstTexts As New List(Of String)
+				StartShellTests.AnswerMessageBox("OK", lstTexts)
+				frm.btnSave.PerformClick()
+				Assert.Contains("Role Not Selected", lstTexts.Single)
+				SelectByName(frm.cboRoles, "Staff")
+				txtLocker.Text = "L-2"
+				frm.btnSave.PerformClick()
+				Assert.Equal("L-2", Values(api, Find(Of UserData)(api, "last_name = 'Ccc'").Single))
+				Assert.Equal(sCarlsValues, Values(api, carl))
 
 				frm.btnAdd.PerformClick()
 				frm.txtFirstName.Text = "Eve"
