@@ -28,9 +28,9 @@ Public Class frmCopyResx
         ' Any exception ends the whole run with no message, so cultures after the failing one get
         ' no file.
         Try
-            ' Base name example: "frmSettings" gives "XPressEntryClient.frmSettings", looked up in
-            ' this form's assembly.
-            Dim strResxBaseName As String = "XPressEntryClient." & txtResxToCopy.Text.Trim
+            ' Base name example: "frmSettings" gives "XPressEntryForms.frmSettings", looked up in
+            ' this form's assembly, whose resources are named after its root namespace.
+            Dim strResxBaseName As String = "XPressEntryForms." & txtResxToCopy.Text.Trim
             m_resManager = New ResourceManager(strResxBaseName, m_assembly)
             Dim strNameSpace As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name
             Dim strClassName As String = txtFrmName.Text.Trim

@@ -455,7 +455,7 @@ Public Class frmTimezones
 
                 ' New rows hold -1, so only saved items (id > 0) are recorded in
                 ' DependenciesRemoved.
-                Dim intervalId As Integer = CInt(dgvTZInfo.CurrentRow.Cells("colTzID").Value)
+                Dim intervalId As Integer = CInt(dgvTZInfo.SelectedRows(0).Cells("colTzID").Value)
                 If intervalId > 0 Then
                     Dim tzInterval As TimezoneIntervalData = m_lstTimeZoneIntervals.Find(Function(t) CType(t, TimezoneIntervalData).id = intervalId)
                     If tzInterval IsNot Nothing Then
@@ -465,7 +465,7 @@ Public Class frmTimezones
                 End If
                 ' The grid row goes for both new and saved items. ProcessTZIntervalsFromDgv reads
                 ' only the rows that remain.
-                dgvTZInfo.Rows.Remove(dgvTZInfo.CurrentRow)
+                dgvTZInfo.Rows.Remove(dgvTZInfo.SelectedRows(0))
                 RecordIsDirtySub()
             End If
         Catch ex As Exception
@@ -491,7 +491,7 @@ Public Class frmTimezones
         Try
             If dgvTzDateList.SelectedRows.Count > 0 Then
                 ' As with intervals, only saved dates (id > 0) are queued for removal.
-                Dim dateID As Integer = CInt(dgvTzDateList.CurrentRow.Cells("colTzDateID").Value)
+                Dim dateID As Integer = CInt(dgvTzDateList.SelectedRows(0).Cells("colTzDateID").Value)
                 If dateID > 0 Then
                     Dim tzDate As TimezoneDateData = m_lstTimeZoneDates.Find(Function(tzd) CType(tzd, TimezoneDateData).id = dateID)
                     If tzDate IsNot Nothing Then
@@ -500,7 +500,7 @@ Public Class frmTimezones
                     End If
                 End If
 
-                dgvTzDateList.Rows.Remove(dgvTzDateList.CurrentRow)
+                dgvTzDateList.Rows.Remove(dgvTzDateList.SelectedRows(0))
                 RecordIsDirtySub()
             End If
         Catch ex As Exception

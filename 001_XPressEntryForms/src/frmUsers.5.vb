@@ -431,12 +431,12 @@ Partial Public Class frmUsers : Inherits frmBase
     Private Sub btnRemoveUserBadge_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemoveUserBadge.Click
         If dgvBadges.SelectedRows.Count = 0 Then Exit Sub
         ' The row's badge is found by its id (colRowId); an unsaved badge (id -1) by its number.
-        Dim iID As Integer = CInt(dgvBadges.CurrentRow.Cells("colRowId").Value)
-        Dim bd As BadgeData = m_lstBadges.Find(Function(a) CType(a, BadgeData).id = iID AndAlso (iID > 0 OrElse CType(a, BadgeData).badge_no = CStr(dgvBadges.CurrentRow.Cells("colBadges").Value)))
+        Dim iID As Integer = CInt(dgvBadges.SelectedRows(0).Cells("colRowId").Value)
+        Dim bd As BadgeData = m_lstBadges.Find(Function(a) CType(a, BadgeData).id = iID AndAlso (iID > 0 OrElse CType(a, BadgeData).badge_no = CStr(dgvBadges.SelectedRows(0).Cells("colBadges").Value)))
         If bd IsNot Nothing Then
             m_lstBadges.Remove(bd)
             DependenciesRemoved.Add(bd)
-            dgvBadges.Rows.Remove(dgvBadges.CurrentRow)
+            dgvBadges.Rows.Remove(dgvBadges.SelectedRows(0))
             RecordIsDirtySub()
         Else
             DatabaseLogger.AddToDatabaseLog("Invalid Badge selected. Please reload user", Utilities.Logging.LOG_TYPE.WARN)

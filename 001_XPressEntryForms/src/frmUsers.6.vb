@@ -268,7 +268,7 @@ Partial Public Class frmUsers
     Private Sub btnUserNTIDDelete_Click(sender As Object, e As EventArgs) Handles btnUserNTIDDelete.Click
         Try
             If dgvUserNTIDs.SelectedRows.Count > 0 Then
-                Dim userNTID_id As Integer = CInt(dgvUserNTIDs.CurrentRow.Cells("colNTIDid").Value)
+                Dim userNTID_id As Integer = CInt(dgvUserNTIDs.SelectedRows(0).Cells("colNTIDid").Value)
 
                 ' Ids of 0 or less are unsaved links. Only saved ones are queued in
                 ' DependenciesRemoved, but the grid row is removed either way.
@@ -279,7 +279,7 @@ Partial Public Class frmUsers
                         DependenciesRemoved.Add(ntids_to_remove)
                     End If
                 End If
-                dgvUserNTIDs.Rows.Remove(dgvUserNTIDs.CurrentRow)
+                dgvUserNTIDs.Rows.Remove(dgvUserNTIDs.SelectedRows(0))
                 RecordIsDirtySub()
             End If
         Catch ex As Exception
@@ -570,12 +570,12 @@ Partial Public Class frmUsers
         Dim retsuccess As Boolean = True
         Dim badgeExists As Boolean = False
         Try
-            'always get the latest badge data from server
-            GetList(ApplicationDataTypes.BadgeData, "", sErr)
+            'always get the latest badge data from server (the deleted badges too: the record may have been loaded again since the dialog was filled)
+            Dim lstServerBadges As List(Of BaseData) = GetList(ApplicationDataTypes.BadgeData, "", "", sErr)
             Dim badgesDataOnDisplay = New List(Of BaseData)
             For Each badge In badgelist
-                ' Badges that are not in m_lstBadges are left out of the new list.
-                Dim foundBadge As BadgeData = m_lstBadges.Find(Function(b) (b.id = badge.id))
+                ' Badges that are not on the server are left out of the new list.
+                Dim foundBadge As BadgeData = lstServerBadges.Find(Function(b) (b.id = badge.id))
                 badgeExists = checkBadgeExists(foundBadge, sErr)
                 If foundBadge IsNot Nothing AndAlso badgeExists = False Then 'to ensure no duplicate badge numbers
                     badgesDataOnDisplay.Add(foundBadge)

@@ -274,14 +274,15 @@ Public Class frmAlerts
             Ralvaria.Utilities.Logging.DatabaseLogger.AddToDatabaseLog(ex.Message, Ralvaria.Utilities.Logging.LOG_TYPE.LOG_EXCEPTION, Ralvaria.Utilities.Logging.LOG_SOURCE.LOG_LOCAL)
         End Try
 
-        ' Columns added by name only are String columns, so every value is stored as text.
+        ' Columns added by name only are String columns, so every value is stored as text; the
+        ' acknowledged column is Boolean, as its checkbox column needs.
         Dim dtAlerts As New DataTable
         dtAlerts.TableName = "alerts"
         dtAlerts.Columns.Add("name")
         dtAlerts.Columns.Add("description")
         dtAlerts.Columns.Add("alert_source")
         dtAlerts.Columns.Add("timestamp_local")
-        dtAlerts.Columns.Add("acknowledged_flags")
+        dtAlerts.Columns.Add("acknowledged_flags", GetType(Boolean))
         dtAlerts.Columns.Add("id")
         dtAlerts.Columns.Add("alert_type")
 
@@ -296,7 +297,8 @@ Public Class frmAlerts
                 row(1) = alertData.description
                 row(2) = alertData.alert_source
                 row(3) = alertData.timestamp.ToLocalTime.ToString
-                ' The Boolean becomes "True" or "False" in the String array.
+                ' The Boolean becomes "True" or "False" in the String array, and the column's
+                ' Boolean again.
                 row(4) = alert
                 row(5) = alertData.id
                 row(6) = alertData.alert_source_type

@@ -110,10 +110,10 @@ Partial Public Class cXPEServer
 		End If
 		act.zone_start_name = RecordName("zones", act.zone_start_id)
 		act.zone_end_name = RecordName("zones", act.zone_end_id)
-		If act.entry_granted AndAlso ma Is Nothing Then SaveUserLastZones(New List(Of UserLastZoneData) From {New UserLastZoneData(act)})
 		SaveRecord(act)
 		SaveFormAnswers(act, dicAnswers)
 		Publish("ActivityCreated", New List(Of ActivityData) From {act})
+		If act.entry_granted AndAlso ma Is Nothing Then SaveUserLastZones(New List(Of UserLastZoneData) From {New UserLastZoneData(act)})
 		If Not act.entry_granted Then
 			Dim sWhat As String = sDenied & ": badge " & sBadgeNo & If(user Is Nothing, "", " of " & user.full_name) & " at " & reader.name
 			Dim alert As New AlertData With {.name = ACCESS_DENIED, .description = sWhat, .alert_source = reader.name, .timestamp = dNow, .acknowledged_flags = 0, .user_id = act.user_id}

@@ -64,9 +64,9 @@ Public Class ActivityAlertsEventsChangesTests
 		End Try
 	End Sub
 
-	''' <summary>Clicks the cell of the row iRow in the column sColumn as the mouse does.</summary>
-	Private Shared Sub ClickCell(ByVal dgv As DataGridView, ByVal iRow As Integer, ByVal sColumn As String)
-		Dim rc As Rectangle = dgv.GetCellDisplayRectangle(dgv.Columns(sColumn).Index, iRow, False)
+	''' <summary>Clicks the cell of the row iRow in the column sColumn (Nothing: the row's header) as the mouse does.</summary>
+	Friend Shared Sub ClickCell(ByVal dgv As DataGridView, ByVal iRow As Integer, ByVal sColumn As String)
+		Dim rc As Rectangle = dgv.GetCellDisplayRectangle(If(sColumn Is Nothing, -1, dgv.Columns(sColumn).Index), iRow, False)
 		Dim e As New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0)
 		For Each sMethod As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
 			GetType(DataGridView).GetMethod(sMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {e})
@@ -171,6 +171,7 @@ Public Class ActivityAlertsEventsChangesTests
 					Assert.Empty(Rows())
 					frm.cbShowAcknowledged.Checked = True
 					Assert.Equal({"A3", "A2", "A1"}, Rows())
+					Assert.All(frm.dgvAlerts.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(Of Object)(True, r.Cells("colAcknowledged").Value)) ' a Boolean, which Mono draws ticked (not the text "True")
 				End Sub)
 		End Using
 	End Sub

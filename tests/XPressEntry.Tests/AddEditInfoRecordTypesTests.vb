@@ -83,6 +83,9 @@ Public Class AddEditInfoRecordTypesTests
 			api.UpdateOrCreateDataObject(tz, "")
 			api.UpdateOrCreateDataObject(New TimezoneIntervalData With {.timezone_id = tz.id, .monday = True, .start_time = Today.AddHours(8), .end_time = Today.AddHours(17)}, "")
 			api.UpdateOrCreateDataObject(New TimezoneIntervalData With {.timezone_id = tz.id, .saturday = True, .start_time = Today.AddHours(9), .end_time = Today.AddHours(12)}, "")
+			For Each iDay As Integer In {1, 3}
+				api.UpdateOrCreateDataObject(New TimezoneDateData With {.timezone_id = tz.id, .start_date = Today.AddDays(iDay), .end_date = Today.AddDays(iDay + 1)}, "")
+			Next
 			OnAddEditInfo(srv,
 				Sub(host)
 					Dim frm As frmTimezones = RecordFormsTests.NewRecord(Of frmTimezones)(host, ApplicationDataTypes.TimezoneData)
@@ -93,9 +96,15 @@ Public Class AddEditInfoRecordTypesTests
 
 					host.RecordClean()
 					Open(host, "Days")
-					frm.dgvTZInfo.CurrentCell = frm.dgvTZInfo.Rows(1).Cells("colStart")
+					ActivityAlertsEventsChangesTests.ClickCell(frm.dgvTZInfo, 1, Nothing) ' Mono: selected, not current
 					frm.btnDeleteInterval.PerformClick()
 					frm.tcTimezones.SelectedTab = frm.tabTzAdvanced
+					Application.DoEvents() ' the date grid laid out
+					ActivityAlertsEventsChangesTests.ClickCell(frm.dgvTzDateList, 1, Nothing)
+					frm.btnTzDeleteDate.PerformClick()
+					Assert.Equal(Today.AddDays(1).ToString("yyyy-MM-dd"), frm.dgvTzDateList.Rows.Cast(Of DataGridViewRow).Single.Cells("colStartDate").Value)
+					ActivityAlertsEventsChangesTests.ClickCell(frm.dgvTzDateList, 0, Nothing)
+					frm.btnTzDeleteDate.PerformClick()
 					frm.chkTzEnableDates.Checked = True
 					Dim sErr As String = ""
 					Assert.False(frm.VerifyGoodData(sErr))
@@ -109,7 +118,7 @@ Public Class AddEditInfoRecordTypesTests
 					host.btnSave.PerformClick()
 
 					Assert.True(Find(Of TimezoneIntervalData)(api, ApplicationDataTypes.TimezoneIntervalData).Single.monday)
-					Dim dt As TimezoneDateData = Find(Of TimezoneDateData)(api, ApplicationDataTypes.TimezoneDateData, "timezone_id = " & tz.id).Single
+					Dim dt As TimezoneDateData = Find(Of TimezoneDateData)(api, ApplicationDataTypes.TimezoneDateData, "deleted_at IS NULL AND timezone_id = " & tz.id).Single
 					Assert.Equal({Today.AddDays(5), Today.AddDays(7)}, {dt.start_date.Date, dt.end_date.Date})
 					Assert.True(Find(Of TimezoneData)(api, ApplicationDataTypes.TimezoneData).Single.enable_date_ranges)
 				End Sub)
@@ -266,6 +275,8 @@ Public Class AddEditInfoRecordTypesTests
 			Dim sam As New UserData With {.first_name = "Sam", .last_name = "Host", .is_host = True}
 			api.UpdateOrCreateDataObject(sam, "")
 			api.UpdateOrCreateDataObject(New UserData With {.first_name = "Ned", .last_name = "Guest"}, "")
+			Dim will As New PreRegistrationData With {.visitor_first_name = "Will", .visitor_last_name = "Walk", .sponsor_id = -1}
+			api.UpdateOrCreateDataObject(will, "")
 			OnAddEditInfo(srv,
 				Sub(host)
 					Dim frm As frmPreRegistration = RecordFormsTests.NewRecord(Of frmPreRegistration)(host, ApplicationDataTypes.PreRegistrationData)
@@ -279,8 +290,13 @@ Public Class AddEditInfoRecordTypesTests
 					frm.dtpPreArrivalDate.Value = New Date(2027, 3, 1)
 					frm.nudPreDays.Value = 3
 					host.btnSave.PerformClick()
-					Dim pr As PreRegistrationData = Find(Of PreRegistrationData)(api, ApplicationDataTypes.PreRegistrationData).Single
+					Dim pr As PreRegistrationData = Find(Of PreRegistrationData)(api, ApplicationDataTypes.PreRegistrationData, "visitor_first_name = 'Vera'").Single
 					Assert.Equal({sam.id.ToString, "2027-03-01", "3"}, {pr.sponsor_id.ToString, pr.arrival_date.ToString("yyyy-MM-dd"), pr.number_of_days.ToString})
+					Open(host, "Walk, Will") ' after Vera, with her sponsor
+					Assert.Equal(-1, frm.cboPreSponsor.SelectedIndex)
+					frm.nudPreDays.Value = 2
+					host.btnSave.PerformClick()
+					Assert.Equal(-1, CType(api.GetDataObject(ApplicationDataTypes.PreRegistrationData, will.id, ""), PreRegistrationData).sponsor_id)
 
 					frm.ClearFields()
 					host.txtAddEditSearch.Text = "sam"
@@ -292,15 +308,43 @@ Public Class AddEditInfoRecordTypesTests
 	End Sub
 
 	<Fact>
-	Public Sub CopyResxButtonOpensItsDialog()
+	Public Sub CopyResxButtonOpensItsDialogWhichCopiesAFormsResourcesForEachCulture()
+		Dim ciCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture, ciUICulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
+		Dim sPath As String = Path.Combine(Path.GetTempPath, "copyresx-" & Guid.NewGuid.ToString("N"))
+		Dim lstTexts As New List(Of String)
+		Dim tmr As New Timer With {.Interval = 50}
+		AddHandler tmr.Tick, Sub()
+								 Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType.Name = "MessageBoxForm" AndAlso o.Visible)
+								 If f Is Nothing Then Return
+								 lstTexts.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+								 f.Controls.OfType(Of Button).First.PerformClick()
+							 End Sub
 		Using srv As New cTestServer
-			OnAddEditInfo(srv,
-				Sub(host)
-					host.btnCopyResx.PerformClick()
-					Dim dlg As frmCopyResx = Application.OpenForms.OfType(Of frmCopyResx).Single
-					Assert.True(dlg.Visible)
-					dlg.Close()
-				End Sub)
+			Try
+				OnAddEditInfo(srv,
+					Sub(host)
+						host.btnCopyResx.PerformClick()
+						Dim dlg As frmCopyResx = Application.OpenForms.OfType(Of frmCopyResx).Single
+						Assert.True(dlg.Visible)
+						dlg.txtResxToCopy.Text = "dlgFinishMuster"
+						dlg.txtFrmName.Text = "dlgFinishMuster"
+						dlg.txtFilePath.Text = sPath
+						tmr.Start()
+						dlg.btnCopyRsx.PerformClick()
+						dlg.Close()
+					End Sub)
+			Finally
+				tmr.Dispose()
+				Threading.Thread.CurrentThread.CurrentCulture = ciCulture ' the dialog leaves the last culture on the thread
+				Threading.Thread.CurrentThread.CurrentUICulture = ciUICulture
+			End Try
 		End Using
+		Assert.Equal(9, lstTexts.Count)
+		Assert.Equal("Resx file copied for en-US", lstTexts(0))
+		Dim sResx As String = File.ReadAllText(sPath & ".fr.resx")
+		Assert.Contains("Label1.Text", sResx)
+		For Each s As String In Directory.GetFiles(Path.GetTempPath, Path.GetFileName(sPath) & ".*.resx")
+			File.Delete(s)
+		Next
 	End Sub
 End Class

@@ -161,7 +161,7 @@ Public Class AddEditInfoTests
 					Dim frm As frmUsers = host.tcCrud.SelectedTab.Controls(0)
 					Dim Row = Function(s As String) frm.dgvBadges.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colBadges").Value) = s)
 					Row("4000").Cells("colInvalid").Value = "Lost"
-					frm.dgvBadges.CurrentCell = Row("4001").Cells("colBadges")
+					ActivityAlertsEventsChangesTests.ClickCell(frm.dgvBadges, Row("4001").Index, Nothing) ' Mono: selected, not current
 					frm.btnRemoveUserBadge.PerformClick()
 					WhenShown(NameOf(frmAddBadge), Sub(f)
 													   CType(f, frmAddBadge).txtBadge.Text = "5001"
@@ -227,8 +227,13 @@ Public Class AddEditInfoTests
 					Answer("Yes")
 					WhenShown(NameOf(frmShowBadges), Sub(f)
 														 Dim dlg As frmShowBadges = f
+														 Settle() ' the restored user's change reloads the record while the dialog is open
 														 dlg.dgvBadges.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colBadges").Value) = "4001").Cells("colRestore").Value = True
 														 dlg.btnSubmit.PerformClick()
+														 If dlg.Visible Then ' refused: keep all deleted, so that the test fails, not waits
+															 Answer("Yes")
+															 dlg.Close()
+														 End If
 													 End Sub)
 					host.btnDelete_Restore.PerformClick()
 					Assert.False(Deleted(ApplicationDataTypes.UserData, ann.id))

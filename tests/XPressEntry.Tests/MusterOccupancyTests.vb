@@ -203,6 +203,10 @@ Public Class MusterOccupancyTests
 				Dim act As BadgeActivityData = frm.lsvFilteredAct.Items.Cast(Of ListViewItem).Single.Tag
 				Assert.Equal("Cole, Cy", act.user_name)
 				Assert.Equal("Plant", act.zone_end_name)
+				Scan(srv, w.gate, "1003") ' out and in again: each scan once, not again from the zone change
+				Scan(srv, w.gate, "1003")
+				ClientTests.WaitFor(Function() False, 3)
+				Assert.Equal(3, frm.lsvFilteredAct.Items.Count)
 				frm.btnFilterClear.PerformClick() ' back to all zones, with their occupants
 				Assert.Equal(3, frm.lsvFilteredAct.Items.Cast(Of ListViewItem).Count(Function(i) TypeOf i.Tag Is UserData))
 				ClientTests.WaitFor(Function() False, 2)

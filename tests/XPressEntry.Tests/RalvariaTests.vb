@@ -58,9 +58,7 @@ Namespace Global.Ralvaria
 				Assert.Equal(-1, Forms.ItemWithID.GetComboIDValue(cbo, -1))
 				Forms.ItemWithID.SetComboEntry(cbo, "2")
 				Assert.Equal(2, Forms.ItemWithID.GetComboIDValue(cbo))
-				Forms.ItemWithID.SetComboEntry(cbo, 9, False)
-				Assert.Equal(1, cbo.SelectedIndex)
-				Forms.ItemWithID.SetComboEntry(cbo, 9)
+				Forms.ItemWithID.SetComboEntry(cbo, 9, False) ' a record without the id shows none, as the record forms call it
 				Assert.Equal(-1, cbo.SelectedIndex)
 				Assert.Null(Forms.ItemWithID.GetComboIDValue(cbo))
 			End Using

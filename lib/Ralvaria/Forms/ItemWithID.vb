@@ -27,11 +27,11 @@ Namespace Forms
 
 		''' <summary>
 		''' Selects the entry whose ID equals oID (5 and "5" are equal). When none does, the box
-		''' is left without a selection, or as it was when bClearIfNotFound is False.
+		''' is left without a selection, whatever bFlag the caller gives (a record without the
+		''' id shows none; the callers that need an entry pick their default after).
 		''' </summary>
-		Public Shared Sub SetComboEntry(ByVal cbo As ComboBox, ByVal oID As Object, Optional ByVal bClearIfNotFound As Boolean = True)
-			Dim iIndex As Integer = FindID(cbo.Items, oID)
-			If iIndex >= 0 OrElse bClearIfNotFound Then cbo.SelectedIndex = iIndex
+		Public Shared Sub SetComboEntry(ByVal cbo As ComboBox, ByVal oID As Object, Optional ByVal bFlag As Boolean = True)
+			cbo.SelectedIndex = FindID(cbo.Items, oID)
 		End Sub
 
 		''' <summary>
