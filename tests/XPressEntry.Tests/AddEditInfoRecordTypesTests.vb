@@ -125,6 +125,32 @@ Public Class AddEditInfoRecordTypesTests
 		End Using
 	End Sub
 
+	''' <summary>
+	''' The count line and the interval grid's headers read the client's texts: its resources are
+	''' given to the lookup as when the client is the program that runs (here the test runner is).
+	''' </summary>
+	<Fact>
+	Public Sub CountLineAndTimezoneHeadersReadTheClientsTexts()
+		Dim fiResources As Reflection.FieldInfo = GetType(Ralvaria.Forms.frmRTLBase).GetField("s_lstResources", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+		fiResources.SetValue(Nothing, New List(Of Resources.ResourceManager) From {New Resources.ResourceManager("XPressEntryClient.Global", GetType(XPressEntryClient.frmLogin).Assembly)})
+		Using srv As New cTestServer
+			Dim api As cXPressEntryAPIServiceInterface = srv.Connect()
+			Dim tz As New TimezoneData With {.name = "Days"}
+			api.UpdateOrCreateDataObject(tz, "")
+			api.UpdateOrCreateDataObject(New TimezoneIntervalData With {.timezone_id = tz.id, .monday = True, .start_time = Today.AddHours(8), .end_time = Today.AddHours(17)}, "")
+			Try
+				OnAddEditInfo(srv,
+					Sub(host)
+						Dim frm As frmTimezones = ShowTab(Of frmTimezones)(host, ApplicationDataTypes.TimezoneData)
+						Assert.Matches("^Time to Read 1 Records \d\.\d{4} seconds$", host.lblRecordCount.Text)
+						Assert.Equal("Start End Mon Tue Wed Thu Fri Sat Sun", String.Join(" ", frm.dgvTZInfo.Columns.Cast(Of DataGridViewColumn).Skip(1).Select(Function(c) c.HeaderText)))
+					End Sub)
+			Finally
+				fiResources.SetValue(Nothing, Nothing)
+			End Try
+		End Using
+	End Sub
+
 	<Fact>
 	Public Sub RolePageRefusesATakenNameSavesTheRightsAnAdministratorImpliesAndLocksTheAdministratorRole()
 		Using srv As New cTestServer
