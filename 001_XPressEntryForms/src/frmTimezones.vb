@@ -368,13 +368,15 @@ Public Class frmTimezones
         For Each row As DataGridViewRow In dgvTZInfo.Rows
             Dim intervalId As Integer = NullToInteger(row.Cells("colTzID").Value, -1)
 
-            ' A row whose id matches an item in the list updates that item in place. Otherwise a
-            ' new item with id -1 is appended.
-            Dim tzInterval As TimezoneIntervalData = m_lstTimeZoneIntervals.Find(Function(t) CType(t, TimezoneIntervalData).id = intervalId)
+            ' A row whose id matches an item in the list updates that item in place. A new row (id
+            ' -1) updates the item an earlier sync made for it, kept in its Tag; otherwise a new
+            ' item with id -1 is appended.
+            Dim tzInterval As TimezoneIntervalData = If(intervalId = -1, row.Tag, m_lstTimeZoneIntervals.Find(Function(t) CType(t, TimezoneIntervalData).id = intervalId))
             If tzInterval Is Nothing Then
                 tzInterval = New TimezoneIntervalData
                 tzInterval.id = -1 'New TimezoneIntervalData Should Add
                 m_lstTimeZoneIntervals.Add(tzInterval)
+                row.Tag = tzInterval
             End If
             Dim dtValue As DateTime
             ' If TryParse fails, dtValue becomes DateTime.MinValue and is stored as is. A valid
@@ -404,11 +406,13 @@ Public Class frmTimezones
         For Each row As DataGridViewRow In dgvTzDateList.Rows
             Dim dateId As Integer = NullToInteger(row.Cells("colTzDateID").Value, -1)
 
-            Dim tzDate As TimezoneDateData = m_lstTimeZoneDates.Find(Function(tzd) CType(tzd, TimezoneDateData).id = dateId)
+            ' As with intervals, a new row keeps its item in its Tag.
+            Dim tzDate As TimezoneDateData = If(dateId = -1, row.Tag, m_lstTimeZoneDates.Find(Function(tzd) CType(tzd, TimezoneDateData).id = dateId))
             If tzDate Is Nothing Then
                 tzDate = New TimezoneDateData
                 tzDate.id = -1  'New Timezone Date Should Add
                 m_lstTimeZoneDates.Add(tzDate)
+                row.Tag = tzDate
             End If
 
             Dim dtValue As DateTime

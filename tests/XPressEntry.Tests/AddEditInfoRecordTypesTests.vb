@@ -76,7 +76,7 @@ Public Class AddEditInfoRecordTypesTests
 	End Sub
 
 	<Fact>
-	Public Sub TimezonePageShowsANewIntervalsDaysRemovesADeletedIntervalAndSavesADateRangeNotEmptyNorReversed()
+	Public Sub TimezonePageShowsANewIntervalsDaysRemovesADeletedIntervalAndSavesEachNewIntervalAndDateRangeOnceNotEmptyNorReversed()
 		Using srv As New cTestServer
 			Dim api As cXPressEntryAPIServiceInterface = srv.Connect()
 			Dim tz As New TimezoneData With {.name = "Days"}
@@ -98,6 +98,11 @@ Public Class AddEditInfoRecordTypesTests
 					Open(host, "Days")
 					ActivityAlertsEventsChangesTests.ClickCell(frm.dgvTZInfo, 1, Nothing) ' Mono: selected, not current
 					frm.btnDeleteInterval.PerformClick()
+					For Each iHour As Integer In {6, 20} ' two new intervals, told apart by their start
+						frm.dgvTZInfo.ClearSelection()
+						frm.dtpIntervalStart.Value = Today.AddHours(iHour)
+						frm.btnAddInterval.PerformClick()
+					Next
 					frm.tcTimezones.SelectedTab = frm.tabTzAdvanced
 					Application.DoEvents() ' the date grid laid out
 					ActivityAlertsEventsChangesTests.ClickCell(frm.dgvTzDateList, 1, Nothing)
@@ -115,11 +120,22 @@ Public Class AddEditInfoRecordTypesTests
 					Assert.Equal("The start date cannot be later than the end date.", sErr)
 					frm.dtpTzEndDate.Value = Today.AddDays(7)
 					frm.btnTzAddDate.PerformClick()
+					frm.dgvTzDateList.ClearSelection()
+					frm.dtpTzEndDate.Value = Today.AddDays(12)
+					frm.dtpTzStartDate.Value = Today.AddDays(10)
+					frm.btnTzAddDate.PerformClick()
+					frm.txtTZName.Text = ""
+					host.btnSave.PerformClick() ' refused: the name is empty
+					frm.txtTZName.Text = "Days"
 					host.btnSave.PerformClick()
+					frm.txtTZDescription.Text = "Again"
+					host.btnSave.PerformClick() ' the reloaded record, saved once more
 
-					Assert.True(Find(Of TimezoneIntervalData)(api, ApplicationDataTypes.TimezoneIntervalData).Single.monday)
-					Dim dt As TimezoneDateData = Find(Of TimezoneDateData)(api, ApplicationDataTypes.TimezoneDateData, "deleted_at IS NULL AND timezone_id = " & tz.id).Single
-					Assert.Equal({Today.AddDays(5), Today.AddDays(7)}, {dt.start_date.Date, dt.end_date.Date})
+					Dim lstIntervals = Find(Of TimezoneIntervalData)(api, ApplicationDataTypes.TimezoneIntervalData)
+					Assert.Equal({6, 8, 20}, lstIntervals.Select(Function(i) i.start_time.Hour).OrderBy(Function(h) h))
+					Assert.True(lstIntervals.Single(Function(i) i.start_time.Hour = 8).monday)
+					Dim lstDates = Find(Of TimezoneDateData)(api, ApplicationDataTypes.TimezoneDateData, "deleted_at IS NULL AND timezone_id = " & tz.id)
+					Assert.Equal({Today.AddDays(5), Today.AddDays(7), Today.AddDays(10), Today.AddDays(12)}, lstDates.OrderBy(Function(d) d.start_date).SelectMany(Function(d) {d.start_date.Date, d.end_date.Date}))
 					Assert.True(Find(Of TimezoneData)(api, ApplicationDataTypes.TimezoneData).Single.enable_date_ranges)
 				End Sub)
 		End Using
