@@ -75,13 +75,13 @@ Public Class cServerHost
 			sJson = cWireFormat.ToJson(New cWireAnswer With {.error = ex.Message})
 		End Try
 		Dim ab As Byte() = Encoding.UTF8.GetBytes(sJson)
-		ctx.Response.ContentType = "application/json"
-		ctx.Response.ContentLength64 = ab.Length
 		Try
+			ctx.Response.ContentType = "application/json"
+			ctx.Response.ContentLength64 = ab.Length
 			ctx.Response.OutputStream.Write(ab, 0, ab.Length)
 			ctx.Response.Close()
-		Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is HttpListenerException
-			' The client went away before its answer (unhandled on a pool thread, it would end the server).
+		Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is HttpListenerException OrElse TypeOf ex Is ObjectDisposedException
+			' The client went away before its answer, or the listener was closed (unhandled on a pool thread, either would end the server).
 		End Try
 	End Sub
 

@@ -159,6 +159,7 @@ Public Class ActivityAlertsEventsChangesTests
 					Assert.Equal({"A1"}, Rows())
 
 					Dim t As New Timer With {.Interval = 50}
+					ClientTests.Answerers.Add(t)
 					AddHandler t.Tick, Sub()
 										   Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType.Name = "MessageBoxForm" AndAlso o.Visible)
 										   If f Is Nothing Then Return

@@ -20,6 +20,7 @@ Public Class AlarmsReaderStatusCameraTests
 	''' <summary>Does act on the next form of the type named sType once it shows (a modal dialog, run by a timer inside its loop).</summary>
 	Friend Shared Sub WhenShown(ByVal sType As String, ByVal act As Action(Of Form))
 		Dim t As New Timer With {.Interval = 50}
+		ClientTests.Answerers.Add(t)
 		AddHandler t.Tick, Sub()
 							   Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType.Name = sType AndAlso o.Visible)
 							   If f Is Nothing Then Return

@@ -1,9 +1,25 @@
+Imports System.Reflection
 Imports System.Threading
+Imports System.Threading.Tasks
 Imports System.Windows.Forms
 Imports XPressEntryClient
 
+<Assembly: EndAnswerers>
+
+''' <summary>Stops, after each test, the dialog answerers it left waiting, so none answers a dialog of a later test.</summary>
+Public Class EndAnswerersAttribute
+	Inherits Xunit.Sdk.BeforeAfterTestAttribute
+	Public Overrides Sub After(ByVal methodUnderTest As MethodInfo)
+		ClientTests.Answerers.ForEach(Sub(t) t.Dispose())
+		ClientTests.Answerers.Clear()
+	End Sub
+End Class
+
 ''' <summary>The client as it starts: the log-in form against the stand-in server, the main window and its pages.</summary>
 Public Class ClientTests
+	''' <summary>The timers of the running test that answer a dialog when it shows; the test's end stops them.</summary>
+	Friend Shared ReadOnly Answerers As New List(Of Windows.Forms.Timer)
+
 	''' <summary>Runs the form messages until bDone is true or iSeconds have passed.</summary>
 	Friend Shared Sub WaitFor(ByVal bDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 20)
 		Dim dtEnd As Date = Now.AddSeconds(iSeconds)
@@ -28,8 +44,17 @@ Public Class ClientTests
 		Return frm
 	End Function
 
-	''' <summary>Logs out and ends the program LogIn started.</summary>
+	''' <summary>Logs out and ends the program LogIn started, once the client has handled what it took from the feed (no page is handed a batch after it is closed).</summary>
 	Friend Shared Sub LogOut(ByVal frm As frmLogin)
+		' The poll waits for the timer's, and runs off this thread as the timer's does, so WaitFor serves a page's Invoke meanwhile; the queued invokes run after it.
+		' A question a page asks about a late change (its record edited) is closed unanswered: the test is over.
+		Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
+		AddHandler tmr.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)?.Close()
+		tmr.Start()
+		Dim poll As Task = Task.Run(AddressOf g_cXPEAPIService.PollFeed)
+		WaitFor(Function() poll.IsCompleted)
+		Application.DoEvents()
+		tmr.Dispose()
 		XPressEntryClient.modGuard.LogOut()
 		g_bExitApp = True
 		frm.Close()

@@ -81,6 +81,7 @@ Public Class MusterOccupancyTests
 	''' <summary>Answers the next modal window (a message box or a dialog) with Answer, from a timer of the UI thread.</summary>
 	Private Shared Sub AnswerNextDialog(ByVal Answer As Action(Of Form))
 		Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
+		ClientTests.Answerers.Add(tmr)
 		AddHandler tmr.Tick, Sub()
 								 Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
 								 If f Is Nothing Then Return

@@ -46,6 +46,7 @@ Public Class StartShellTests
 	''' <summary>Answers the next message box with the button sButton and puts its text into lstTexts (Mono's message box form).</summary>
 	Friend Shared Sub AnswerMessageBox(ByVal sButton As String, ByVal lstTexts As List(Of String))
 		Dim tmr As New Timer With {.Interval = 50}
+		ClientTests.Answerers.Add(tmr)
 		AddHandler tmr.Tick, Sub()
 								 Dim frmBox As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")
 								 If frmBox Is Nothing Then Return
