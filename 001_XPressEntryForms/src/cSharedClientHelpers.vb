@@ -81,8 +81,8 @@ Public Class cSharedClientHelpers
                 Dim ud As UserData = htUsers(ad.user_id)
                 ' Only newer events move the user, so late or repeated activity cannot put someone
                 ' back in an older zone. Equal timestamps are ignored, and users not yet cached
-                ' are skipped.
-                If ud.user_occupancy.current_zone_timestamp < ad.timestamp Then
+                ' (or cached as Nothing after a failed fetch) are skipped.
+                If ud IsNot Nothing AndAlso ud.user_occupancy.current_zone_timestamp < ad.timestamp Then
                     ud.user_occupancy.current_zone_id = ad.zone_end_id
                     ud.user_occupancy.current_zone_timestamp = ad.timestamp
                     ud.user_occupancy.last_seen_timestamp = ad.timestamp
@@ -100,11 +100,12 @@ Public Class cSharedClientHelpers
             If htUsers.ContainsKey(user.id) Then
                 Dim ud As UserData = htUsers(user.id)
                 ' Same newer-only rule as for activity events.
-                If ud.user_occupancy.current_zone_timestamp < user.current_zone_timestamp Then
+                If ud IsNot Nothing AndAlso ud.user_occupancy.current_zone_timestamp < user.current_zone_timestamp Then
                     ud.user_occupancy.current_zone_id = user.current_zone_id
                     ud.user_occupancy.current_zone_timestamp = user.current_zone_timestamp
                     ud.user_occupancy.last_seen_timestamp = user.last_seen_timestamp
                     ud.user_occupancy.last_seen_reader_id = user.last_seen_reader_id
+                    ud.user_occupancy.last_seen_reader_name = user.last_seen_reader_name
 
                     htUsers(ud.id) = ud
                 End If
@@ -407,6 +408,8 @@ Public Class cSharedClientHelpers
         ' A new Bitmap starts transparent, so this fill is what makes the unused bands white.
         g.FillRectangle(Brushes.White, New Rectangle(0, 0, ils.ImageSize.Width, ils.ImageSize.Height))
         g.DrawImage(bmReResized, ptImage)
+        g.Dispose()
+        bmReResized.Dispose()
 
         Return bmCentredToFit
 

@@ -375,6 +375,7 @@ Partial Public Class frmMuster
 
                                 dgvr.Cells(clmMissingLastReader.Name).Value = cSharedClientHelpers.GetReaderNameFromID(m_cXPEService, uld.last_seen_reader_id)
                                 su.user_occupancy.last_seen_reader_id = uld.last_seen_reader_id
+                                su.user_occupancy.last_seen_reader_name = dgvr.Cells(clmMissingLastReader.Name).Value
 
                             End If
 
