@@ -23,6 +23,8 @@ Public Class ctlMapPoint
             btnAddEditMapPoint.Text = GetLocalizedResource("frm_map_edit_point")
             pbColor.BackColor = color
         Else
+            lblRefPointX.Text = ""
+            lblRefPointY.Text = ""
             btnAddEditMapPoint.Text = GetLocalizedResource("frm_map_add_point")
             pbColor.BackColor = Color.LightGray
         End If
