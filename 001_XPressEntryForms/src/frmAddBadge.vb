@@ -265,10 +265,12 @@ Public Class frmAddBadge
             Me.nudFacilityCode.Value = 1
         End If
 
-        ' Stepping up then down re-commits the value so the control shows it; below Maximum
-        ' (10000) the pair leaves the value unchanged.
+        ' Stepping up then down re-commits the value so the control shows it; at Maximum
+        ' (10000) the pair would lower it by one, so the value is set back afterwards.
+        Dim dFacilityCode As Decimal = Me.nudFacilityCode.Value
         Me.nudFacilityCode.UpButton()
         Me.nudFacilityCode.DownButton()
+        Me.nudFacilityCode.Value = dFacilityCode
 
     End Sub
 
