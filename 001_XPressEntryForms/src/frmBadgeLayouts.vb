@@ -23,6 +23,7 @@ Public Class frmBadgeLayouts
         Me.m_ID = -1
         m_badgeLayoutData = New BadgeLayoutData
         m_dv = Nothing
+        If Me.pb.Image IsNot Nothing Then Me.pb.Image.Dispose()
         Me.pb.Image = Nothing
         Me.ClearDataFields(Me)
     End Sub
@@ -147,33 +148,37 @@ Public Class frmBadgeLayouts
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub btnBrowseBadgeLayout_Click(sender As Object, e As EventArgs) Handles btnBrowseBadgeLayout.Click
-        Dim fd As New OpenFileDialog
-        fd.Filter = "Badge Files (*.badge)|*.badge"
-        Dim res As DialogResult = fd.ShowDialog
-        If res = Windows.Forms.DialogResult.OK Then
-            Try
-                If m_dv IsNot Nothing Then
-                    m_dv = Nothing
-                End If
-                'Display the Drawing
-                m_dv = New DrawingViewer
-                m_dv.InitializeComponent()
-                m_dv.Open(fd.FileName)
+        Using fd As New OpenFileDialog
+            fd.Filter = "Badge Files (*.badge)|*.badge"
+            Dim res As DialogResult = fd.ShowDialog
+            If res = Windows.Forms.DialogResult.OK Then
+                Dim prevDv As DrawingViewer = m_dv
+                Try
+                    If m_dv IsNot Nothing Then
+                        m_dv = Nothing
+                    End If
+                    'Display the Drawing
+                    m_dv = New DrawingViewer
+                    m_dv.InitializeComponent()
+                    m_dv.Open(fd.FileName)
 
-                ' The old preview is disposed only after the new file has opened. If Open throws,
-                ' the earlier image stays on screen.
-                If Not pb.Image Is Nothing Then
-                    pb.Image.Dispose()
-                    pb.Image = Nothing
-                End If
-                pb.Image = m_dv.ToBitmap(True, m_Settings.IBadgePrintResolution)
-                ' resize or not?
-                Helpers.SizeImageToArea(m_dv, Me.pnlBadgeLayoutBoarder, Me.cpBoarder)
-                ' The record is marked dirty only after the new drawing is shown. A failed open
-                ' leaves the flag unchanged.
-                RecordIsDirtySub()
-            Catch ex As Exception
-            End Try
-        End If
+                    ' The old preview is disposed only after the new file has opened. If Open throws,
+                    ' the earlier image stays on screen.
+                    If Not pb.Image Is Nothing Then
+                        pb.Image.Dispose()
+                        pb.Image = Nothing
+                    End If
+                    pb.Image = m_dv.ToBitmap(True, m_Settings.IBadgePrintResolution)
+                    ' resize or not?
+                    Helpers.SizeImageToArea(m_dv, Me.pnlBadgeLayoutBoarder, Me.cpBoarder)
+                    ' The record is marked dirty only after the new drawing is shown. A failed open
+                    ' leaves the flag unchanged.
+                    RecordIsDirtySub()
+                Catch ex As Exception
+                    m_dv = prevDv
+                    MessageBox.Show(ex.Message)
+                End Try
+            End If
+        End Using
     End Sub
 End Class
