@@ -204,7 +204,9 @@ Public MustInherit Class frmBase
             Dim sFilter As String = " deleted_at IS NULL AND " & sFieldToCheck & " ='" & Replace(sFieldValue, "'", "''") & "' AND id <> " & bd.id
             Dim lst As List(Of BaseData) = GetList(t, sFilter, "", sErr)
 
-            If lst IsNot Nothing AndAlso lst.Count > 0 Then
+            If lst Is Nothing Then
+                bRet = False
+            ElseIf lst.Count > 0 Then
                 For Each b As BaseData In lst
                     If b.id <> bd.id Then
                         bRet = False
