@@ -25,8 +25,10 @@ Public Class frmCopyResx
 #End Region
 
     Private Sub btnCopyRsx_Click(sender As Object, e As EventArgs) Handles btnCopyRsx.Click
-        ' Any exception ends the whole run with no message, so cultures after the failing one get
+        ' Any exception ends the whole run with a message, so cultures after the failing one get
         ' no file.
+        Dim savedCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Dim savedUICulture As CultureInfo = Thread.CurrentThread.CurrentUICulture
         Try
             ' Base name example: "frmSettings" gives "XPressEntryForms.frmSettings", looked up in
             ' this form's assembly, whose resources are named after its root namespace.
@@ -43,8 +45,7 @@ Public Class frmCopyResx
             For Each cultureDetail In m_cultureList
                 Dim culture As String = cultureDetail.Key
                 m_culture = CultureInfo.CreateSpecificCulture(culture)
-                ' These thread cultures are not restored, so they stay on the last culture in the
-                ' list.
+                ' These thread cultures are restored when the run ends.
                 Thread.CurrentThread.CurrentCulture = m_culture
                 Thread.CurrentThread.CurrentUICulture = m_culture
 
@@ -54,16 +55,26 @@ Public Class frmCopyResx
                 ' "C:\Settings\frmLogging.fr.resx".
                 m_resxFilename = IO.Path.GetFullPath(txtFilePath.Text.Trim & "." & culture & ".resx")
                 m_resourceWriter = New System.Resources.ResXResourceWriter(m_resxFilename)
-                For Each ctrl As System.Windows.Forms.Control In objType.Controls
-                    CopyResxForControl(ctrl)
-                Next
-                m_resourceWriter.Generate()
+                Try
+                    For Each ctrl As System.Windows.Forms.Control In objType.Controls
+                        CopyResxForControl(ctrl)
+                    Next
+                    m_resourceWriter.Generate()
+                Catch
+                    m_resourceWriter.Close()
+                    IO.File.Delete(m_resxFilename)
+                    Throw
+                End Try
                 m_resourceWriter.Close()
                 MsgBox("Resx file copied for " & culture)
             Next
 
 
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            Thread.CurrentThread.CurrentCulture = savedCulture
+            Thread.CurrentThread.CurrentUICulture = savedUICulture
         End Try
     End Sub
 
@@ -75,9 +86,8 @@ Public Class frmCopyResx
             While (entryEnum.MoveNext())
                 Dim entry As DictionaryEntry
                 entry = CType(entryEnum.Current, DictionaryEntry)
-                ' The name has no trailing dot here, so "mnuFile" also matches keys of
-                ' "mnuFileOpen".
-                If (entry.Key.ToString.Contains(mstripname)) Then
+                ' Keys must start with the name and a dot, optionally after ">>".
+                If (entry.Key.ToString.StartsWith(mstripname & ".", StringComparison.Ordinal) OrElse entry.Key.ToString.StartsWith(">>" & mstripname & ".", StringComparison.Ordinal)) Then
                     Dim entryNode As New ResXDataNode(entry.Key.ToString(), entry.Value)
                     ' Add entryNode to resxWriter here.
                     m_resourceWriter.AddResource(entryNode)
@@ -103,9 +113,11 @@ Public Class frmCopyResx
         ' control.
         If ctrl.GetType = GetType(System.Windows.Forms.MenuStrip) Then
             Dim Mstrip As MenuStrip = CType(ctrl, MenuStrip)
-            ' Every top-level item must be a ToolStripMenuItem; any other item type throws here.
-            For Each toolmenu As ToolStripMenuItem In Mstrip.Items
-                CopyResxForMenu(toolmenu)
+            ' Top-level items that are not a ToolStripMenuItem are skipped here.
+            For Each toolItem As ToolStripItem In Mstrip.Items
+                If TypeOf toolItem Is ToolStripMenuItem Then
+                    CopyResxForMenu(CType(toolItem, ToolStripMenuItem))
+                End If
             Next
         ElseIf ctrl IsNot Nothing Then
             Dim CtrlText As String = ctrl.Name & "."
@@ -117,9 +129,8 @@ Public Class frmCopyResx
                 While (entryEnum.MoveNext())
                     Dim entry As DictionaryEntry
                     entry = CType(entryEnum.Current, DictionaryEntry)
-                    ' This is a substring match, so keys of other controls whose names end with
-                    ' this name are copied too.
-                    If (entry.Key.ToString.Contains(CtrlText)) Then
+                    ' Keys must start with this name and a dot, optionally after ">>".
+                    If (entry.Key.ToString.StartsWith(CtrlText, StringComparison.Ordinal) OrElse entry.Key.ToString.StartsWith(">>" & CtrlText, StringComparison.Ordinal)) Then
                         Dim entryNode As New ResXDataNode(entry.Key.ToString(), entry.Value)
                         ' Add entryNode to resxWriter here.
                         m_resourceWriter.AddResource(entryNode)

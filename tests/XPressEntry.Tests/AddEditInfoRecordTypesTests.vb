@@ -373,11 +373,12 @@ Public Class AddEditInfoRecordTypesTests
 						dlg.txtFilePath.Text = sPath
 						tmr.Start()
 						dlg.btnCopyRsx.PerformClick()
+						Assert.Equal(ciUICulture.Name, Threading.Thread.CurrentThread.CurrentUICulture.Name)
 						dlg.Close()
 					End Sub)
 			Finally
 				tmr.Dispose()
-				Threading.Thread.CurrentThread.CurrentCulture = ciCulture ' the dialog leaves the last culture on the thread
+				Threading.Thread.CurrentThread.CurrentCulture = ciCulture
 				Threading.Thread.CurrentThread.CurrentUICulture = ciUICulture
 			End Try
 		End Using
