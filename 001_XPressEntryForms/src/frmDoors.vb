@@ -34,6 +34,7 @@ Public Class frmDoors
 
         cboDoorExternalEntryReader.SelectedIndex = -1
         cboDoorExternalExitReader.SelectedIndex = -1
+        txtExternalData2.Text = ""
 
         txtDoorGPSCoordinates.Text = ""
         nudDoorGPSRadius.Value = 0
@@ -283,6 +284,8 @@ Public Class frmDoors
 
         Dim sBadgeInfo As String = ""
 
+        m_lstDoorDependencies.Clear()
+
         Try
 
             Dim sBadge As String = txtDoorTagNo.Text.Trim().ToUpper()
@@ -369,6 +372,7 @@ Public Class frmDoors
 
         Catch ex As Exception
             sErr = "Exception in VerifyGoodData : " + ex.Message
+            bSuccess = False
         End Try
 
         Return bSuccess
