@@ -208,7 +208,9 @@ Public Class frmGroups
                         Dim foundTimezone As TimezoneData = m_lstTimezones.Find(Function(ByVal timezone As BaseData) As Boolean
                                                                                     Return timezone.id = groupReader.timezone_id
                                                                                 End Function)
-                        sReaderName = sReaderName & " (" & foundTimezone.name & ")"
+                        If foundTimezone IsNot Nothing Then
+                            sReaderName = sReaderName & " (" & foundTimezone.name & ")"
+                        End If
                     End If
                     ' The list item ID is the assignment record id, not the reader id. The remove
                     ' handler matches on this value.
@@ -236,7 +238,9 @@ Public Class frmGroups
                         Dim foundTimezone As TimezoneData = m_lstTimezones.Find(Function(ByVal timezone As BaseData) As Boolean
                                                                                     Return timezone.id = zone.timezone_id
                                                                                 End Function)
-                        sZoneName = sZoneName & " (" & foundTimezone.name & ")"
+                        If foundTimezone IsNot Nothing Then
+                            sZoneName = sZoneName & " (" & foundTimezone.name & ")"
+                        End If
                     End If
                     Me.lstGroupsZonesSelected.Items.Add(New ItemWithIDAndBaseData(sZoneName, zone.id, m_groupData))
                     ' Takes an assigned zone out of the not-selected list so it cannot be picked a
@@ -258,6 +262,7 @@ Public Class frmGroups
         If m_lstGroupHolidaysSelected IsNot Nothing AndAlso m_lstGroupHolidaysSelected.Count > 0 Then
             Dim sHolidayName As String = ""
             For Each bd In m_lstGroupHolidaysSelected
+                sHolidayName = ""
                 Dim holiday As GroupHolidayData = DirectCast(bd, GroupHolidayData)
                 Dim foundHoliday As HolidayData = m_lstHolidays.Find(Function(ByVal value As BaseData) As Boolean
                                                                          Return value.id = holiday.holiday_id
@@ -268,7 +273,9 @@ Public Class frmGroups
                         Dim foundTimezone As TimezoneData = m_lstTimezones.Find(Function(ByVal timezone As BaseData) As Boolean
                                                                                     Return timezone.id = holiday.timezone_id
                                                                                 End Function)
-                        sHolidayName = sHolidayName & " (" & foundTimezone.name & ")"
+                        If foundTimezone IsNot Nothing Then
+                            sHolidayName = sHolidayName & " (" & foundTimezone.name & ")"
+                        End If
                     End If
 
                 End If
@@ -530,10 +537,15 @@ Public Class frmGroups
             If Me.lstGroupsReadersSelected.SelectedIndex > -1 Then
                 For Each tmpGroupReader As ItemWithIDAndBaseData In Me.lstGroupsReadersSelected.SelectedItems
 
-                    ' Matches on the assignment id that was stored as the list item ID.
-                    removeReader = m_lstGroupReadersSelected.Find(Function(ByVal gReader As BaseData) As Boolean
-                                                                      Return gReader.id = tmpGroupReader.ID
-                                                                  End Function)
+                    ' Items added in this session (ID -1) carry their unsaved assignment; loaded ones
+                    ' match on the assignment id that was stored as the list item ID.
+                    If tmpGroupReader.ID = -1 Then
+                        removeReader = tmpGroupReader.data
+                    Else
+                        removeReader = m_lstGroupReadersSelected.Find(Function(ByVal gReader As BaseData) As Boolean
+                                                                          Return gReader.id = tmpGroupReader.ID
+                                                                      End Function)
+                    End If
 
                     m_lstGroupReadersSelected.Remove(removeReader)
                     m_lstGroupDependencies.Remove(removeReader)
@@ -561,17 +573,20 @@ Public Class frmGroups
             If Me.lstGroupsZonesSelected.SelectedIndex > -1 Then
                 For Each tmpGroupZone As ItemWithIDAndBaseData In Me.lstGroupsZonesSelected.SelectedItems
 
-                    removeZone = m_lstGroupZonesSelected.Find(Function(ByVal gZone As BaseData) As Boolean
-                                                                  Return gZone.id = tmpGroupZone.ID
-                                                              End Function)
+                    If tmpGroupZone.ID = -1 Then
+                        removeZone = tmpGroupZone.data
+                    Else
+                        removeZone = m_lstGroupZonesSelected.Find(Function(ByVal gZone As BaseData) As Boolean
+                                                                      Return gZone.id = tmpGroupZone.ID
+                                                                  End Function)
+                    End If
 
                     m_lstGroupZonesSelected.Remove(removeZone)
                     m_lstGroupDependencies.Remove(removeZone)
                     DependenciesRemoved.Add(removeZone)
 
-                    ' The zone goes back to the not-selected list under its displayed text, which
-                    ' can include the schedule in brackets, with ID -1.
-                    lstGroupsZonesNotSelected.Items.Add(New ListItemWithID(tmpGroupZone.Name, -1))
+                    ' The zone goes back to the not-selected list under its own name and zone id.
+                    lstGroupsZonesNotSelected.Items.Add(ZoneListItem(removeZone))
 
                 Next
 
@@ -596,9 +611,13 @@ Public Class frmGroups
                 ' allows multiple selection.
                 Dim tmpGroupHoliday As ItemWithIDAndBaseData = Me.lstGroupsHolidaysSelected.SelectedItem
 
-                removeHoliday = m_lstGroupHolidaysSelected.Find(Function(ByVal gHoliday As BaseData) As Boolean
-                                                                    Return gHoliday.id = tmpGroupHoliday.ID
-                                                                End Function)
+                If tmpGroupHoliday.ID = -1 Then
+                    removeHoliday = tmpGroupHoliday.data
+                Else
+                    removeHoliday = m_lstGroupHolidaysSelected.Find(Function(ByVal gHoliday As BaseData) As Boolean
+                                                                        Return gHoliday.id = tmpGroupHoliday.ID
+                                                                    End Function)
+                End If
 
                 ' No entry is returned to the not-selected list because holidays never leave it.
                 Me.lstGroupsHolidaysSelected.Items.Remove(tmpGroupHoliday)
@@ -647,11 +666,16 @@ Public Class frmGroups
             ' above.
             For Each tmpZone As ItemWithIDAndBaseData In Me.lstGroupsZonesSelected.Items
 
-                Dim removeZone As GroupZoneData = m_lstGroupZonesSelected.Find(Function(ByVal gZone As BaseData) As Boolean
-                                                                                   Return gZone.id = tmpZone.ID
-                                                                               End Function)
+                Dim removeZone As GroupZoneData
+                If tmpZone.ID = -1 Then
+                    removeZone = tmpZone.data
+                Else
+                    removeZone = m_lstGroupZonesSelected.Find(Function(ByVal gZone As BaseData) As Boolean
+                                                                  Return gZone.id = tmpZone.ID
+                                                              End Function)
+                End If
 
-                Me.lstGroupsZonesNotSelected.Items.Add(New ListItemWithID(tmpZone.Name, -1))
+                Me.lstGroupsZonesNotSelected.Items.Add(ZoneListItem(removeZone))
 
                 m_lstGroupZonesSelected.Remove(removeZone)
                 m_lstGroupDependencies.Remove(removeZone)
@@ -679,4 +703,11 @@ Public Class frmGroups
             lstGroupsReadersTimezones.SelectedIndex = -1
         End If
     End Sub
+
+    Private Function ZoneListItem(ByVal groupZone As GroupZoneData) As ListItemWithID
+        Dim foundZone As ZoneData = m_lstZones.Find(Function(ByVal value As BaseData) As Boolean
+                                                        Return value.id = groupZone.zone_id
+                                                    End Function)
+        Return New ListItemWithID(foundZone.name, foundZone.id)
+    End Function
 End Class

@@ -129,6 +129,7 @@ Public Class RecordFormsTests
 			Dim sErr As String = ""
 			Dim reader As New ReaderData With {.name = "Gate"}
 			api.UpdateOrCreateDataObject(reader, sErr)
+			api.UpdateOrCreateDataObject(New ReaderData With {.name = "Dock"}, sErr)
 			api.UpdateOrCreateDataObject(New GroupData With {.name = "Staff"}, sErr)
 			Using host As frmAddEditInfo = OpenHost(api)
 				Dim frm As frmGroups = NewRecord(Of frmGroups)(host, ApplicationDataTypes.GroupData)
@@ -137,8 +138,13 @@ Public Class RecordFormsTests
 				Assert.Equal("Group with same name already exists. ", sErr)
 
 				frm.txtGroupName.Text = "Visitors"
-				frm.lstGroupsReaders.SelectedIndex = 0
-				frm.btnGroupsReadersAdd.PerformClick()
+				For Each sReader As String In {"Gate", "Dock"} ' Dock, added second and removed, goes; Gate stays
+					frm.lstGroupsReaders.ClearSelected()
+					frm.lstGroupsReaders.SelectedIndex = frm.lstGroupsReaders.FindStringExact(sReader)
+					frm.btnGroupsReadersAdd.PerformClick()
+				Next
+				frm.lstGroupsReadersSelected.SelectedIndex = frm.lstGroupsReadersSelected.FindStringExact("Dock")
+				frm.btngroupsreadersRemove.PerformClick()
 				host.btnSave.PerformClick()
 				Dim grp As BaseData = api.FindDataObjects(ApplicationDataTypes.GroupData, "name = 'Visitors'", -1, -1, "", sErr).Single
 				Assert.Equal(reader.id, CType(api.FindDataObjects(ApplicationDataTypes.GroupReaderData, "group_id = " & grp.id, -1, -1, "", sErr).Single, GroupReaderData).reader_id)
