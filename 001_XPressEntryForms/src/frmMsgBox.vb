@@ -109,13 +109,13 @@ Public Class frmMsgBox
         m_dtFormLoad = Now
     End Sub
     Private Sub ButtonClicked(sender As Button, e As EventArgs) Handles btn1.Click, btn2.Click, btn3.Click
-        ' The result is picked by the button's displayed text, so only the exact texts "Ok",
-        ' "Cancel", "Yes" and "No" set it. Any other text leaves m_bRet as it was.
+        ' The result is picked by the button's displayed text, so only the localized "Ok",
+        ' "Cancel", "Yes" and "No" captions set it. Any other text leaves m_bRet as it was.
         Select Case sender.Text
-            Case "Ok" : m_bRet = MsgBoxResult.Ok
-            Case "Cancel" : m_bRet = MsgBoxResult.Cancel
-            Case "Yes" : m_bRet = MsgBoxResult.Yes
-            Case "No" : m_bRet = MsgBoxResult.No
+            Case GetLocalizedResource("frmMsgBox_55_Ok") : m_bRet = MsgBoxResult.Ok
+            Case GetLocalizedResource("frmMsgBox_54_Cancel") : m_bRet = MsgBoxResult.Cancel
+            Case GetLocalizedResource("frmMain_9635_Yes") : m_bRet = MsgBoxResult.Yes
+            Case GetLocalizedResource("frmMain_9632_No") : m_bRet = MsgBoxResult.No
             Case Else :
         End Select
         Close()
