@@ -389,7 +389,9 @@ Partial Public Class frmMuster
 
                             ' Re-sorts on the current column and direction so the updated row
                             ' moves to its place.
-                            dgvMusterMissing.Sort(dgvMusterMissing.SortedColumn, IIf(dgvMusterMissing.SortOrder = SortOrder.Ascending, ListSortDirection.Ascending, ListSortDirection.Descending))
+                            If dgvMusterMissing.SortedColumn IsNot Nothing Then
+                                dgvMusterMissing.Sort(dgvMusterMissing.SortedColumn, IIf(dgvMusterMissing.SortOrder = SortOrder.Ascending, ListSortDirection.Ascending, ListSortDirection.Descending))
+                            End If
 
                             Exit For
                         End If
