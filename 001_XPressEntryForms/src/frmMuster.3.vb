@@ -70,7 +70,7 @@ Partial Public Class frmMuster
         tpZones = m_cXPEService.GetZones()
         If tpZones IsNot Nothing Then
             ' Zones are ordered by name before the muster point combo is filled.
-            tpZones.Sort(Function(z1, z2) If(z1.name > z2.name, 1, -1)) ' Sort the zones
+            tpZones.Sort(Function(z1, z2) If(z1.name > z2.name, 1, If(z1.name < z2.name, -1, 0))) ' Sort the zones
             ' Fill muster zone combobox
             cboManualMusterPoint.Items.Clear()
             For Each z In tpZones
@@ -354,18 +354,24 @@ Partial Public Class frmMuster
     Private Sub ResetMuster()
         Dim sMsg As String = ""
         Try
-            DirectCast(m_cXPEService, IXPressEntryMusterAPI).ResetMuster(m_MySettings("MusterSiteID"), sMsg)
+            If Not DirectCast(m_cXPEService, IXPressEntryMusterAPI).ResetMuster(m_MySettings("MusterSiteID"), sMsg) Then
+                MsgBox(sMsg)
+            End If
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(GetExceptionText(ex, 25), LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
     Private Sub CancelMuster()
         Dim sMsg As String = ""
         Try
-            DirectCast(m_cXPEService, IXPressEntryMusterAPI).CancelMuster(m_MySettings("MusterSiteID"), sMsg)
+            If Not DirectCast(m_cXPEService, IXPressEntryMusterAPI).CancelMuster(m_MySettings("MusterSiteID"), sMsg) Then
+                MsgBox(sMsg)
+            End If
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(GetExceptionText(ex, 25), LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
