@@ -399,6 +399,7 @@ Public Class frmMusterSites
                     ' Rechecking an item that was just unchecked takes its pending removal back
                     ' out, so a toggle off and on deletes nothing.
                     DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.zone_id = Convert.ChangeType(x, Type.GetType()).zone_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id))
+                    If zone_data IsNot Nothing Then DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
 
                     ' The Any checks stop a repeated check from adding the same zone link twice.
                     ' Matching is on zone_id plus muster_site_id.

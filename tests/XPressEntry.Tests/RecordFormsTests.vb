@@ -177,13 +177,21 @@ Public Class RecordFormsTests
 			Dim sErr As String = ""
 			Dim reader As New ReaderData With {.name = "Gate", .is_external_muster_reader = True}
 			api.UpdateOrCreateDataObject(reader, sErr)
+			api.UpdateOrCreateDataObject(New ZoneData With {.name = "Lawn", .is_muster_point = True}, sErr)
 			Using host As frmAddEditInfo = OpenHost(api)
 				Dim frm As frmMusterSites = NewRecord(Of frmMusterSites)(host, ApplicationDataTypes.MusterSiteData)
 				frm.txtMusterSiteName.Text = "Yard"
 				frm.clbMusterReaders.SetItemChecked(0, True)
+				frm.clbAssemblyPoint.SetItemChecked(0, True)
 				host.btnSave.PerformClick()
 				Dim site As BaseData = api.FindDataObjects(ApplicationDataTypes.MusterSiteData, "name = 'Yard'", -1, -1, "", sErr).Single
 				Assert.Equal(reader.id, CType(api.FindDataObjects(ApplicationDataTypes.MusterSitesReaderData, "muster_site_id = " & site.id, -1, -1, "", sErr).Single, MusterSitesReaderData).reader_id)
+
+				' The saved site is loaded again; its assembly point unchecked and checked again keeps its monitored zone.
+				frm.clbAssemblyPoint.SetItemChecked(0, False)
+				frm.clbAssemblyPoint.SetItemChecked(0, True)
+				host.btnSave.PerformClick()
+				Assert.Single(api.FindDataObjects(ApplicationDataTypes.MusterSitesMonitoredZonesData, "muster_site_id = " & site.id & " AND deleted_at IS NULL", -1, -1, "", sErr))
 			End Using
 		End Using
 	End Sub
