@@ -34,7 +34,7 @@ Public Class frmRFIDReaders
         ' IsDisposed stops Invoke on a form that has already been torn down.
         If Me.InvokeRequired Then
             If Not Me.IsDisposed Then
-                Me.Invoke(New UpdateUiFromResponse(AddressOf UpdateRFIDStatusLabel), iConnectionStatus, localId)
+                Me.Invoke(New UpdateUiFromResponse(AddressOf UpdateUiFromDownloadLists), iConnectionStatus, localId)
             End If
         Else
             'If we aren't enabled then don't change the connection status
@@ -340,8 +340,8 @@ Public Class frmRFIDReaders
         End If
 
         ' Fires only for a saved record whose IP text changed since it was loaded and whose button
-        ' currently offers Enable. The flag is cleared just below, so it fires once per edit.
-        If m_bChangedIP = True And m_ID > -1 And btnConnect.Text = GetLocalizedResource("frmMain_15471_Enable") Then
+        ' currently offers Disable. The flag is cleared just below, so it fires once per edit.
+        If m_bChangedIP = True And m_ID > -1 And btnConnect.Text = GetLocalizedResource("frmMain_15469_Disable") Then
             UpdateRFIDStatusLabel(0, m_ID)
             XPE_NotifyReadersDisconnect(m_ID)
         End If
