@@ -208,9 +208,9 @@ Public Class frmRoles
     ''' <summary>
     ''' Cascades one level at a time: admin forces add/edit, add/edit forces view, print and badge
     ''' status, and view forces enter/exit and guard app. A forced box is disabled so it can't be
-    ''' cleared while its parent is checked. Every assignment is a constant, so running a level
-    ''' twice, once from the recursive call and once from the handler fired by Checked, gives the
-    ''' same result.
+    ''' cleared while its parent is checked. Every assignment is a constant or depends only on
+    ''' checked state, so running a level twice, once from the recursive call and once from the
+    ''' handler fired by Checked, gives the same result.
     ''' </summary>
     Private Sub RoleChecked(ByRef chk As CheckBox)
 
@@ -241,7 +241,7 @@ Public Class frmRoles
             chkRoleCanEnterExitUsers.Enabled = False
             chkRoleCanLoginToGuardApp.Enabled = False
             chkRoleCanLogin.Enabled = True
-            chkRoleCanSetBadgeStatus.Enabled = True
+            chkRoleCanSetBadgeStatus.Enabled = Not chkRoleCanAddEditRecords.Checked
         End If
     End Sub
 
@@ -313,10 +313,10 @@ Public Class frmRoles
             ' 18.25 stops at 8.25.
             If e.Delta > 0 Then
                 If currentFontSize < maxFontSize Then
-                    Font = New Font(Font.FontFamily.ToString(), currentFontSize + 2, Font.Style)
+                    Font = New Font(Font.FontFamily, currentFontSize + 2, Font.Style)
                 End If
             ElseIf currentFontSize > minFontSize Then
-                Font = New Font(Font.FontFamily.ToString(), currentFontSize - 2, Font.Style)
+                Font = New Font(Font.FontFamily, currentFontSize - 2, Font.Style)
             End If
         End If
     End Sub
