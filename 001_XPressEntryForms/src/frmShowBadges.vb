@@ -35,7 +35,7 @@ Public Class frmShowBadges
         Dim bAtLeastOneBattery As Boolean = False
         If m_lstBadges IsNot Nothing AndAlso m_lstBadges.Count > 0 Then
             For Each badge As BadgeData In m_lstBadges
-                Dim foundType As BadgeTypeData = m_lstBadgeTypes.Find(Function(btype) btype.id = badge.badge_type_id)
+                Dim foundType As BadgeTypeData = m_lstBadgeTypes?.Find(Function(btype) btype.id = badge.badge_type_id)
                 Dim sBadgeBattery As String = ""
                 If foundType IsNot Nothing AndAlso foundType.badges_contain_battery = True Then
                     bAtLeastOneBattery = True
@@ -162,6 +162,8 @@ Public Class frmShowBadges
         If _restoreBadges(badgeList, sErr) Then
             m_bSubmitting = True
             Me.Close()
+        Else
+            MsgBox(sErr)
         End If
     End Sub
 
