@@ -90,4 +90,9 @@ Public Class frmShowImage
     Private Sub picImage_DoubleClick(sender As Object, e As EventArgs) Handles picImage.DoubleClick
         Me.Close()
     End Sub
+
+    Private Sub frmShowImage_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        ' The form owns the last image it shows (see ShowImage).
+        If picImage.Image IsNot Nothing Then picImage.Image.Dispose()
+    End Sub
 End Class
