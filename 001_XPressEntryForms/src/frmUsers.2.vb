@@ -263,6 +263,9 @@ Partial Public Class frmUsers
         txtEmpHostName.Text = ""
         cboUserWatchList.SelectedIndex = -1
         cboCompanies.SelectedIndex = -1
+        If cboCompanies.Items.Count = 1 Then
+            cboCompanies.SelectedIndex = 0
+        End If
 
         lstUserGroups.Items.Clear()
 
