@@ -61,10 +61,10 @@ Partial Public Class frmUsers
             Me.dgvUsersTimezones.Columns(8).HeaderText = GetLocalizedResource("frmMain_16025_Sat") '"Sat"
             Me.dgvUsersTimezones.Columns(9).HeaderText = GetLocalizedResource("frmMain_7074_6_Sun") '"Sun"
 
-            Me.dgvUsersTimezones.ResumeLayout()
             Me.dgvUsersTimezones.ClearSelection()
 
         End If
+        Me.dgvUsersTimezones.ResumeLayout()
 
     End Sub
     ''' <summary>
