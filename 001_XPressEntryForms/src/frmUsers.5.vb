@@ -396,7 +396,7 @@ Partial Public Class frmUsers : Inherits frmBase
     ''' </summary>
     Private Function GetSelectedRow(ByVal dgv As DataGridView) As DataGridViewRow
         If dgv.Rows.Count = 1 Then
-            Return dgv.SelectedRows(0) 'one row so select this
+            Return dgv.Rows(0) 'one row so select this
         ElseIf dgv.SelectedCells.Count > 0 Then
             Return dgv.Rows(dgv.SelectedCells(0).RowIndex) ' multiple rows so pick first selected item 
         End If
@@ -530,7 +530,7 @@ Partial Public Class frmUsers : Inherits frmBase
             picVideoPreview.Image = Nothing
             picVideoPreview.Invalidate()
         Catch ex As Exception
-
+            DatabaseLogger.AddToDatabaseLog("Error in SnapPicture : " & ex.Message, Utilities.Logging.LOG_TYPE.ERR)
         End Try
     End Sub
     ''' <summary>
@@ -619,7 +619,21 @@ Partial Public Class frmUsers : Inherits frmBase
     ''' the frame itself.
     ''' </summary>
     Private Sub VideoSource_NewFrame(ByVal sender As Object, ByVal eventargs As NewFrameEventArgs)
-        Me.picVideoPreview.Image = DirectCast(eventargs.Frame.Clone(), Image)
+        Dim frame As Image = DirectCast(eventargs.Frame.Clone(), Image)
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then
+            frame.Dispose()
+            Return
+        End If
+        ' The form's handle can go between the check above and this call.
+        Try
+            Me.BeginInvoke(New Action(Sub()
+                                          Dim oldFrame As Image = Me.picVideoPreview.Image
+                                          Me.picVideoPreview.Image = frame
+                                          If oldFrame IsNot Nothing Then oldFrame.Dispose()
+                                      End Sub))
+        Catch ex As InvalidOperationException
+            frame.Dispose()
+        End Try
     End Sub
 
 
@@ -630,6 +644,7 @@ Partial Public Class frmUsers : Inherits frmBase
     Private Sub btnCapture_Click(sender As Object, e As EventArgs) Handles btnCapture.Click
 
         If btnCapture.Text = GetLocalizedResource("frmMain_4989_Snap") Then
+            If picVideoPreview.Image Is Nothing Then Exit Sub
             RecordIsDirtySub()
             btnCapture.Text = GetLocalizedResource("frmMain_5249_Again")
             SnapPicture()

@@ -189,6 +189,11 @@ Public Class AddEditInfoTests
 					Dim ntid As UsersNTIDsData = Find(ApplicationDataTypes.UsersNTIDsData, "user_id = " & ann.id).Single
 					Assert.Equal(Environment.UserName, ntid.ntid)
 					Assert.StartsWith("S-1-5-", ntid.sid)
+
+					frm.tabUserData.SelectedTab = frm.tabUserPermissions
+					frm.btnRemoveUserFromZone.PerformClick() ' the one zone row, loaded with no row selected
+					host.btnSave.PerformClick()
+					Assert.Empty(Find(ApplicationDataTypes.UserZoneData, "user_id = " & ann.id))
 				End Sub)
 		End Using
 	End Sub
