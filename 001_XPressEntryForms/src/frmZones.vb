@@ -75,6 +75,7 @@ Public Class frmZones
         If Not m_lstDoors Is Nothing Then
             m_lstDoors.Clear()
         End If
+        dgvZoneDoors.Rows.Clear()
         populateParentZone(Nothing)
     End Sub
 
