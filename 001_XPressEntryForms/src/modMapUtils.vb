@@ -69,6 +69,7 @@ Public Module modMapUtils
             ' without one the method returns without drawing.
             If (iZoom <> 100) Then
                 If (mapInfo.GetZoomedImage() Is Nothing) Then
+                    thisMap.Image = Nothing
                     Return
                 End If
                 ' Drawing on a copy keeps the stored images free of markers, so repeated redraws
@@ -132,19 +133,24 @@ Public Module modMapUtils
                     If (pointZoomed.X = 0 OrElse pointZoomed.Y = 0) Then
                         Continue For
                     End If
-                    g.FillEllipse(New SolidBrush(m_mapRefPointColors(kvPoint.Key)), pointZoomed.X - iOffset, pointZoomed.Y - iOffset, iSize, iSize)
+                    Using refBrush As New SolidBrush(m_mapRefPointColors(kvPoint.Key))
+                        g.FillEllipse(refBrush, pointZoomed.X - iOffset, pointZoomed.Y - iOffset, iSize, iSize)
+                    End Using
                 Next
             End If
 
             'Draw Test-Point (Location of the reader)
             iSize = 25
+            iOffset = iSize \ 2
             ' Nothing for a PointF is (0, 0), so a reader point at the origin counts as unset.
             If (mapInfo.testReaderPoint <> Nothing) Then
                 If mapInfo.testReaderPoint.X <> -1 AndAlso mapInfo.testReaderPoint.Y <> -1 Then
                     Dim pointZoomed As PointF = mapInfo.ConvertPointToZoomed(mapInfo.testReaderPoint)
 
                     If (pointZoomed.X <> 0 AndAlso pointZoomed.Y <> 0) Then
-                        g.FillEllipse(New SolidBrush(Color.Orange), pointZoomed.X - iOffset, pointZoomed.Y - iOffset, iSize, iSize)
+                        Using testBrush As New SolidBrush(Color.Orange)
+                            g.FillEllipse(testBrush, pointZoomed.X - iOffset, pointZoomed.Y - iOffset, iSize, iSize)
+                        End Using
                     End If
                 End If
             End If
@@ -194,13 +200,13 @@ Public Module modMapUtils
         Return ApplyAffineTransform(affine, targetPoint)
     End Function
     ''' <summary>
-    ''' Double.Parse uses the current culture and throws on text it cannot read. ValidateLatLong, by
-    ''' contrast, uses the invariant culture and returns False.
+    ''' Double.Parse uses the invariant culture, as ValidateLatLong does, and throws on text it
+    ''' cannot read. ValidateLatLong, by contrast, returns False.
     ''' </summary>
     Public Function getTransformFromRefPoints(ByVal ref1 As ReferencePoint, ByVal ref2 As ReferencePoint, ByVal ref3 As ReferencePoint) As (Double, Double, Double, Double, Double, Double)
-        Dim g1 As New GeoCoordinate(Double.Parse(ref1.ref_loc_lat), Double.Parse(ref1.ref_loc_lng))
-        Dim g2 As New GeoCoordinate(Double.Parse(ref2.ref_loc_lat), Double.Parse(ref2.ref_loc_lng))
-        Dim g3 As New GeoCoordinate(Double.Parse(ref3.ref_loc_lat), Double.Parse(ref3.ref_loc_lng))
+        Dim g1 As New GeoCoordinate(Double.Parse(ref1.ref_loc_lat, NumberStyles.Float, CultureInfo.InvariantCulture), Double.Parse(ref1.ref_loc_lng, NumberStyles.Float, CultureInfo.InvariantCulture))
+        Dim g2 As New GeoCoordinate(Double.Parse(ref2.ref_loc_lat, NumberStyles.Float, CultureInfo.InvariantCulture), Double.Parse(ref2.ref_loc_lng, NumberStyles.Float, CultureInfo.InvariantCulture))
+        Dim g3 As New GeoCoordinate(Double.Parse(ref3.ref_loc_lat, NumberStyles.Float, CultureInfo.InvariantCulture), Double.Parse(ref3.ref_loc_lng, NumberStyles.Float, CultureInfo.InvariantCulture))
 
         Dim tansform As (Double, Double, Double, Double, Double, Double) = CalculateAffineTransform(ref1.point, g1,
                                                                                                     ref2.point, g2,
@@ -251,16 +257,16 @@ Public Module modMapUtils
         End Sub
         ''' <summary>
         ''' Returns latitude as X and longitude as Y, the order getMapPointFromGeoCoordinate reads.
-        ''' Text that does not parse under the current culture becomes -1. Near 45 degrees, Single
+        ''' Text that does not parse under the invariant culture becomes -1. Near 45 degrees, Single
         ''' steps are about 0.000004 degrees.
         ''' </summary>
         Public Function GetGeoPoint() As PointF
             Dim dLat As Single
-            If Single.TryParse(ref_loc_lat, dLat) = False Then
+            If Single.TryParse(ref_loc_lat, NumberStyles.Float, CultureInfo.InvariantCulture, dLat) = False Then
                 dLat = -1
             End If
             Dim dLng As Single
-            If Single.TryParse(ref_loc_lng, dLng) = False Then
+            If Single.TryParse(ref_loc_lng, NumberStyles.Float, CultureInfo.InvariantCulture, dLng) = False Then
                 dLng = -1
             End If
 
@@ -349,8 +355,9 @@ Public Module modMapUtils
 
     Public Function GeoToImage(transform As (Double, Double, Double, Double, Double, Double), geoPoint As GeoCoordinate) As Point
         ' Solve for the inverse of the affine transformation to convert from geo to image coordinates
-        Dim imageX As Double = (geoPoint.Latitude - transform.Item3) / transform.Item1
-        Dim imageY As Double = (geoPoint.Longitude - transform.Item6) / transform.Item4
+        Dim det As Double = transform.Item1 * transform.Item5 - transform.Item2 * transform.Item4
+        Dim imageX As Double = (transform.Item5 * (geoPoint.Latitude - transform.Item3) - transform.Item2 * (geoPoint.Longitude - transform.Item6)) / det
+        Dim imageY As Double = (transform.Item1 * (geoPoint.Longitude - transform.Item6) - transform.Item4 * (geoPoint.Latitude - transform.Item3)) / det
         Return New Point(imageX, imageY)
     End Function
     ''' <summary>
@@ -545,6 +552,9 @@ Public Module modMapUtils
                 End Try
 
                 ' imageToSet is replaced only after the new bitmap exists.
+                If imageToSet IsNot Nothing AndAlso imageToSet IsNot srcImage Then
+                    imageToSet.Dispose()
+                End If
                 imageToSet = Nothing
                 imageToSet = bmp
 
