@@ -25,20 +25,25 @@ Public Class MapData
 		Return name
 	End Function
 
+	Private Shared Function NullToDecimal(ByVal value As Object, ByVal defaultValue As Decimal) As Decimal
+		If value Is Nothing OrElse value Is DBNull.Value Then Return defaultValue
+		Return CDec(value)
+	End Function
+
 	''' <summary>
-	''' Base columns are read first. height, width and meters_per_pixel go through NullToInteger
-	''' before being widened to Decimal, so NULL gives -1D.
+	''' Base columns are read first. height, width and meters_per_pixel are read directly
+	''' as Decimal so fractions are kept, and NULL gives -1D.
 	''' </summary>
 	Public Overrides Sub Fill(dr As DataRow)
 		MyBase.Fill(dr)
 		name = modSafeCasts.NullToString(dr("name"), "")
         description = modSafeCasts.NullToString(dr("description"), "")
-        height = CDec(modSafeCasts.NullToInteger(dr("height"), -1))
-        width = CDec(modSafeCasts.NullToInteger(dr("width"), -1))
+        height = NullToDecimal(dr("height"), -1D)
+        width = NullToDecimal(dr("width"), -1D)
         google_map_json = modSafeCasts.NullToString(dr("google_map_json"), "")
 		reference_points = modSafeCasts.NullToString(dr("reference_points"), "")
 		clockwise_rotation_to_north_alignment = modSafeCasts.NullToString(dr("clockwise_rotation_to_north_alignment"), "")
-		meters_per_pixel = CDec(modSafeCasts.NullToInteger(dr("meters_per_pixel"), -1))
+		meters_per_pixel = NullToDecimal(dr("meters_per_pixel"), -1D)
         ' Cleared first so that refilling an existing instance never keeps the previous map's
         ' image when the new row has none or the assignment fails.
         ba_image = Nothing
