@@ -31,12 +31,13 @@ Public Class PreRegistrationData
 		sponsor_id = modSafeCasts.NullToInteger(dr("sponsor_id"), -1)
 		visitor_first_name = modSafeCasts.NullToString(dr("visitor_first_name"), "")
 		visitor_last_name = modSafeCasts.NullToString(dr("visitor_last_name"), "")
-		visitor_email = modSafeCasts.NullToString(dr("visitor_email"), -1)
+		visitor_email = modSafeCasts.NullToString(dr("visitor_email"), "")
 		arrival_date = modSafeCasts.NullToDate(dr("arrival_date"))
 		number_of_days = modSafeCasts.NullToInteger(dr("number_of_days"), -1)
 		result = modSafeCasts.NullToInteger(dr("result"), -1)
-		' A NULL image cell cannot be assigned to Byte(). The exception is caught and image keeps
-		' its previous value, which is Nothing on a new instance.
+		' A NULL image cell cannot be assigned to Byte(). The exception is caught and image is
+		' left as Nothing.
+		image = Nothing
 		If dr("image") IsNot Nothing Then
 			Try
 				image = dr("image")

@@ -338,7 +338,8 @@ Public Class AddEditInfoRecordTypesTests
 					Assert.Equal(-1, frm.cboPreSponsor.SelectedIndex)
 					frm.nudPreDays.Value = 2
 					host.btnSave.PerformClick()
-					Assert.Equal(-1, CType(api.GetDataObject(ApplicationDataTypes.PreRegistrationData, will.id, ""), PreRegistrationData).sponsor_id)
+					Dim willSaved As PreRegistrationData = api.GetDataObject(ApplicationDataTypes.PreRegistrationData, will.id, "")
+					Assert.Equal({"-1", ""}, {willSaved.sponsor_id.ToString, willSaved.visitor_email}) ' no sponsor and no e-mail, as created
 
 					frm.ClearFields()
 					host.txtAddEditSearch.Text = "sam"
