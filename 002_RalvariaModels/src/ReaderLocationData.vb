@@ -14,11 +14,11 @@ Public Class ReaderLocationData
 	''' index in GetLongitude throw.
 	''' </summary>
 	Public Function GetLatitude() As Double
-		Return Double.Parse(location_lat_lng.Split(",")(0))
+		Return Double.Parse(location_lat_lng.Split(",")(0), System.Globalization.CultureInfo.InvariantCulture)
 	End Function
 
 	Public Function GetLongitude() As Double
-		Return Double.Parse(location_lat_lng.Split(",")(1))
+		Return Double.Parse(location_lat_lng.Split(",")(1), System.Globalization.CultureInfo.InvariantCulture)
 	End Function
 
 	Public Sub New()
