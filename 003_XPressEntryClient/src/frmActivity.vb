@@ -76,10 +76,10 @@ Public Class frmActivity
         Dim dtPreValue As DateTime = Date.Now
         Dim dtn23 As DateTime = dtPreValue.AddDays(1)
         ' Subtracting the current time of day from tomorrow's date gives tomorrow at midnight. One
-        ' minute less gives today at 23:59. For example, 14:30 becomes tomorrow 14:30, then
-        ' tomorrow 00:00, then today 23:59.
+        ' second less gives today at 23:59:59. For example, 14:30 becomes tomorrow 14:30, then
+        ' tomorrow 00:00, then today 23:59:59.
         Dim dtn24 As DateTime = dtn23.Subtract(Now.TimeOfDay)
-        Dim dtn23min59 As DateTime = dtn24.AddMinutes(-1)
+        Dim dtn23min59 As DateTime = dtn24.AddSeconds(-1)
         dtpEnd.Value = dtn23min59
 
         chkShowMostRecent.Checked = My.Settings.ShowMostRecentSetting
@@ -293,7 +293,7 @@ Public Class frmActivity
             tlpClientDetails.SuspendLayout()
             ' The details panel and photo are cleared because the selected row may be filtered
             ' out.
-            tlpClientDetails.Controls.Clear()
+            ClearDetailControls()
             tlpClientDetails.ResumeLayout()
 
             picUser.Image = Nothing
@@ -405,7 +405,7 @@ Public Class frmActivity
         Dim changed = settings.GetChangedSettings
         ' Only these naming settings cause headers to be renamed. The new settings are stored
         ' either way.
-        Dim sChanged As String() = New String() {"NCDoor", "NCPluralUser", "NCCompany", "NCZone"}
+        Dim sChanged As String() = New String() {"NCDoor", "NCUser", "NCPluralUser", "NCCompany", "NCZone"}
         Dim bChanged As Boolean = False
         For Each s In sChanged
             If changed.ContainsKey(s) Then
@@ -470,8 +470,8 @@ Public Class frmActivity
                     AddRecordToDataRow("access_granted", info.entry_granted, r)
                     AddRecordToDataRow("name", info.user_name, r)
                     AddRecordToDataRow("badge_no", info.badge_no, r)
-                    ' The timestamp is stored as local time in 12-hour form with an AM/PM marker.
-                    AddRecordToDataRow("timestamp", info.timestamp.ToLocalTime.ToString("yyyy-MM-dd hh:mm:ss tt"), r)
+                    ' The timestamp is stored as local time in 24-hour form.
+                    AddRecordToDataRow("timestamp", info.timestamp.ToLocalTime.ToString("yyyy-MM-dd HH:mm:ss"), r)
 
                     ' Each event with a positive user_id costs one server lookup. If the lookup
                     ' fails, the error is swallowed and the row is still added, but without the
@@ -507,7 +507,7 @@ Public Class frmActivity
             dgvActHistory.Update()
 
             '' its added, will simulate selection changed
-            If My.Settings.ShowMostRecentSetting And bUpdated Then
+            If My.Settings.ShowMostRecentSetting And bUpdated AndAlso dgvActHistory.Rows.Count > 0 Then
                 dgvActHistory.ClearSelection()
                 dgvActHistory.Rows(0).Selected = True
             End If
@@ -546,6 +546,14 @@ Public Class frmActivity
         Me.tlpClientDetails.Controls.Add(lblData, 2, Me.tlpClientDetails.RowCount - 1)
 
     End Sub
+    Private Sub ClearDetailControls()
+        Dim ctls(tlpClientDetails.Controls.Count - 1) As Control
+        tlpClientDetails.Controls.CopyTo(ctls, 0)
+        tlpClientDetails.Controls.Clear()
+        For Each c As Control In ctls
+            c.Dispose()
+        Next
+    End Sub
     Private fntSans11Bold As Font = New Font("Microsoft Sans Serif", 11, FontStyle.Bold)
     Public Sub dgvActHistory_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvActHistory.SelectionChanged
         ' This guard stops nested SelectionChanged calls while the details are rebuilt, and during
@@ -565,7 +573,7 @@ Public Class frmActivity
                 Dim iTimestampIndex As Integer = dgvActHistory.Columns.Item("timestamp").Index
 
                 Me.tlpClientDetails.SuspendLayout()
-                tlpClientDetails.Controls.Clear()
+                ClearDetailControls()
 
                 If dvrSelected.Cells("access_granted").Value = "True" Then
                     tlpDetails.BackColor = Color.LimeGreen

@@ -201,8 +201,8 @@ Public Class frmAlerts
         dtpStart.Value = dtQuery
         dtQuery = Date.Now.AddDays(1)
         dtQuery = dtQuery.Subtract(Now.TimeOfDay)
-        ' Midnight tomorrow minus one minute gives 23:59 today as the end.
-        dtQuery = dtQuery.AddMinutes(-1)
+        ' Midnight tomorrow minus one second gives 23:59:59 today as the end.
+        dtQuery = dtQuery.AddSeconds(-1)
         dtpEnd.Value = dtQuery
         m_bLoading = False
         RefreshAlerts()

@@ -101,6 +101,9 @@ Public Class ActivityAlertsEventsChangesTests
 
 						frm.txtInput.Text = "999"
 						Assert.Equal("9999", CStr(Rows().Single()("badge_no")))
+						frm.txtInput.Text = "zzz" ' a live scan that the search hides leaves no row on top to select
+						frm.HandleServerActivity(New List(Of ActivityData) From {New BadgeActivityData With {.badge_no = "1001", .reader_id = iReader, .timestamp = Date.UtcNow.AddDays(-1)}})
+						Assert.Empty(Rows())
 						frm.btnClear.PerformClick()
 						frm.dtpStart.Value = Now.AddHours(-1)
 						frm.dtpEnd.Value = Now.AddHours(1)
