@@ -299,6 +299,10 @@ Partial Public Class frmUsers : Inherits frmBase
         End If
 
 
+        If ctr Is Nothing Then
+            Exit Sub
+        End If
+
         ctr.Enabled = True
         ' A new control for an unnamed UDF is hidden and never added to flpUDF, so GetUDFValues
         ' does not return it.
@@ -601,10 +605,11 @@ Partial Public Class frmUsers : Inherits frmBase
 
 
             If retry Then
-                Dim frmSetup As New frmCameraSetup(m_Mysettings)
-                If frmSetup.ShowDialog() <> Windows.Forms.DialogResult.OK Then
-                    Exit Sub
-                End If
+                Using frmSetup As New frmCameraSetup(m_Mysettings)
+                    If frmSetup.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                        Exit Sub
+                    End If
+                End Using
             End If
         Loop
         pnlImageCapture.Visible = True

@@ -71,6 +71,7 @@ Partial Public Class frmUsers
     Private Sub SetUpCameraToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim frmCamSetup As New frmCameraSetup(m_Mysettings)
         frmCamSetup.ShowDialog()
+        frmCamSetup.Dispose()
     End Sub
     Private Sub SelectExistingImageToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim OpenDlg As System.Windows.Forms.OpenFileDialog

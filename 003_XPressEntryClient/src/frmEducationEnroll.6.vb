@@ -39,8 +39,8 @@ Partial Public Class frmEducationEnroll
 #Region " UI Elements "
 
     ''' <summary>
-    ''' Only udf_type 1 (checkbox), 0 (text) and 4 (date held as text) produce a panel. The steps
-    ''' after the If need pCtrl to be set.
+    ''' Only udf_type 1 (checkbox), 0 (text) and 4 (date held as text) produce a panel; a field of
+    ''' any other type is skipped.
     ''' </summary>
     Private Sub CreateAndAddUDFControl(UDF As UDFData, Optional iLocationToReplace As Integer = -1)
         Dim pCtrl As Panel = Nothing
@@ -88,6 +88,10 @@ Partial Public Class frmEducationEnroll
             Next
         End If
 
+        If pCtrl Is Nothing Then
+            Exit Sub
+        End If
+
         pCtrl.Enabled = True
         ' A field with no name is still added and hidden. GetUDFValues still returns a row for it.
         If Not String.IsNullOrEmpty(UDF.name) Then
@@ -133,8 +137,8 @@ Partial Public Class frmEducationEnroll
 
                 ElseIf udf.udf_type = 4 Then
                     For Each sbctrl As Control In ctrl.Controls
-                        If TypeOf sbctrl Is DateTimePicker Then
-                            CType(sbctrl, DateTimePicker).Value = Nothing
+                        If TypeOf sbctrl Is TextBox Then
+                            sbctrl.Text = ""
                             Exit For
                         End If
                     Next
@@ -346,15 +350,14 @@ Partial Public Class frmEducationEnroll
 #Region " UDFs (User Defined Fields)"
 
     ''' <summary>
-    ''' Returns True whenever no exception is thrown, because the loop overwrites each call's result
-    ''' and then sets bRes to True. After a failed call that did not throw, sErr may still hold a
-    ''' message while the result is True.
+    ''' Returns False when a call throws or reports failure; every value is still tried.
     ''' </summary>
     Private Function SaveUDFValues(iUser As Integer, ByRef sErr As String) As Boolean
         Dim bRes = False
         Dim arUDFValues = GetUDFValues(iUser)
 
         Try
+            bRes = True
             For Each userUDF As UsersUDFsData In arUDFValues
                 ' Three cases. A blank value with a stored id above zero is deleted. A blank value
                 ' with no id is never sent. Any non-blank value is updated or created. A Tag of -1
@@ -362,13 +365,12 @@ Partial Public Class frmEducationEnroll
                 ' deletes nothing.
                 If String.IsNullOrEmpty(userUDF.value) AndAlso userUDF.id > 0 Then
                     'DELETE the udf
-                    bRes = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.UsersUDFsData, userUDF.id, sErr)
+                    bRes = g_cXPEAPIService.DeleteDataObject(ApplicationDataTypes.UsersUDFsData, userUDF.id, sErr) AndAlso bRes
                 ElseIf Not String.IsNullOrEmpty(userUDF.value) Then
-                    bRes = g_cXPEAPIService.UpdateOrCreateDataObject(userUDF, sErr)
+                    bRes = g_cXPEAPIService.UpdateOrCreateDataObject(userUDF, sErr) AndAlso bRes
                 End If
 
             Next
-            bRes = True
         Catch ex As Exception
             sErr = ex.Message
             bRes = False
@@ -414,6 +416,7 @@ Partial Public Class frmEducationEnroll
         ' The dialog is modal. Camera settings are handed over through My.Settings.
         Dim frmSetup As New frmCameraSetup(My.Settings)
         frmSetup.ShowDialog()
+        frmSetup.Dispose()
     End Sub
 
 End Class

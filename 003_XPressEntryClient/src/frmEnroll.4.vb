@@ -788,6 +788,10 @@ Partial Public Class frmEnroll
             Next
 
         End If
+        If conTempControl Is Nothing Then
+            Exit Sub
+        End If
+
         conTempControl.Enabled = True
 
         ' A field with an empty name is created hidden.

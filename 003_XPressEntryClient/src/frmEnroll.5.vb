@@ -42,8 +42,8 @@ Partial Public Class frmEnroll
         Next
       ElseIf u.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
         For Each dtPcker As Control In ctrl.Controls
-          If TypeOf (dtPcker) Is DateTimePicker Then
-            CType(dtPcker, DateTimePicker).Value = Nothing
+          If TypeOf (dtPcker) Is TextBox Then
+            dtPcker.Text = ""
             Exit For
           End If
         Next
@@ -361,6 +361,7 @@ Partial Public Class frmEnroll
   Private Sub SetUpCameraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetUpCameraToolStripMenuItem.Click
     Dim frm As New frmCameraSetup(My.Settings)
     frm.ShowDialog()
+    frm.Dispose()
   End Sub
 
 
