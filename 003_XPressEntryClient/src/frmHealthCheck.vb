@@ -162,6 +162,9 @@ Public Class frmHealthCheck
 
                 End If
             Catch ex As Exception
+                ' A failed service call leaves its own message in sErr and answers Nothing.
+                If String.IsNullOrEmpty(sErr) Then sErr = ex.Message
+                MessageBox.Show(sErr, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
