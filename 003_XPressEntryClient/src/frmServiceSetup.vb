@@ -212,27 +212,28 @@ Public Class frmServiceSetup
             If (iTimeout <> -1) Then
                 request.Timeout = iTimeout
             End If
-            Dim response As HttpWebResponse = request.GetResponse()
-            Dim stream As Stream = response.GetResponseStream()
+            Using response As HttpWebResponse = request.GetResponse()
+                Dim stream As Stream = response.GetResponseStream()
 
-            Dim _BufferSize = 4096
-            ' This allocates 4097 bytes, but each read uses at most 4096.
-            Dim buffer As Byte() = New Byte(_BufferSize) {}
-            Dim bytesRead As Integer
-            Dim tempStream As New MemoryStream
-            Do
-                bytesRead = stream.Read(buffer, 0, _BufferSize)
-                If (bytesRead > 0) Then
-                    tempStream.Write(buffer, 0, bytesRead)
-                End If
+                Dim _BufferSize = 4096
+                ' This allocates 4097 bytes, but each read uses at most 4096.
+                Dim buffer As Byte() = New Byte(_BufferSize) {}
+                Dim bytesRead As Integer
+                Dim tempStream As New MemoryStream
+                Do
+                    bytesRead = stream.Read(buffer, 0, _BufferSize)
+                    If (bytesRead > 0) Then
+                        tempStream.Write(buffer, 0, bytesRead)
+                    End If
 
 
-            Loop While (bytesRead > 0)
-            ' ASCII decoding turns any non-ASCII byte into '?'.
-            Dim sData As String = System.Text.Encoding.ASCII.GetString(tempStream.ToArray, 0, tempStream.Length)
-            stream.Close()
-            response.Close()
-            Return sData
+                Loop While (bytesRead > 0)
+                ' ASCII decoding turns any non-ASCII byte into '?'.
+                Dim sData As String = System.Text.Encoding.ASCII.GetString(tempStream.ToArray, 0, tempStream.Length)
+                stream.Close()
+                response.Close()
+                Return sData
+            End Using
 
 
         Catch ex As Exception
