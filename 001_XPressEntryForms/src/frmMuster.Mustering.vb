@@ -159,8 +159,6 @@ Partial Public Class frmMuster
             For Each i As ItemWithID In colItemsToRemove
                 cboManualMusterPoint.Items.Remove(i)
             Next
-            ' The third argument is False, and per the original note this selection triggers the
-            ' zone filter load and another API call.
             ItemWithID.SetComboEntry(cboManualMusterPoint, iZone, False) ' Triggers the load of the zone filters and another API call
         Else
             cboManualMusterPoint.Enabled = True

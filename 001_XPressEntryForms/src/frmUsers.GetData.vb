@@ -256,7 +256,6 @@ Partial Public Class frmUsers
         ' line.
         Me.cboUserWatchList.SelectedIndex = -1
 
-        'TFS8359
         If Me.dtpUserStartDate.CustomFormat <> " " Then
             userData.start_date = Me.dtpUserStartDate.Value
         Else
@@ -438,7 +437,7 @@ Partial Public Class frmUsers
         End If
     End Sub
     Private Sub UpdateUserBadgeCountLabel()
-        ' PBIID-1939: Get badge count from badge data grid.
+        ' Get badge count from badge data grid.
         lblUserBadgeCount.Text = GetLocalizedResource("frmMain_12770_Badges") & vbCrLf & " (" & CStr(Me.dgvBadges.Rows.Count) & ")"
         ' Update repaints the label immediately.
         lblUserBadgeCount.Update()

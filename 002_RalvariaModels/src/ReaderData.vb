@@ -72,7 +72,7 @@ Public Class ReaderData
     ' ID Scan Values
     <FieldNotSynchronized(useInSDK:=True)> <DataMember> Public id_scan_license As String
     <FieldNotSynchronized(useInSDK:=True)> <DataMember> Public id_scan_mrz_license As String
-    'PB2-189 'Support the ability to include reader parameters in PIVCheck messages
+    'Support the ability to include reader parameters in PIVCheck messages
     <FieldNotSynchronized(useInSDK:=True)> <DataMember> Public credential As String = ""
     <FieldNotSynchronized> <DataMember> Public update_credential As Boolean
     <FieldNotSynchronized> <DataMember> Public clear_credential As Boolean

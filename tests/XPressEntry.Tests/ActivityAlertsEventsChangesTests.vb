@@ -7,7 +7,7 @@ Imports XPressEntryAPIServiceInterface
 Imports XPressEntryClient
 
 ''' <summary>
-''' The client's live pages (J9 activity, J10 alerts, J11 events, J16 occupancy changes) as the
+''' The client's live pages (activity, alerts, events, occupancy changes) as the
 ''' program opens them after the log-in, fed by scans from the stand-in handheld; the times are
 ''' checked in a local time zone other than UTC.
 ''' </summary>

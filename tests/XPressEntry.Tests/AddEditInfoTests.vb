@@ -5,7 +5,7 @@ Imports XPressEntryClient
 Imports XPressEntryForms
 
 ''' <summary>
-''' The Add/Edit Info page (J17) as the program opens it from its View menu after the log-in: the
+''' The Add/Edit Info page as the program opens it from its View menu after the log-in: the
 ''' host's list, pages, search, new, save, refusal, cancel, delete, restore and reload of a change
 ''' made by another client; the users, doors and readers pages.
 ''' </summary>

@@ -9,7 +9,7 @@ Imports XPressEntryClient
 Imports XPressEntryForms
 
 ''' <summary>
-''' The muster (J18) and occupancy (J19) pages as the client opens them from its View menu, logged
+''' The muster and occupancy pages as the client opens them from its View menu, logged
 ''' in as admin against the stand-in server, with the stand-in handheld's scans.
 ''' </summary>
 Public Class MusterOccupancyTests

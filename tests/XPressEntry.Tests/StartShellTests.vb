@@ -8,7 +8,7 @@ Imports XPressEntry.modLoggedInUser
 Imports XPressEntryClient
 
 ''' <summary>
-''' The client's start and shell (jobs J1 to J8) against the stand-in server: the log-in form's
+''' The client's start and shell against the stand-in server: the log-in form's
 ''' refusals, the unattended start, the service setup, the update check, the status and the error
 ''' panel, log-out and exit, the reports window, and the layout kept across a restart.
 ''' </summary>

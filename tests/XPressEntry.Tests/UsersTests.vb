@@ -10,14 +10,14 @@ Imports XPressEntryClient
 
 ''' <summary>
 ''' The users pages as a guard opens them from the View menu after the log-in: frmHostUsers with
-''' frmEnroll (J12) and with frmEducationEnroll (J13), against the stand-in server.
+''' frmEnroll and with frmEducationEnroll, against the stand-in server.
 ''' </summary>
 Public Class UsersTests
 	''' <summary>The client logged in as admin against srv, its main window shown; Dispose logs out.</summary>
 	Private Class cClient
 		Implements IDisposable
 		Private ReadOnly m_frmLogin As frmLogin
-		''' <summary>Closes a message box no test answers (a broken job then fails its test, not hangs it).</summary>
+		''' <summary>Closes a message box no test answers (a broken page then fails its test, not hangs it).</summary>
 		Private ReadOnly m_tmrUnanswered As New System.Windows.Forms.Timer With {.Interval = 2000}
 		Private m_lstSeen As New List(Of Form)
 
