@@ -57,7 +57,7 @@ Public Class ctlMapPoint
         ' Latitude and longitude are passed on as typed, unvalidated.
         Return New modMapUtils.ReferencePoint(point, NullToString(txtRefLocLat.Text, ""), NullToString(txtRefLocLong.Text, ""))
     End Function
-    Public Sub EnableReferncePoints(bEnable As Boolean)
+    Public Sub EnableReferencePoints(bEnable As Boolean)
         gbRefPoint.Enabled = bEnable
     End Sub
 

@@ -74,10 +74,10 @@ Public Class frmAddBadge
 
             m_bdBadge.invalid = txtInvalid.Text
 
-            Dim iFacilityCode As Ralvaria.Forms.ItemWithID = CType(cboBadgeTypes.SelectedItem, Ralvaria.Forms.ItemWithID)
+            Dim iwBadgeType As Ralvaria.Forms.ItemWithID = CType(cboBadgeTypes.SelectedItem, Ralvaria.Forms.ItemWithID)
 
-            If Not (iFacilityCode Is Nothing) Then
-                m_bdBadge.badge_type_id = CInt(iFacilityCode.ID)
+            If Not (iwBadgeType Is Nothing) Then
+                m_bdBadge.badge_type_id = CInt(iwBadgeType.ID)
             Else
                 m_bdBadge.badge_type_id = -1
             End If

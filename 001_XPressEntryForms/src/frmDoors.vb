@@ -161,34 +161,34 @@ Public Class frmDoors
 
         Try
 
-            Dim zd = CType(bd, DoorData)
+            Dim loadedDoor = CType(bd, DoorData)
 
             m_ID = bd.id
-            txtDoorName.Text = zd.name
+            txtDoorName.Text = loadedDoor.name
 
             txtDoorTagNo.Text = ""
 
-            If zd.badge_id > 0 Then
-                m_badgedata = m_cXPEAPIService.GetDataObject(ApplicationDataTypes.BadgeData, zd.badge_id, "")
+            If loadedDoor.badge_id > 0 Then
+                m_badgedata = m_cXPEAPIService.GetDataObject(ApplicationDataTypes.BadgeData, loadedDoor.badge_id, "")
                 If m_badgedata IsNot Nothing Then
                     txtDoorTagNo.Text = m_badgedata.badge_no
                 End If
             End If
 
-            ItemWithID.SetComboEntry(cboZone1, zd.zone_1_id, False)
-            ItemWithID.SetComboEntry(cboZone2, zd.zone_2_id, False)
-            ItemWithID.SetComboEntry(cboDoorBadgePrinter, zd.printer_id, False)
+            ItemWithID.SetComboEntry(cboZone1, loadedDoor.zone_1_id, False)
+            ItemWithID.SetComboEntry(cboZone2, loadedDoor.zone_2_id, False)
+            ItemWithID.SetComboEntry(cboDoorBadgePrinter, loadedDoor.printer_id, False)
 
-            ItemWithID.SetComboEntry(cboDoorExternalEntryReader, zd.external_entry_reader_id, False)
-            ItemWithID.SetComboEntry(cboDoorExternalExitReader, zd.external_exit_reader_id, False)
-            txtExternalData2.Text = zd.external_data_2
-            txtDoorGPSCoordinates.Text = zd.gps_location
+            ItemWithID.SetComboEntry(cboDoorExternalEntryReader, loadedDoor.external_entry_reader_id, False)
+            ItemWithID.SetComboEntry(cboDoorExternalExitReader, loadedDoor.external_exit_reader_id, False)
+            txtExternalData2.Text = loadedDoor.external_data_2
+            txtDoorGPSCoordinates.Text = loadedDoor.gps_location
 
 
             ' A zero or negative stored radius shows as 0. A value over the designer Maximum of
             ' 5000 makes NumericUpDown throw, and the load then reports failure.
-            If zd.gps_radius > 0 Then
-                nudDoorGPSRadius.Value = zd.gps_radius
+            If loadedDoor.gps_radius > 0 Then
+                nudDoorGPSRadius.Value = loadedDoor.gps_radius
             Else
                 nudDoorGPSRadius.Value = 0
             End If

@@ -113,11 +113,11 @@ Partial Public Class frmMuster
         End If
 
         ' ok we have users, we get the muster list
-        Dim alms As List(Of MusterData) = Nothing
+        Dim lstMusters As List(Of MusterData) = Nothing
         Dim strErr As String = ""
         Try
-            ' If the service call throws, alms stays Nothing and the dialog is still shown.
-            alms = CType(m_cXPEService, XPressEntry.IXPressEntryMusterAPI).GetMusters(strErr)
+            ' If the service call throws, lstMusters stays Nothing and the dialog is still shown.
+            lstMusters = CType(m_cXPEService, XPressEntry.IXPressEntryMusterAPI).GetMusters(strErr)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(modGeneral.GetExceptionText(ex, 25))
         End Try
@@ -127,7 +127,7 @@ Partial Public Class frmMuster
         Dim mApplyMuster As MusterData = Nothing
         ' The default name starts with the time to the minute, e.g. 12 digits then " - Evacuation
         ' Event".
-        If dfm.ShowFinishMusterDialog(alms, Format(Now, "yyyyMMddHHmm") & " - Evacuation Event", lblMusterHeaderUsersMissing.Text & vbNewLine & lblMusterHeaderUsersScanned.Text, mApplyMuster) = DialogResult.OK Then
+        If dfm.ShowFinishMusterDialog(lstMusters, Format(Now, "yyyyMMddHHmm") & " - Evacuation Event", lblMusterHeaderUsersMissing.Text & vbNewLine & lblMusterHeaderUsersScanned.Text, mApplyMuster) = DialogResult.OK Then
             ' OK, muster hte dialog
             Dim strName As String = dfm.txtMusterName.Text
             Dim strDescription As String = dfm.txtMusterDescription.Text

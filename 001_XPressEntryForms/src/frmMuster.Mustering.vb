@@ -375,16 +375,16 @@ Partial Public Class frmMuster
 
     Private Function StartMuster()
         Dim sMsg As String = ""
-        Dim sResult As Boolean = False
+        Dim bResult As Boolean = False
 
         ' Records the start as a muster activity for the saved site and zone, timestamped in UTC;
         ' exceptions are not caught here and reach the caller.
-        sResult = DirectCast(m_cXPEService, IXPressEntryMusterAPI).MusterUser(m_MySettings("MusterSiteID"), 1, m_MySettings("MusterZoneID"), DateTime.UtcNow, -1, START_MUSTER, -1, "", -1, sMsg)
+        bResult = DirectCast(m_cXPEService, IXPressEntryMusterAPI).MusterUser(m_MySettings("MusterSiteID"), 1, m_MySettings("MusterZoneID"), DateTime.UtcNow, -1, START_MUSTER, -1, "", -1, sMsg)
         ' On a False result the service message is logged and False is returned.
-        If Not sResult Then
+        If Not bResult Then
             DatabaseLogger.AddToDatabaseLog(sMsg, LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
         End If
-        Return sResult
+        Return bResult
     End Function
 
     ''' <summary>

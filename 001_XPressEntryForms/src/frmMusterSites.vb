@@ -204,12 +204,12 @@ Public Class frmMusterSites
 
                 For Each bd As BaseData In m_lstMusterSiteDependencies
 
-                    Dim NewType = bd.GetType
-                    If NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZonesData) Then
+                    Dim bdType = bd.GetType
+                    If bdType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMonitoredZonesData) Then
                         TryCast(bd, MusterSitesMonitoredZonesData).muster_site_id = parentID
-                    ElseIf NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMusterToZonesData) Then
+                    ElseIf bdType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesMusterToZonesData) Then
                         TryCast(bd, MusterSitesMusterToZonesData).muster_site_id = parentID
-                    ElseIf NewType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesReaderData) Then
+                    ElseIf bdType = BaseData.GetTypeFromApplicationDataType(modXPEModelDataTypes.ApplicationDataTypes.MusterSitesReaderData) Then
                         TryCast(bd, MusterSitesReaderData).muster_site_id = parentID
                     End If
                 Next
@@ -353,7 +353,7 @@ Public Class frmMusterSites
         If Not m_bLoading Then
             Dim cb As CheckedListBox = DirectCast(sender, CheckedListBox)
             Dim item As ListItemWithID = cb.Items(e.Index)
-            Dim Type As Object
+            Dim siteLink As Object
             Dim lstDependency As List(Of BaseData)
             Dim lstOpposite As List(Of BaseData) = Nothing
             Dim zone_data As MusterSitesMonitoredZonesData = Nothing
@@ -362,43 +362,43 @@ Public Class frmMusterSites
             ' and unchecking it removes both. For the other two lists lstOpposite stays Nothing,
             ' so no paired record is made.
             If cb.Name = "clbAssemblyPoint" Then
-                Type = New MusterSitesMusterToZonesData()
-                Type.zone_id = item.ID
+                siteLink = New MusterSitesMusterToZonesData()
+                siteLink.zone_id = item.ID
                 lstDependency = m_musterSiteZones.Where(Function(x) x.GetType() Is GetType(MusterSitesMusterToZonesData) AndAlso CType(x, MusterSitesMusterToZonesData).zone_id = item.ID).ToList
                 lstOpposite = m_musterSiteZones.Where(Function(x) x.GetType() Is GetType(MusterSitesMonitoredZonesData) AndAlso CType(x, MusterSitesMonitoredZonesData).zone_id = item.ID).ToList
             ElseIf cb.Name = "clbMonitoredZones" Then
-                Type = New MusterSitesMonitoredZonesData()
-                Type.zone_id = item.ID
+                siteLink = New MusterSitesMonitoredZonesData()
+                siteLink.zone_id = item.ID
                 lstDependency = m_musterSiteZones.Where(Function(x) x.GetType() Is GetType(MusterSitesMonitoredZonesData) AndAlso CType(x, MusterSitesMonitoredZonesData).zone_id = item.ID).ToList
             Else
-                Type = New MusterSitesReaderData()
-                Type.reader_id = item.ID
+                siteLink = New MusterSitesReaderData()
+                siteLink.reader_id = item.ID
                 lstDependency = m_musterSiteReaders.Where(Function(x) x.GetType() Is GetType(MusterSitesReaderData) AndAlso CType(x, MusterSitesReaderData).reader_id = item.ID).ToList
             End If
 
             ' An existing saved link is reused in place of the new object, so it keeps its own
             ' identity when saved.
             If lstDependency IsNot Nothing AndAlso lstDependency.Count > 0 Then
-                Type = lstDependency(0)
+                siteLink = lstDependency(0)
             End If
 
             If lstOpposite IsNot Nothing AndAlso lstOpposite.Count > 0 Then
                 zone_data = lstOpposite(0)
             End If
 
-            If zone_data Is Nothing AndAlso Type.GetType() Is GetType(MusterSitesMusterToZonesData) Then
+            If zone_data Is Nothing AndAlso siteLink.GetType() Is GetType(MusterSitesMusterToZonesData) Then
                 zone_data = New MusterSitesMonitoredZonesData
-                zone_data.zone_id = CType(Type, MusterSitesMusterToZonesData).zone_id
+                zone_data.zone_id = CType(siteLink, MusterSitesMusterToZonesData).zone_id
                 zone_data.muster_site_id = m_ID
             End If
 
 
             If e.NewValue = CheckState.Checked Then
 
-                If Type.GetType() IsNot GetType(MusterSitesReaderData) Then
+                If siteLink.GetType() IsNot GetType(MusterSitesReaderData) Then
                     ' Rechecking an item that was just unchecked takes its pending removal back
                     ' out, so a toggle off and on deletes nothing.
-                    DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.zone_id = Convert.ChangeType(x, Type.GetType()).zone_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id))
+                    DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.zone_id = Convert.ChangeType(x, siteLink.GetType()).zone_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))
                     If zone_data IsNot Nothing Then DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
 
                     ' The Any checks stop a repeated check from adding the same zone link twice.
@@ -406,31 +406,31 @@ Public Class frmMusterSites
                     If zone_data IsNot Nothing AndAlso (Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)) Then
                         m_lstMusterSiteDependencies.Add(zone_data)
                     End If
-                    If Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.zone_id = Convert.ChangeType(x, Type.GetType()).zone_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id)) Then
-                        m_lstMusterSiteDependencies.Add(Type)
+                    If Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.zone_id = Convert.ChangeType(x, siteLink.GetType()).zone_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id)) Then
+                        m_lstMusterSiteDependencies.Add(siteLink)
                     End If
                 Else
-                    DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.reader_id = Convert.ChangeType(x, Type.GetType()).reader_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id))
+                    DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.reader_id = Convert.ChangeType(x, siteLink.GetType()).reader_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))
 
-                    If Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.reader_id = Convert.ChangeType(x, Type.GetType()).reader_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id)) Then
-                        m_lstMusterSiteDependencies.Add(Type)
+                    If Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.reader_id = Convert.ChangeType(x, siteLink.GetType()).reader_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id)) Then
+                        m_lstMusterSiteDependencies.Add(siteLink)
                     End If
                 End If
 
             Else
                 ' The same object goes into the removals list and out of the pending list, so it
                 ' is deleted on save, not saved again.
-                DependenciesRemoved.Add(Type)
+                DependenciesRemoved.Add(siteLink)
 
                 If zone_data IsNot Nothing Then
                     DependenciesRemoved.Add(zone_data)
                 End If
 
-                If Type.GetType() IsNot GetType(MusterSitesReaderData) Then
+                If siteLink.GetType() IsNot GetType(MusterSitesReaderData) Then
                     If zone_data IsNot Nothing Then m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
-                    m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.zone_id = Convert.ChangeType(x, Type.GetType()).zone_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id))
+                    m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.zone_id = Convert.ChangeType(x, siteLink.GetType()).zone_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))
                 Else
-                    m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is Type.GetType() AndAlso (Type.reader_id = Convert.ChangeType(x, Type.GetType()).reader_id And Type.muster_site_id = Convert.ChangeType(x, Type.GetType()).muster_site_id))
+                    m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.reader_id = Convert.ChangeType(x, siteLink.GetType()).reader_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))
                 End If
             End If
 

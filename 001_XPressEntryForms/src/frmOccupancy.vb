@@ -75,7 +75,7 @@ Public Class frmOccupancy
     ''' <summary>
     ''' Root "All Zones" node, replaced on every LoadActivityTreeView.
     ''' </summary>
-    Private g_EquipmentTreeNode As TreeNode
+    Private m_tnAllZonesRoot As TreeNode
     Private NodeToolTip As ToolTip
     Private sOldNodeIndex As String = "-1"
     Private m_iClickedTrvZoneID As Integer = -1
@@ -190,7 +190,7 @@ Public Class frmOccupancy
         ' LoadActivityTreeView normally selects the root already; this covers a build that exited
         ' early.
         If trvZonesDoors.SelectedNode Is Nothing Then
-            trvZonesDoors.SelectedNode = g_EquipmentTreeNode
+            trvZonesDoors.SelectedNode = m_tnAllZonesRoot
         End If
         FillFilteredActivity(trvZonesDoors.SelectedNode, IsOccupancyView(), m_MySettings("_filter_activity_max_records"))
 
@@ -225,14 +225,14 @@ Public Class frmOccupancy
     End Sub
 
     Private Sub btnFilteredSettingsSave_Click(sender As Object, e As EventArgs) Handles btnFilteredSettingsSave.Click
-        grbFilteredActivityLostFocus(True, True)
+        CloseFilteredActivitySettings(True, True)
     End Sub
 
     Private Sub cboFilteredTimeFilter_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFilteredTimeFilter.SelectedIndexChanged
     End Sub
 
     Private Sub btnFilteredSettingsCancel_Click(sender As Object, e As EventArgs) Handles btnFilteredSettingsCancel.Click
-        grbFilteredActivityLostFocus(False, False)
+        CloseFilteredActivitySettings(False, False)
     End Sub
 
     Private Sub ChangeNodesColor(tn As TreeNode, cBackColor As Color, ctext As Color)
@@ -246,7 +246,7 @@ Public Class frmOccupancy
     Private Sub ShowFilteredResultsOfChosenNode(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) Handles trvZonesDoors.AfterSelect
         ' Resets every node first, so only the new selection carries MenuHighlight, the marker
         ' FindHighlightedMainNode searches for.
-        ChangeNodesColor(g_EquipmentTreeNode, Color.FromKnownColor(KnownColor.Window), Color.FromKnownColor(KnownColor.WindowText))
+        ChangeNodesColor(m_tnAllZonesRoot, Color.FromKnownColor(KnownColor.Window), Color.FromKnownColor(KnownColor.WindowText))
         trvZonesDoors.SelectedNode.BackColor = Color.FromKnownColor(KnownColor.MenuHighlight)
         trvZonesDoors.SelectedNode.ForeColor = Color.White
         ' Selection changes made by code set m_bReloadingTreeView; they recolor the node without
@@ -272,20 +272,20 @@ Public Class frmOccupancy
     End Function
 
     Private Sub btnRefreshEntryExit_Click(sender As Object, e As EventArgs) Handles btnRefreshEntryExit.Click
-        Call grbFilteredActivityLostFocus(False, True)
+        Call CloseFilteredActivitySettings(False, True)
     End Sub
 
     Private Sub btnShowImagesFiltered_Click(sender As Object, e As EventArgs) Handles btnShowImagesFiltered.Click
         If Not m_bLoadingForm Then
             m_MySettings("_display_filtered_activity_images") = Not m_MySettings("_display_filtered_activity_images")
             m_MySettings.Save()
-            grbFilteredActivityLostFocus(True, True)
+            CloseFilteredActivitySettings(True, True)
         End If
     End Sub
 
     Private Sub btnFilteredSettings_Click(sender As Object, e As EventArgs) Handles btnFilteredSettings.Click
         If grbFilteredSettings.Visible Then
-            Call grbFilteredActivityLostFocus(True, True)
+            Call CloseFilteredActivitySettings(True, True)
         Else
             ' Fill the time constant control
             cboFilteredTimeFilter.SelectedIndex = CInt(m_MySettings("_filter_activity_time_constant"))
@@ -336,9 +336,9 @@ Public Class frmOccupancy
             ' expansion.
             trvZonesDoors.Nodes.Clear()
 
-            g_EquipmentTreeNode = New TreeNode("", TREEVIEW_NODE.ZONE, TREEVIEW_NODE.ZONE)
+            m_tnAllZonesRoot = New TreeNode("", TREEVIEW_NODE.ZONE, TREEVIEW_NODE.ZONE)
 
-            trvZonesDoors.Nodes.Add(g_EquipmentTreeNode)
+            trvZonesDoors.Nodes.Add(m_tnAllZonesRoot)
 
             ' Get the zone and door data...
             Dim lstZones As List(Of ZoneData) = cSharedClientHelpers.GetZonesList(cAPI, bReloadZonesAndDoors)
@@ -408,24 +408,24 @@ Public Class frmOccupancy
 
                         n.Text = NullToString(zone.name, "") & " (" & zoneOccupancy & ")"
 
-                        g_EquipmentTreeNode.Nodes.Add(n)
+                        m_tnAllZonesRoot.Nodes.Add(n)
                     End If
                 Next
 
                 ' The root is labelled only after all zones are summed. "All Zones" must match the
                 ' label in RecurseUpdateZoneOccupancies.
-                g_EquipmentTreeNode.Text = "All Zones" & " (" & iAllZonesOccupancy & ")"
+                m_tnAllZonesRoot.Text = "All Zones" & " (" & iAllZonesOccupancy & ")"
                 Dim allZonesZone As New ZoneData
                 ' Synthetic root zone with id -1. RecurseUpdateZoneOccupancies and
                 ' GetListOfSubZones rely on this id and Tag.
                 allZonesZone.id = -1
                 allZonesZone.name = "All Zones"
                 allZonesZone.zone_occupancy = iAllZonesOccupancy
-                g_EquipmentTreeNode.Tag = allZonesZone
+                m_tnAllZonesRoot.Tag = allZonesZone
                 ' Expands the root, each top-level zone and the level below it; deeper nodes stay
                 ' collapsed.
-                g_EquipmentTreeNode.Expand()
-                For Each childZoneNode As TreeNode In g_EquipmentTreeNode.Nodes
+                m_tnAllZonesRoot.Expand()
+                For Each childZoneNode As TreeNode In m_tnAllZonesRoot.Nodes
                     childZoneNode.Expand()
                     For Each childDoorNode As TreeNode In childZoneNode.Nodes
                         childDoorNode.Expand()
@@ -512,11 +512,11 @@ Public Class frmOccupancy
         Try
             ' Set the root node explicitly to the equipment treenode. Otherwise we compare node names which fails if a zone
             ' and a door/reader have the same name.
-            rootRecurseTN = g_EquipmentTreeNode
-            Return FindHighlightedNodeRecurse(g_EquipmentTreeNode)
+            rootRecurseTN = m_tnAllZonesRoot
+            Return FindHighlightedNodeRecurse(m_tnAllZonesRoot)
 
         Catch ex As Exception
-            ' Also reached before the tree is built, because a Nothing g_EquipmentTreeNode throws
+            ' Also reached before the tree is built, because a Nothing m_tnAllZonesRoot throws
             ' inside the recursion.
             Return Nothing
 
@@ -547,7 +547,7 @@ Public Class frmOccupancy
     '----------------------------------------------------------------------------------------------------
     ' Filtered Activity Functions
     '----------------------------------------------------------------------------------------------------
-    Private Sub grbFilteredActivityLostFocus(bSaveSettings As Boolean, bUpdateDisplay As Boolean)
+    Private Sub CloseFilteredActivitySettings(bSaveSettings As Boolean, bUpdateDisplay As Boolean)
         ' bSaveSettings stores the combo and record-limit fields; bUpdateDisplay reloads the list
         ' for the highlighted node. Save passes both, Cancel neither, and refresh only the second.
         Dim tnFilteredActivityNode As TreeNode
@@ -656,7 +656,7 @@ Public Class frmOccupancy
 
             ' Update the tree view node colors.
             Dim lReaders As List(Of ReaderData) = cAPI.GetReadersForTreeview(sError)
-            UpdateColorOfReaderNodes(lReaders, g_EquipmentTreeNode)
+            UpdateColorOfReaderNodes(lReaders, m_tnAllZonesRoot)
 
             If bForceUpdate Then
                 bDisplayUpdated = False
@@ -749,13 +749,13 @@ Public Class frmOccupancy
         Dim lstZoneData As List(Of ZoneData) = Nothing
 
         ' Does nothing until the tree has been built.
-        If g_EquipmentTreeNode IsNot Nothing Then
+        If m_tnAllZonesRoot IsNot Nothing Then
             trvZonesDoors.BeginUpdate()
             Try
                 lstZoneData = cAPI.GetZones(sError)
                 If lstZoneData IsNot Nothing Then
                     Dim iAllZonesOccupancy As Integer = 0
-                    RecurseUpdateZoneOccupancies(lstZoneData, g_EquipmentTreeNode, iAllZonesOccupancy)
+                    RecurseUpdateZoneOccupancies(lstZoneData, m_tnAllZonesRoot, iAllZonesOccupancy)
                 Else
                     AddToDatabaseLog("Failed to load Zones: " & sError)
                 End If

@@ -224,9 +224,9 @@ Public Class frmRFIDReaders
                 Dim whereClause = String.Format(" rfid_reader_id = {0} AND deleted_at IS NULL", m_ID)
                 ' Only the lowest-id FreedomMemory row that is not deleted is used. If there is
                 ' none, both read-only boxes keep their previous text.
-                Dim lstActivity As List(Of BaseData) = Me.GetList(ApplicationDataTypes.FreedomMemoryData, whereClause, " id ASC ", "")
-                If lstActivity IsNot Nothing AndAlso lstActivity.Count > 0 Then
-                    Dim dataFreedom As FreedomMemoryData = lstActivity.Item(0)
+                Dim lstFreedomMemory As List(Of BaseData) = Me.GetList(ApplicationDataTypes.FreedomMemoryData, whereClause, " id ASC ", "")
+                If lstFreedomMemory IsNot Nothing AndAlso lstFreedomMemory.Count > 0 Then
+                    Dim dataFreedom As FreedomMemoryData = lstFreedomMemory.Item(0)
                     ' A negative badges_on_board means the count is unknown.
                     If dataFreedom.badges_on_board > -1 Then
                         Dim BoardFull As Integer = dataFreedom.badges_on_board
@@ -542,9 +542,9 @@ Public Class frmRFIDReaders
                 If Not sAntennaPorts = "" Then sAntennaPorts = sAntennaPorts.Substring(0, sAntennaPorts.Length - 2)
                 cTable("antenna_ports") = sAntennaPorts
 
-                Dim iwSerachModeID As ItemWithID = cboSearchMode.SelectedItem
-                If iwSerachModeID IsNot Nothing Then
-                    cTable("search_mode") = iwSerachModeID.ID
+                Dim iwSearchModeID As ItemWithID = cboSearchMode.SelectedItem
+                If iwSearchModeID IsNot Nothing Then
+                    cTable("search_mode") = iwSearchModeID.ID
                 Else
                     cTable("search_mode") = 1
                 End If

@@ -16,15 +16,15 @@ Public Class frmShowBadges
 
     End Sub
 
-    Public Sub fillBadgeGrid(ByVal m_lstBadgeTypes As List(Of BaseData), ByVal m_lstBadges As List(Of BaseData), ByVal m_settings As cSettingsVariables, ByVal m_bAllowUpdateBadge As Boolean)
+    Public Sub fillBadgeGrid(ByVal lstBadgeTypes As List(Of BaseData), ByVal lstBadges As List(Of BaseData), ByVal settings As cSettingsVariables, ByVal bAllowUpdateBadge As Boolean)
 
         dgvBadges.Rows.Clear()
         Dim col As DataGridViewComboBoxColumn
         col = dgvBadges.Columns("colBadgeType")
 
         col.Items.Clear()
-        If m_lstBadgeTypes IsNot Nothing Then
-            For Each btype As BadgeTypeData In m_lstBadgeTypes
+        If lstBadgeTypes IsNot Nothing Then
+            For Each btype As BadgeTypeData In lstBadgeTypes
                 col.Items.Add(New ItemWithID(btype.name, btype.id))
             Next
         End If
@@ -33,9 +33,9 @@ Public Class frmShowBadges
         col.DisplayMember = "NAME"
 
         Dim bAtLeastOneBattery As Boolean = False
-        If m_lstBadges IsNot Nothing AndAlso m_lstBadges.Count > 0 Then
-            For Each badge As BadgeData In m_lstBadges
-                Dim foundType As BadgeTypeData = m_lstBadgeTypes?.Find(Function(btype) btype.id = badge.badge_type_id)
+        If lstBadges IsNot Nothing AndAlso lstBadges.Count > 0 Then
+            For Each badge As BadgeData In lstBadges
+                Dim foundType As BadgeTypeData = lstBadgeTypes?.Find(Function(btype) btype.id = badge.badge_type_id)
                 Dim sBadgeBattery As String = ""
                 If foundType IsNot Nothing AndAlso foundType.badges_contain_battery = True Then
                     bAtLeastOneBattery = True
@@ -101,13 +101,13 @@ Public Class frmShowBadges
 
         dgvBadges.Columns("colBattery").Visible = bAtLeastOneBattery
 
-        If m_settings.BShowBadgeExternalIdInGrid Then
+        If settings.BShowBadgeExternalIdInGrid Then
             dgvBadges.Columns("colExternalID").Visible = True
         Else
             dgvBadges.Columns("colExternalID").Visible = False
         End If
 
-        If m_settings.BShowBadgePINInGrid Then
+        If settings.BShowBadgePINInGrid Then
             dgvBadges.Columns("colPIN").Visible = True
             dgvBadges.Columns("colPinExempt").Visible = True
         Else
@@ -115,22 +115,22 @@ Public Class frmShowBadges
             dgvBadges.Columns("colPinExempt").Visible = False
         End If
 
-        dgvBadges.Columns("colFacilityCode").Visible = m_settings.BShowFacilityCodeInGrid
+        dgvBadges.Columns("colFacilityCode").Visible = settings.BShowFacilityCodeInGrid
 
-        dgvBadges.Columns("colBDF1").Visible = m_settings.BShowBDF1
-        If m_settings.BShowBDF1 = True Then
-            dgvBadges.Columns("colBDF1").HeaderText = New UDFWithType(m_settings.BDFWithType1).sName
+        dgvBadges.Columns("colBDF1").Visible = settings.BShowBDF1
+        If settings.BShowBDF1 = True Then
+            dgvBadges.Columns("colBDF1").HeaderText = New UDFWithType(settings.BDFWithType1).sName
         End If
-        dgvBadges.Columns("colBDF2").Visible = m_settings.BShowBDF2
-        If m_settings.BShowBDF2 = True Then
-            dgvBadges.Columns("colBDF2").HeaderText = New UDFWithType(m_settings.BDFWithType2).sName
+        dgvBadges.Columns("colBDF2").Visible = settings.BShowBDF2
+        If settings.BShowBDF2 = True Then
+            dgvBadges.Columns("colBDF2").HeaderText = New UDFWithType(settings.BDFWithType2).sName
         End If
-        dgvBadges.Columns("colBDF3").Visible = m_settings.BShowBDF3
-        If m_settings.BShowBDF3 = True Then
-            dgvBadges.Columns("colBDF3").HeaderText = New UDFWithType(m_settings.BDFWithType3).sName
+        dgvBadges.Columns("colBDF3").Visible = settings.BShowBDF3
+        If settings.BShowBDF3 = True Then
+            dgvBadges.Columns("colBDF3").HeaderText = New UDFWithType(settings.BDFWithType3).sName
         End If
 
-        dgvBadges.Enabled = m_bAllowUpdateBadge
+        dgvBadges.Enabled = bAllowUpdateBadge
 
         m_bSubmitting = False
     End Sub

@@ -71,7 +71,7 @@ Public Class frmShowImage
         End If
     End Sub
 
-    Private Sub Form1_ResizeBegin(ByVal sender As Object,
+    Private Sub frmShowImage_ResizeBegin(ByVal sender As Object,
         ByVal e As System.EventArgs) Handles Me.ResizeBegin
 
         ' Turn off layout logic for the duration of the resize.
@@ -79,7 +79,7 @@ Public Class frmShowImage
 
     End Sub
 
-    Private Sub Form1_ResizeEnd(ByVal sender As Object,
+    Private Sub frmShowImage_ResizeEnd(ByVal sender As Object,
         ByVal e As System.EventArgs) Handles Me.ResizeEnd
 
         ' Turn on layout logic.

@@ -227,7 +227,7 @@ Public Class frmTimezones
 
     Public Sub fillTimezoneDates()
         ' The handler removed and re-added here is the one attached to SelectionChanged.
-        RemoveHandler dgvTzDateList.SelectionChanged, AddressOf dgvTzDateList_CellEndEdit
+        RemoveHandler dgvTzDateList.SelectionChanged, AddressOf dgvTzDateList_SelectionChanged
         dgvTzDateList.SuspendLayout()
         dgvTzDateList.Rows.Clear()
         If m_lstTimeZoneDates IsNot Nothing AndAlso m_lstTimeZoneDates.Count > 0 Then
@@ -243,7 +243,7 @@ Public Class frmTimezones
         End If
         dgvTzDateList.ResumeLayout()
         dgvTzDateList.ClearSelection()
-        AddHandler dgvTzDateList.SelectionChanged, AddressOf dgvTzDateList_CellEndEdit
+        AddHandler dgvTzDateList.SelectionChanged, AddressOf dgvTzDateList_SelectionChanged
     End Sub
 
     ''' <summary>
@@ -513,7 +513,7 @@ Public Class frmTimezones
 
     End Sub
 
-    Private Sub dgvTzDateList_CellEndEdit(sender As Object, e As EventArgs) Handles dgvTzDateList.SelectionChanged
+    Private Sub dgvTzDateList_SelectionChanged(sender As Object, e As EventArgs) Handles dgvTzDateList.SelectionChanged
         If Not (m_bRecordLoading) Then
             LoadTZDateDetails()
         End If

@@ -515,10 +515,10 @@ Partial Public Class frmUsers
         ' The dialog fills bncBadge in place, and only OK continues.
         Dim addBadgeResults As DialogResult = Addform.AddBadge(bncBadge, iNewBadge, bNewBadgeExpirationDates, ptLoc, "Add a Badge", m_lstBadgeTypes, Date.MinValue, Date.MinValue)
         Dim badgeExistMsg As String = ""
-        Dim iRetry As Boolean = True
+        Dim bRetry As Boolean = True
         If addBadgeResults = DialogResult.OK Then
             If checkBadgeExists(bncBadge, badgeExistMsg) = False Then
-                If iRetry = True Then
+                If bRetry = True Then
 
                     Dim strActivationDate As String = ""
                     Dim dtDate As Date
@@ -554,7 +554,7 @@ Partial Public Class frmUsers
                     Me.dgvBadges.Rows.Add(rowVals)
 
 
-                    Dim strBaterry As String = ""
+                    Dim strBattery As String = ""
                     Dim cbo As DataGridViewComboBoxCell = DirectCast(Me.dgvBadges.Rows(Me.dgvBadges.Rows.Count - 1).Cells("colBadgeType"), DataGridViewComboBoxCell)
 
                     Dim typeItem As Ralvaria.Forms.ItemWithID = Nothing
@@ -590,7 +590,7 @@ Partial Public Class frmUsers
                     Me.dgvBadges.Rows(iRowEdited).Cells("colBDF2").Value = bncBadge.badge_field_data_2
                     Me.dgvBadges.Rows(iRowEdited).Cells("colBDF3").Value = bncBadge.badge_field_data_3
 
-                    Me.dgvBadges.Rows(iRowEdited).Cells("colBattery").Value = strBaterry
+                    Me.dgvBadges.Rows(iRowEdited).Cells("colBattery").Value = strBattery
 
                     If Not m_SelectedUserData Is Nothing Then
                         bncBadge.user_id = m_SelectedUserData.id

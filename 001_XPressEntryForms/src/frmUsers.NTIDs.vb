@@ -225,15 +225,15 @@ Partial Public Class frmUsers
     End Sub
 
     Private Sub btnUserNTIDAddCurrent_Click(sender As Object, e As EventArgs) Handles btnUserNTIDAddCurrent.Click
-        Dim windowsUserIdentiy As WindowsIdentity = WindowsIdentity.GetCurrent()
+        Dim windowsUserIdentity As WindowsIdentity = WindowsIdentity.GetCurrent()
         Dim sSID As String
         Try
-            sSID = windowsUserIdentiy.User.Value
+            sSID = windowsUserIdentity.User.Value
         Catch ex As NotImplementedException
             ' Mono gives no SID here: the directory gives the account's, as for btnUserNTIDLookupUser.
-            sSID = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Domain), windowsUserIdentiy.Name).Sid.Value
+            sSID = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Domain), windowsUserIdentity.Name).Sid.Value
         End Try
-        InsertWindowsIdentity(windowsUserIdentiy.Name, sSID)
+        InsertWindowsIdentity(windowsUserIdentity.Name, sSID)
 
     End Sub
 

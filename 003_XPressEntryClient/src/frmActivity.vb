@@ -68,19 +68,19 @@ Public Class frmActivity
 
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
-        Dim dtn0 As DateTime = Date.Now
+        Dim dtToday As DateTime = Date.Now
         ' Removing the time of day leaves today at midnight. For example, 14:30:15 becomes
         ' 00:00:00 on the same day.
-        dtn0 = dtn0.Subtract(dtn0.TimeOfDay)
-        dtpStart.Value = dtn0
-        Dim dtPreValue As DateTime = Date.Now
-        Dim dtn23 As DateTime = dtPreValue.AddDays(1)
+        dtToday = dtToday.Subtract(dtToday.TimeOfDay)
+        dtpStart.Value = dtToday
+        Dim dtNow As DateTime = Date.Now
+        Dim dtTomorrow As DateTime = dtNow.AddDays(1)
         ' Subtracting the current time of day from tomorrow's date gives tomorrow at midnight. One
         ' second less gives today at 23:59:59. For example, 14:30 becomes tomorrow 14:30, then
         ' tomorrow 00:00, then today 23:59:59.
-        Dim dtn24 As DateTime = dtn23.Subtract(Now.TimeOfDay)
-        Dim dtn23min59 As DateTime = dtn24.AddSeconds(-1)
-        dtpEnd.Value = dtn23min59
+        Dim dtTomorrowMidnight As DateTime = dtTomorrow.Subtract(Now.TimeOfDay)
+        Dim dtEndOfToday As DateTime = dtTomorrowMidnight.AddSeconds(-1)
+        dtpEnd.Value = dtEndOfToday
 
         chkShowMostRecent.Checked = My.Settings.ShowMostRecentSetting
 
@@ -259,11 +259,11 @@ Public Class frmActivity
 
             If dgvActHistory.Columns.Contains("id") Then dgvActHistory.Columns("id").Visible = False
 
-            For Each gdvc As DataGridViewColumn In dgvActHistory.Columns
+            For Each dgvCol As DataGridViewColumn In dgvActHistory.Columns
                 ' Columns are hidden by DataPropertyName. The "id" column is hidden above even
                 ' when it is listed.
-                If Not lsProgrammedVisibleColumns.Contains(gdvc.DataPropertyName) Then
-                    gdvc.Visible = False
+                If Not lsProgrammedVisibleColumns.Contains(dgvCol.DataPropertyName) Then
+                    dgvCol.Visible = False
                 End If
             Next
 
@@ -568,7 +568,7 @@ Public Class frmActivity
                 ' The loop uses 0 to this count minus 1 as column indexes, not as display
                 ' positions.
                 Dim iLastCol As Integer = dgvActHistory.DisplayedColumnCount(True)
-                Dim iFistnameIndex As Integer = dgvActHistory.Columns.Item("name").Index
+                Dim iNameIndex As Integer = dgvActHistory.Columns.Item("name").Index
 
                 Dim iTimestampIndex As Integer = dgvActHistory.Columns.Item("timestamp").Index
 
@@ -586,8 +586,8 @@ Public Class frmActivity
                 'Adding first name as second column label in right position
                 'might be easier with list<>
 
-                If iFistnameIndex >= 0 Then
-                    AddColumnToDetails(dvrSelected, iFistnameIndex)
+                If iNameIndex >= 0 Then
+                    AddColumnToDetails(dvrSelected, iNameIndex)
                 End If
 
                 For k As Integer = 0 To iLastCol - 1

@@ -137,16 +137,16 @@ Public Class frmAvailableBadges
     End Sub
 
     Private Sub FilterAndFillGrid()
-        Dim lBadsToLoad As List(Of Ralvaria.Models.BadgeData)
+        Dim lBadgesToLoad As List(Of Ralvaria.Models.BadgeData)
         If String.IsNullOrEmpty(txtSearch.Text) Then
-            lBadsToLoad = m_AllBadges
+            lBadgesToLoad = m_AllBadges
         Else
             ' This is a case-sensitive substring match on the beacon number.
-            lBadsToLoad = m_AllBadges.Where(Function(x) x.badge_no.Contains(txtSearch.Text)).ToList
+            lBadgesToLoad = m_AllBadges.Where(Function(x) x.badge_no.Contains(txtSearch.Text)).ToList
         End If
 
         dgvBeacons.Rows.Clear()
-        For Each b As Ralvaria.Models.BadgeData In lBadsToLoad
+        For Each b As Ralvaria.Models.BadgeData In lBadgesToLoad
             Dim strUser As String = ""
             If m_AllUsers IsNot Nothing Then
                 ' A user_id with no match among the loaded users shows as "Unassigned".

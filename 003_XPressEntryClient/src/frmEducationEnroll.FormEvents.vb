@@ -648,10 +648,10 @@ Partial Public Class frmEducationEnroll
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this runs on every resize. Each custom field is kept 25 pixels narrower
+    ''' Runs on every resize. Each custom field is kept 25 pixels narrower
     ''' than the panel, so a 400-pixel panel gives 375-pixel fields.
     ''' </summary>
-    Private Sub frmEducationEnroll_ResizeEnd(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmEducationEnroll_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         For Each ctrl As Control In flpCustomFields.Controls
             ctrl.Width = flpCustomFields.Width - 25
         Next

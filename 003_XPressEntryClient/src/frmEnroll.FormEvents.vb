@@ -452,21 +452,21 @@ Partial Public Class frmEnroll
                     Next
 
                 End If
-                Dim lastuproweAdded As Integer = dgvBadges.Rows.Count - 1
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colActivatedDate").Value = NullToDate(bd.activation_date).ToShortDateString()
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colExpiredDate").Value = NullToDate(bd.expiration_date).ToShortDateString()
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colInvalid").Value = bd.invalid
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colFacilityCode").Value = bd.facility_code
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colBadgeType").Value = bd.badge_type_id
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colBDF1").Value = bd.badge_field_data_1
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colBDF2").Value = bd.badge_field_data_2
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colBDF3").Value = bd.badge_field_data_3
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colBattery").Value = strBatt
+                Dim iNewRowIndex As Integer = dgvBadges.Rows.Count - 1
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colActivatedDate").Value = NullToDate(bd.activation_date).ToShortDateString()
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colExpiredDate").Value = NullToDate(bd.expiration_date).ToShortDateString()
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colInvalid").Value = bd.invalid
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colFacilityCode").Value = bd.facility_code
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colBadgeType").Value = bd.badge_type_id
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colBDF1").Value = bd.badge_field_data_1
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colBDF2").Value = bd.badge_field_data_2
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colBDF3").Value = bd.badge_field_data_3
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colBattery").Value = strBatt
                 ' m_uData must already hold a loaded user here; Delete, Save and Cancel also read
                 ' m_uData.id.
                 bd.user_id = m_uData.id
                 AddHandler dgvBadges.CellValueChanged, AddressOf dgvBadges_CellValueChanged
-                Me.dgvBadges.Rows(lastuproweAdded).Cells("colRowId").Value = bd.id
+                Me.dgvBadges.Rows(iNewRowIndex).Cells("colRowId").Value = bd.id
                 Me.Update()
                 If Not goodBadge Then
                     MsgBox("failed to Add badge: " & sErr)

@@ -59,15 +59,15 @@ Partial Public Class frmEnroll
     Private Sub btnPrintBadge_Click(sender As Object, e As EventArgs) Handles btnPrintBadge.Click
 
         'get the role, and the attributes layout
-        Dim bLayoutID As Integer = -1
+        Dim iLayoutID As Integer = -1
         If cboRoles.SelectedItem IsNot Nothing Then
             Dim oData As RoleData = cboRoles.SelectedItem
-            If oData IsNot Nothing Then bLayoutID = oData.badge_layout_id
+            If oData IsNot Nothing Then iLayoutID = oData.badge_layout_id
         End If
 
         ' The -1 start value remains when no role is selected. Any id below 1 is treated as no
         ' layout.
-        If bLayoutID < 1 Then
+        If iLayoutID < 1 Then
             MsgBox("No badge layout is assigned to this role.  Please set layout to role on server.")
             Exit Sub
         End If
@@ -81,7 +81,7 @@ Partial Public Class frmEnroll
                 Dim vBadgeData As BadgeData = GetBadgeDataFromRow(iR)
                 If vBadgeData IsNot Nothing Then
                     'call print badge
-                    If bp.PrepareAndPrintBadge(bLayoutID, vBadgeData.id, m_uData.id, sPrintErr) = False Then
+                    If bp.PrepareAndPrintBadge(iLayoutID, vBadgeData.id, m_uData.id, sPrintErr) = False Then
                         MsgBox("Failed to print Badge" & ControlChars.NewLine & sPrintErr)
                     End If
                 End If
@@ -305,8 +305,8 @@ Partial Public Class frmEnroll
                 For i As Integer = 0 To cbo.Items.Count - 1
                     ' Every item must be BaseData. A different item type throws, shows the message
                     ' and leaves the selection at -1.
-                    Dim vObjOfCompany As BaseData = cbo.Items(i)
-                    If iBaseID = vObjOfCompany.id Then
+                    Dim bdItem As BaseData = cbo.Items(i)
+                    If iBaseID = bdItem.id Then
                         iSelectIndex = i
                         Exit For
                     End If

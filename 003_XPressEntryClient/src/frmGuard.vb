@@ -164,8 +164,8 @@ Public Class frmGuard
                         ' A host id above zero costs one extra service call to resolve the host's
                         ' name.
                         If selectedUserInfo.host_id > 0 Then
-                            Dim visMeName As String = GetFullNameForUserFromID(selectedUserInfo.host_id)
-                            txtOtherInfo.Text += "Host:" & visMeName & vbCrLf
+                            Dim sHostName As String = GetFullNameForUserFromID(selectedUserInfo.host_id)
+                            txtOtherInfo.Text += "Host:" & sHostName & vbCrLf
                         End If
 
                     Else
@@ -685,12 +685,12 @@ Public Class frmGuard
             If Me.ToolStripTextBoxCurrentRecord.Text <> "" Then 'Must have value to jump to
                 Try
                     If IsNumeric(Me.ToolStripTextBoxCurrentRecord.Text) Then 'have to be a numeric value
-                        Dim ilndex As Integer = CType(Me.ToolStripTextBoxCurrentRecord.Text, Integer)
+                        Dim iRecordNumber As Integer = CType(Me.ToolStripTextBoxCurrentRecord.Text, Integer)
                         ' The page that holds the typed record number; a page holds the saved
                         ' user limit. With a limit of 200, entering 450 gives page 2 (records 401
                         ' to 600). Text that is not numeric leaves the page unchanged, but the
                         ' list still reloads.
-                        m_iCurrentPage = (ilndex - 1) \ My.Settings.UserLimit
+                        m_iCurrentPage = (iRecordNumber - 1) \ My.Settings.UserLimit
                     End If
 
                     LoadUserList()

@@ -302,7 +302,7 @@ Public Class frmHealthCheck
         End If
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowDeleted.CheckedChanged
+    Private Sub chkShowDeleted_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowDeleted.CheckedChanged
 
     End Sub
 End Class

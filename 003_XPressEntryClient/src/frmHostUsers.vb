@@ -101,14 +101,14 @@ Public Class frmHostUsers
         SplitContainer1.Panel1.Enabled = True
         ' The id is read before the reload clears the items, and the selection is then restored by
         ' id, not by index.
-        Dim iCurrentUserId As ItemWithID = Nothing
+        Dim iwCurrentUser As ItemWithID = Nothing
         If lstRecords.SelectedIndex > -1 Then
-            iCurrentUserId = lstRecords.Items(lstRecords.SelectedIndex)
+            iwCurrentUser = lstRecords.Items(lstRecords.SelectedIndex)
         End If
 
         LoadUserList()
-        If iCurrentUserId IsNot Nothing Then
-            ItemWithID.SetComboEntryListBox(lstRecords, CInt(iCurrentUserId.ID), False)
+        If iwCurrentUser IsNot Nothing Then
+            ItemWithID.SetComboEntryListBox(lstRecords, CInt(iwCurrentUser.ID), False)
         End If
 
     End Sub
@@ -325,8 +325,8 @@ Public Class frmHostUsers
         End If
         ' do query, filtered or not
         Dim iNewTotal As Integer = 0
-        Dim iReturnCode As String = ""
-        Dim iRecs As List(Of UserData) = Nothing
+        Dim sErr As String = ""
+        Dim lstUsers As List(Of UserData) = Nothing
         Dim iOffset As Int32 = -1
 
         ' GetUsers takes a record offset: page 2 becomes 2000.
@@ -335,7 +335,7 @@ Public Class frmHostUsers
 
             Dim sFilter As String = BuildFilterString()
 
-            iRecs = g_cXPEAPIService.GetUsers(ILIMIT, iOffset, iUserID, iReturnCode, sFilter, iNewTotal, False)
+            lstUsers = g_cXPEAPIService.GetUsers(ILIMIT, iOffset, iUserID, sErr, sFilter, iNewTotal, False)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(ex.Message, LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
 
@@ -345,8 +345,8 @@ Public Class frmHostUsers
         Call Me.UpdatePagination(iNewTotal, CInt(ILIMIT), -1)
 
         lstRecords.Items.Clear()
-        If iRecs IsNot Nothing Then
-            For Each S In iRecs
+        If lstUsers IsNot Nothing Then
+            For Each S In lstUsers
                 ' Items show "Last, First" and keep the id as a string. Selection handlers turn it
                 ' back with CInt.
                 Dim iWItem As New ItemWithID(S.last_name & ", " & S.first_name, CStr(S.id))
@@ -355,13 +355,13 @@ Public Class frmHostUsers
         End If
     End Sub
     Private Sub LoadUserListOnAdd(ByVal iUserID As Int32)
-        Dim iReturnCode As String = ""
+        Dim sErr As String = ""
         Dim iNewTotal As Integer = 0
-        Dim iRecs As List(Of UserData) = Nothing
+        Dim lstUsers As List(Of UserData) = Nothing
         Try
             Dim sFilter As String = BuildFilterString()
             ' This call takes the page number itself, not page * ILIMIT as GetUsers does.
-            iRecs = g_cXPEAPIService.GetUsersWithIncrement(iUserID, ILIMIT, m_iCurrentPage, sFilter, iNewTotal, iReturnCode)
+            lstUsers = g_cXPEAPIService.GetUsersWithIncrement(iUserID, ILIMIT, m_iCurrentPage, sFilter, iNewTotal, sErr)
         Catch ex As Exception
             DatabaseLogger.AddToDatabaseLog(ex.Message, LOG_TYPE.ERROR, LOG_SOURCE.CLIENT)
 
@@ -369,8 +369,8 @@ Public Class frmHostUsers
         Call Me.UpdatePagination(iNewTotal, CInt(ILIMIT), -1)
 
         lstRecords.Items.Clear()
-        If iRecs IsNot Nothing Then
-            For Each S In iRecs
+        If lstUsers IsNot Nothing Then
+            For Each S In lstUsers
                 Dim iWItem As New ItemWithID(S.last_name & ", " & S.first_name, CStr(S.id))
                 lstRecords.Items.Add(iWItem)
             Next
