@@ -559,9 +559,7 @@ Public Class frmAddEditInfo
         Dim da As ApplicationDataTypes = CInt(tcCrud.SelectedTab.Tag)
 
         'find the form based on the tab selected
-        Dim m_formToLoad As iCRUDInterface = (m_FormsList.Find(Function(f) f.GetApplicationDataType.Equals(da)))
-
-        Return m_formToLoad
+        Return m_FormsList.Find(Function(f) f.GetApplicationDataType.Equals(da))
 
     End Function
 

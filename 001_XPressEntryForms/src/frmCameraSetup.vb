@@ -75,7 +75,7 @@ Public Class frmCameraSetup
         DialogResult = Windows.Forms.DialogResult.OK
 
         If cboCameraToUse.SelectedIndex > -1 Then
-            m_Mysettings.Item("CameraToUse") = ItemWithID.GetComboIDValue(CType(cboCameraToUse, ComboBox), Nothing)
+            m_Mysettings.Item("CameraToUse") = ItemWithID.GetComboIDValue(cboCameraToUse, Nothing)
         Else
             m_Mysettings.Item("CameraToUse") = ""
         End If
@@ -83,7 +83,7 @@ Public Class frmCameraSetup
         If cboCameraSettingsToUse.SelectedIndex > -1 Then
             Try
                 ' An ID that doesn't parse is saved as -1, the same as no selection.
-                m_Mysettings.Item("CameraSettingsToUse") = Integer.Parse(CStr(ItemWithID.GetComboIDValue(CType(cboCameraSettingsToUse, ComboBox), Nothing)))
+                m_Mysettings.Item("CameraSettingsToUse") = Integer.Parse(CStr(ItemWithID.GetComboIDValue(cboCameraSettingsToUse, Nothing)))
             Catch ex As Exception
                 m_Mysettings.Item("CameraSettingsToUse") = -1
             End Try

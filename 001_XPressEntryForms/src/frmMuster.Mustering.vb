@@ -38,7 +38,6 @@ Partial Public Class frmMuster
                 End If
             Next
             FillImageListFromAPI(m_cXPEService, lIDs, 1)
-            Dim iil As ImageList = lsv.LargeImageList
             Try
                 lsv.BeginUpdate()
                 lsv.Items.Clear()

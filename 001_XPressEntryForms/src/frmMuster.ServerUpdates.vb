@@ -176,8 +176,6 @@ Partial Public Class frmMuster
                 End If
 
             ElseIf TypeOf a Is BadgeActivityData Then
-                Dim aa As BadgeActivityData = DirectCast(a, BadgeActivityData)
-
                 ' Only granted entries with a real user id count as zone changes. Denied scans and
                 ' unknown badges never move anyone.
                 If a.user_id > 0 AndAlso a.entry_granted = True Then

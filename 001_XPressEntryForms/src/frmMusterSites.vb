@@ -399,11 +399,11 @@ Public Class frmMusterSites
                     ' Rechecking an item that was just unchecked takes its pending removal back
                     ' out, so a toggle off and on deletes nothing.
                     DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.zone_id = Convert.ChangeType(x, siteLink.GetType()).zone_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))
-                    If zone_data IsNot Nothing Then DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
+                    If zone_data IsNot Nothing Then DependenciesRemoved.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso zone_data.zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso zone_data.muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
 
                     ' The Any checks stop a repeated check from adding the same zone link twice.
                     ' Matching is on zone_id plus muster_site_id.
-                    If zone_data IsNot Nothing AndAlso (Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)) Then
+                    If zone_data IsNot Nothing AndAlso (Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is zone_data.GetType() AndAlso zone_data.zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso zone_data.muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)) Then
                         m_lstMusterSiteDependencies.Add(zone_data)
                     End If
                     If Not m_lstMusterSiteDependencies.Any(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.zone_id = Convert.ChangeType(x, siteLink.GetType()).zone_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id)) Then
@@ -427,7 +427,7 @@ Public Class frmMusterSites
                 End If
 
                 If siteLink.GetType() IsNot GetType(MusterSitesReaderData) Then
-                    If zone_data IsNot Nothing Then m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso CType(zone_data, MusterSitesMonitoredZonesData).zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso CType(zone_data, MusterSitesMonitoredZonesData).muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
+                    If zone_data IsNot Nothing Then m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is zone_data.GetType() AndAlso zone_data.zone_id = CType(x, MusterSitesMonitoredZonesData).zone_id AndAlso zone_data.muster_site_id = CType(x, MusterSitesMonitoredZonesData).muster_site_id)
                     m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.zone_id = Convert.ChangeType(x, siteLink.GetType()).zone_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))
                 Else
                     m_lstMusterSiteDependencies.RemoveAll(Function(x) x.GetType() Is siteLink.GetType() AndAlso (siteLink.reader_id = Convert.ChangeType(x, siteLink.GetType()).reader_id And siteLink.muster_site_id = Convert.ChangeType(x, siteLink.GetType()).muster_site_id))

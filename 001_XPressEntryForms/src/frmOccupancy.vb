@@ -999,7 +999,7 @@ Public Class frmOccupancy
                 For loopCounter = 0 To userRows.Count - 1
                     Dim bDGVR As New DataGridViewRow
                     bDGVR.CreateCells(dgvFilteredAct)
-                    AddSingleDataGridRow(CType(userRows(loopCounter), UserData), dgvFilteredAct)
+                    AddSingleDataGridRow(userRows(loopCounter), dgvFilteredAct)
                 Next
 
                 ' Sorted through dgvFilteredAct_SortCompare, that is, by the zone-entry time in

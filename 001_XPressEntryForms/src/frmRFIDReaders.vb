@@ -229,7 +229,6 @@ Public Class frmRFIDReaders
                     Dim dataFreedom As FreedomMemoryData = lstFreedomMemory.Item(0)
                     ' A negative badges_on_board means the count is unknown.
                     If dataFreedom.badges_on_board > -1 Then
-                        Dim BoardFull As Integer = dataFreedom.badges_on_board
                         Dim SingleLine As Integer = dataFreedom.badge_length
                         txtBadgesOnFreedomBoard.Text = dataFreedom.badges_on_board
                         Dim totalSize As Integer = &H20000

@@ -208,10 +208,9 @@ Public Module modMapUtils
         Dim g2 As New GeoCoordinate(Double.Parse(ref2.ref_loc_lat, NumberStyles.Float, CultureInfo.InvariantCulture), Double.Parse(ref2.ref_loc_lng, NumberStyles.Float, CultureInfo.InvariantCulture))
         Dim g3 As New GeoCoordinate(Double.Parse(ref3.ref_loc_lat, NumberStyles.Float, CultureInfo.InvariantCulture), Double.Parse(ref3.ref_loc_lng, NumberStyles.Float, CultureInfo.InvariantCulture))
 
-        Dim tansform As (Double, Double, Double, Double, Double, Double) = CalculateAffineTransform(ref1.point, g1,
-                                                                                                    ref2.point, g2,
-                                                                                                    ref3.point, g3)
-        Return tansform
+        Return CalculateAffineTransform(ref1.point, g1,
+                                        ref2.point, g2,
+                                        ref3.point, g3)
     End Function
     ''' <summary>
     ''' Interpolates each axis on its own between two reference points: X gives longitude and Y

@@ -360,7 +360,7 @@ Partial Public Class frmEducationEnroll
 			' This flag makes SaveUser upload the new photo.
 			m_bImageChanged = True
 			Me.pnlImageCapture.Hide()
-			modImageProcessing.setImageIntoPicRect(CType(bmpPic, Image), picEmp, m_picEmpRect)
+			modImageProcessing.setImageIntoPicRect(bmpPic, picEmp, m_picEmpRect)
 			RecordIsDirty(Nothing, Nothing)
 
 			StopVideo()
@@ -404,8 +404,6 @@ Partial Public Class frmEducationEnroll
 		' Removing the handler first keeps it attached once when setup runs again.
 		RemoveHandler videoSource.NewFrame, eh
 		AddHandler videoSource.NewFrame, eh
-
-		Dim iCap = videoSource.Source
 
 		Dim lVC As List(Of VideoCapabilities) = videoSource.VideoCapabilities.ToList
 		' With no capabilities the device is never started, but the capture panel is still shown.

@@ -427,7 +427,7 @@ Partial Public Class frmEducationEnroll
         Dim printD As New PrintDialog()
         Select Case printD.ShowDialog()
 
-            Case CType(DialogResult.OK, Windows.Forms.DialogResult)
+            Case DialogResult.OK
 
                 My.Settings.SerializedPrinterSettings = bp.SerializePrintObject(printD.PrinterSettings.DefaultPageSettings)
 

@@ -508,8 +508,6 @@ Partial Public Class frmEnroll
         RemoveHandler videoSource.NewFrame, AddressOf VideoSource_NewFrame
         AddHandler videoSource.NewFrame, AddressOf VideoSource_NewFrame
 
-        Dim caps As String = videoSource.Source
-
         Dim LoCaps As List(Of VideoCapabilities) = (videoSource.VideoCapabilities.ToList)
         ' If the camera reports no capabilities, video is never started, but the capture panel is
         ' still shown.

@@ -371,7 +371,7 @@ Public Class frmGuard
                 ' The new number is added to the searchable values once, so search finds this
                 ' person without a reload.
                 For Each item As ItemWithIDAndType In m_liAllFields
-                    If CType(item, ItemWithID).Name = sNewBadgeNo Then
+                    If item.Name = sNewBadgeNo Then
                         bValueFound = True
                         Exit For
                     End If
@@ -599,7 +599,7 @@ Public Class frmGuard
         Dim liFilteredFields As List(Of ItemWithIDAndType) = New List(Of ItemWithIDAndType)
         If m_liAllFields.Count > 0 Then
             'Find all items in alll fields that match the filter conditions (contain user's input)
-            liFilteredFields = (From item In m_liAllFields Where CType(item, ItemWithID).Name.ToLower.Contains(txtInput.Text.ToLower)).ToList
+            liFilteredFields = (From item In m_liAllFields Where item.Name.ToLower.Contains(txtInput.Text.ToLower)).ToList
             'For each field that found matches,
             For Each field As ItemWithID In liFilteredFields
                 'Check to see whether user is already in list (prevent duplicates)

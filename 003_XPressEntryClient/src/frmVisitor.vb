@@ -81,7 +81,6 @@ Public Class frmVisitor
                 ' This checks only the badges shown for this user. The service reports duplicates
                 ' held by other users.
                 For Each drBadge As DataGridViewRow In dgvBadges.Rows
-                    Dim tmp As String = drBadge.Cells("colBadges").Value.ToString.Trim
                     If drBadge.Cells("colBadges").Value.ToString.Trim = sNewBadge Then
                         MsgBox("That Badge # (" & sNewBadge & ") is already in use.")
                         Exit Sub
