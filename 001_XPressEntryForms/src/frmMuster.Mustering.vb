@@ -37,7 +37,7 @@ Partial Public Class frmMuster
                     lIDs.Add(bas.id)
                 End If
             Next
-            FillImageListFromAPI(m_cXPEService, lIDs, 1)
+            FillImageListFromAPI(m_cXPEService, lIDs, cSharedClientHelpers.IMAGE_TYPES.THUMBNAIL)
             Try
                 lsv.BeginUpdate()
                 lsv.Items.Clear()

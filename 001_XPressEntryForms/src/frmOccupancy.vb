@@ -945,7 +945,7 @@ Public Class frmOccupancy
         End If
 
         ' Pictures for all occupants are requested in one call before the items are built.
-        cSharedClientHelpers.FillImageListFromAPI(cAPI, lstUserIDs, 1)
+        cSharedClientHelpers.FillImageListFromAPI(cAPI, lstUserIDs, cSharedClientHelpers.IMAGE_TYPES.THUMBNAIL)
 
         ' Loop through all the records and add them to the listview. As they are added, the listview fills out
         ' pretty quickly. As soon as it fills the box to the initial limit set by the user preference 3 below,
@@ -1170,7 +1170,7 @@ Public Class frmOccupancy
                         userIDs.Add(CInt(activity.user_id))
                     End If
                 Next
-                cSharedClientHelpers.FillImageListFromAPI(cAPI, userIDs, 1)
+                cSharedClientHelpers.FillImageListFromAPI(cAPI, userIDs, cSharedClientHelpers.IMAGE_TYPES.THUMBNAIL)
 
                 ' Then add in the activity data.
                 For Each activity In ActivityList
@@ -1617,7 +1617,7 @@ Public Class frmOccupancy
             bSuccess = cSharedClientHelpers.GetUserDataFromListOfIDs(cAPI, lstUserIDs, sError)
             ' Pictures are fetched only when _display_muster_filtered_activity_images is set.
             If bSuccess AndAlso m_MySettings("_display_muster_filtered_activity_images") Then
-                bSuccess = cSharedClientHelpers.FillImageListFromAPI(cAPI, lstUserIDs, 1)
+                bSuccess = cSharedClientHelpers.FillImageListFromAPI(cAPI, lstUserIDs, cSharedClientHelpers.IMAGE_TYPES.THUMBNAIL)
             End If
 
             ' On failure the whole batch goes back to the tail of the queue, behind anything

@@ -265,7 +265,7 @@ Partial Public Class frmUsers : Inherits frmBase
 
 
         ' Set control based on UDF type
-        If UDF.udf_type = 1 Then
+        If UDF.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
             If ctr Is Nothing Then
                 Dim chk As New udfCheck(UDF)
                 ' Edits mark the record dirty. Handlers are only added to new controls, so an
@@ -276,7 +276,7 @@ Partial Public Class frmUsers : Inherits frmBase
                 ' To set a new UDF value we assign it via SetUDF() method.
                 CType(ctr, udfCheck).SetUDF(UDF)
             End If
-        ElseIf UDF.udf_type = 0 Then
+        ElseIf UDF.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
             If ctr Is Nothing Then
                 Dim txt As New udfText(UDF)
                 AddHandler txt.DataChanged, AddressOf RecordIsDirtySub
@@ -285,7 +285,7 @@ Partial Public Class frmUsers : Inherits frmBase
                 ' To set a new UDF value we assign it via SetUDF() method.
                 CType(ctr, udfText).SetUDF(UDF)
             End If
-        ElseIf UDF.udf_type = 4 Then
+        ElseIf UDF.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
             If ctr Is Nothing Then
                 Dim dtp As New udfDatetime(UDF)
                 AddHandler dtp.DataChanged, AddressOf RecordIsDirtySub
@@ -364,7 +364,7 @@ Partial Public Class frmUsers : Inherits frmBase
             End If
             UsersUDFData.value = ctr.GetValue
             ' Status is read only from text UDFs.
-            If udfItem.udf_type = 0 Then
+            If udfItem.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                 Dim txt As udfText = ctr
                 UsersUDFData.status = txt.GetStatus()
             End If

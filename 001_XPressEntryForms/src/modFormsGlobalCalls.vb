@@ -16,8 +16,8 @@ Public Module modFormsGlobalCalls
     End Function
 
     ''' <summary>
-    ''' Values must stay equal to the literal indexes 0 to 6 in GetNameFromCboFilterIndex, which
-    ''' does not use this enum.
+    ''' The filter combo's indexes 0 to 6, as GetNameFromCboFilterIndex and
+    ''' ConvertCboFilterIndexToDate read them.
     ''' </summary>
     Public Enum RECENT_FILTER_TIME
         FIVEMINS = 0
@@ -45,19 +45,19 @@ Public Module modFormsGlobalCalls
         Dim sRet As String = ""
 
         Select Case (iIndex)
-            Case 0
+            Case RECENT_FILTER_TIME.FIVEMINS
                 sRet = "5 Minutes"
-            Case 1
+            Case RECENT_FILTER_TIME.FIFTEENMINS
                 sRet = "15 Minutes"
-            Case 2
+            Case RECENT_FILTER_TIME.ONEHOUR
                 sRet = "1 Hour"
-            Case 3
+            Case RECENT_FILTER_TIME.FOURHOURS
                 sRet = "4 Hours"
-            Case 4
+            Case RECENT_FILTER_TIME.TWELVEHOURS
                 sRet = "12 Hours"
-            Case 5
+            Case RECENT_FILTER_TIME.ONEDAY
                 sRet = "1 Day"
-            Case 6
+            Case RECENT_FILTER_TIME.SEVENDAYS
                 sRet = "7 Days"
 
             Case Else

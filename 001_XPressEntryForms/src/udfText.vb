@@ -62,9 +62,8 @@ Public Class udfText : Inherits udfControl
                 'We are taking up all the space ww have
                 txtUDFValue.Width = Me.Width - (CONTROLPadding)
             Else
-                ' The 6 matches STATUSGAP, so change both together. With the designer sizes, 518 -
-                ' (17 + 6 + 200) gives a value box 295 wide, or 501 when the status is hidden.
-                txtUDFValue.Width = Me.Width - (CONTROLPadding + 6 + txtUDFStatus.Width)
+                ' With the designer sizes, 518 - (17 + 6 + 200) gives a value box 295 wide, or 501 when the status is hidden.
+                txtUDFValue.Width = Me.Width - (CONTROLPadding + STATUSGAP + txtUDFStatus.Width)
             End If
 
         End If

@@ -622,7 +622,7 @@ Public Class frmActivity
                         picUser.Image = Nothing
                     End If
 
-                    Dim img As Image = cSharedClientHelpers.GetPictureForUser(g_cXPEAPIService, user_id, -1, 0, sError)
+                    Dim img As Image = cSharedClientHelpers.GetPictureForUser(g_cXPEAPIService, user_id, -1, cSharedClientHelpers.IMAGE_TYPES.PICTURE, sError)
 
                     If img IsNot Nothing Then
                         picUser.Image = img

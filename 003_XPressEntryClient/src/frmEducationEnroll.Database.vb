@@ -566,11 +566,11 @@ Partial Public Class frmEducationEnroll
 						Else
 							' Type 1 keeps its CheckBox as the first child. Type 0 keeps its
 							' caption in a Label.
-							If UDFwt.udf_type = 1 Then
+							If UDFwt.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
 
 								Dim cbT As CheckBox = CType(ctl.Controls(0), CheckBox)
 								cbT.Text = UDFwt.name
-							ElseIf UDFwt.udf_type = 0 Then
+							ElseIf UDFwt.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
 								' Loop and find the label
 								For Each c As Control In ctl.Controls
 									If TypeOf (c) Is Label Then

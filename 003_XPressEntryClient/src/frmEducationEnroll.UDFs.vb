@@ -46,7 +46,7 @@ Partial Public Class frmEducationEnroll
         Dim pCtrl As Panel = Nothing
         Dim cbControl As CheckBox = Nothing
 
-        If UDF.udf_type = 1 Then
+        If UDF.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
             pCtrl = CType(CloneControlAndSubControls(Me.pnlCloneCheckBox), Panel)
             ' The checkbox template must have the CheckBox as its first child. Load, clear and
             ' save all read Controls.Item(0).
@@ -59,7 +59,7 @@ Partial Public Class frmEducationEnroll
             cbControl.Visible = True
             cbControl.Enabled = True
 
-        ElseIf UDF.udf_type = 0 Then
+        ElseIf UDF.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
             pCtrl = CType(CloneControlAndSubControls(Me.pnlCloneTextBox), Panel)
 
             For Each ctrl As Control In pCtrl.Controls
@@ -72,7 +72,7 @@ Partial Public Class frmEducationEnroll
                 ctrl.Visible = True
             Next
 
-        ElseIf UDF.udf_type = 4 Then
+        ElseIf UDF.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
             pCtrl = CType(CloneControlAndSubControls(Me.pnlCloneDTP), Panel)
             For Each ctrl As Control In pCtrl.Controls
                 If TypeOf ctrl Is Label Then
@@ -123,11 +123,11 @@ Partial Public Class frmEducationEnroll
             If Not TypeOf ctrl.Tag Is String Then
                 Dim udf As UDFData = CType(ctrl.Tag, UDFData)
 
-                If udf.udf_type = 1 Then
+                If udf.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
                     Dim cbControl As CheckBox = CType(ctrl.Controls.Item(0), CheckBox)
                     cbControl.Checked = False
 
-                ElseIf udf.udf_type = 0 Then
+                ElseIf udf.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                     For Each sbctrl As Control In ctrl.Controls
                         If TypeOf sbctrl Is TextBox Then
                             sbctrl.Text = ""
@@ -135,7 +135,7 @@ Partial Public Class frmEducationEnroll
                         End If
                     Next
 
-                ElseIf udf.udf_type = 4 Then
+                ElseIf udf.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
                     For Each sbctrl As Control In ctrl.Controls
                         If TypeOf sbctrl Is TextBox Then
                             sbctrl.Text = ""
@@ -159,7 +159,7 @@ Partial Public Class frmEducationEnroll
                 userUDF.udf_id = udfValue.id
                 userUDF.user_id = iUserID
 
-                If udfValue.udf_type = 1 Then
+                If udfValue.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
                     Dim cbControl As CheckBox = CType(ctrl.Controls.Item(0), CheckBox)
 
                     If cbControl.Checked Then
@@ -173,7 +173,7 @@ Partial Public Class frmEducationEnroll
                         userUDF.id = CInt(cbControl.Tag)
                     End If
 
-                ElseIf udfValue.udf_type = 0 Then
+                ElseIf udfValue.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                     For Each sbctrl As Control In ctrl.Controls
                         If TypeOf sbctrl Is TextBox Then
                             ' Only the first TextBox in the panel is read, since both branches
@@ -190,7 +190,7 @@ Partial Public Class frmEducationEnroll
                         End If
                     Next
 
-                ElseIf udfValue.udf_type = 4 Then
+                ElseIf udfValue.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
                     For Each sbctrl As Control In ctrl.Controls
                         If TypeOf sbctrl Is TextBox Then
                             userUDF.value = sbctrl.Text
@@ -217,7 +217,7 @@ Partial Public Class frmEducationEnroll
             If Not TypeOf ctrl.Tag Is String Then
                 Dim udfValue As UDFData = DirectCast(ctrl.Tag, UDFData)
                 If udfValue.id = udf.id Then
-                    If udfValue.udf_type = 1 Then
+                    If udfValue.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
                         Dim cbControl As CheckBox = CType(ctrl.Controls.Item(0), CheckBox)
 
                         cbControl.Checked = (sValue.Trim() <> "")
@@ -226,7 +226,7 @@ Partial Public Class frmEducationEnroll
                         cbControl.Tag = -1
                         Exit For
 
-                    ElseIf udfValue.udf_type = 0 Then
+                    ElseIf udfValue.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                         For Each sbctrl As Control In ctrl.Controls
                             If TypeOf sbctrl Is TextBox Then
                                 sbctrl.Text = sValue
@@ -236,7 +236,7 @@ Partial Public Class frmEducationEnroll
                         Next
                         Exit For
 
-                    ElseIf udfValue.udf_type = 4 Then
+                    ElseIf udfValue.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
                         For Each sbctrl As Control In ctrl.Controls
                             If TypeOf sbctrl Is TextBox Then
                                 sbctrl.Text = sValue
@@ -259,7 +259,7 @@ Partial Public Class frmEducationEnroll
             If Not TypeOf ctrl.Tag Is String Then
                 Dim udfValue As UDFData = DirectCast(ctrl.Tag, UDFData)
 
-                If udfValue.udf_type = 1 Then
+                If udfValue.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
                     Dim cbControl As CheckBox = CType(ctrl.Controls.Item(0), CheckBox)
 
                     cbControl.Checked = False
@@ -267,7 +267,7 @@ Partial Public Class frmEducationEnroll
                     ' sends nothing when the value is blank.
                     cbControl.Tag = Nothing
 
-                ElseIf udfValue.udf_type = 0 Then
+                ElseIf udfValue.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                     For Each sbctrl As Control In ctrl.Controls
                         If TypeOf sbctrl Is TextBox Then
                             sbctrl.Text = ""
@@ -276,7 +276,7 @@ Partial Public Class frmEducationEnroll
                         End If
                     Next
 
-                ElseIf udfValue.udf_type = 4 Then
+                ElseIf udfValue.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
                     For Each sbctrl As Control In ctrl.Controls
                         If TypeOf sbctrl Is TextBox Then
                             sbctrl.Text = ""
@@ -295,7 +295,7 @@ Partial Public Class frmEducationEnroll
             If Not TypeOf ctrl.Tag Is String Then
                 Dim udf As UDFData = DirectCast(ctrl.Tag, UDFData)
                 If udf.id = udfValue.udf_id Then
-                    If udf.udf_type = 1 Then
+                    If udf.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
                         Dim cbControl As CheckBox = CType(ctrl.Controls.Item(0), CheckBox)
 
                         ' Any stored value that is not blank after trimming shows as checked.
@@ -306,7 +306,7 @@ Partial Public Class frmEducationEnroll
                         cbControl.Tag = udfValue.id
                         Exit For
 
-                    ElseIf udf.udf_type = 0 Then
+                    ElseIf udf.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                         For Each sbctrl As Control In ctrl.Controls
                             If TypeOf sbctrl Is TextBox Then
                                 sbctrl.Text = udfValue.value
@@ -316,7 +316,7 @@ Partial Public Class frmEducationEnroll
                         Next
                         Exit For
 
-                    ElseIf udf.udf_type = 4 Then
+                    ElseIf udf.udf_type = UDFData.UDFDataTypes.DATE_TYPE Then
                         For Each sbctrl As Control In ctrl.Controls
                             If TypeOf sbctrl Is TextBox Then
                                 sbctrl.Text = udfValue.value

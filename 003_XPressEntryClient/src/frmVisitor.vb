@@ -124,7 +124,7 @@ Public Class frmVisitor
                 badge.activation_date = CDate(sCheckInTime)
                 If sCheckOutTime <> "" Then badge.expiration_date = CDate(sCheckOutTime)
                 badge.badge_no = sNewBadge
-                badge.badge_type_id = 1
+                badge.badge_type_id = BADGE_TYPES.PERMANENT
 
                 Dim bRes As Boolean
 
@@ -485,11 +485,11 @@ Public Class frmVisitor
     ''' </summary>
     Private Sub PrintUDFByType(udf As UDFData, userfielddata As String)
         If udf IsNot Nothing Then
-            If udf.udf_type = 0 Then  ' 0 = string
+            If udf.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
                 If userfielddata <> "" Then
                     txtOtherInfo.Text &= udf.name & ": " & userfielddata & vbNewLine
                 End If
-            ElseIf udf.udf_type = 1 Then ' 1 is boolean
+            ElseIf udf.udf_type = UDFData.UDFDataTypes.BOOL_TYPE Then
                 Dim sBoolValue As String = IIf(userfielddata.Trim() = "", "No", "Yes")
                 txtOtherInfo.Text &= udf.name & ": " & sBoolValue & vbNewLine
             End If
