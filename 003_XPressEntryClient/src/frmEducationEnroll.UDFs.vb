@@ -353,11 +353,10 @@ Partial Public Class frmEducationEnroll
     ''' Returns False when a call throws or reports failure; every value is still tried.
     ''' </summary>
     Private Function SaveUDFValues(iUser As Integer, ByRef sErr As String) As Boolean
-        Dim bRes = False
+        Dim bRes = True
         Dim arUDFValues = GetUDFValues(iUser)
 
         Try
-            bRes = True
             For Each userUDF As UsersUDFsData In arUDFValues
                 ' Three cases. A blank value with a stored id above zero is deleted. A blank value
                 ' with no id is never sent. Any non-blank value is updated or created. A Tag of -1
