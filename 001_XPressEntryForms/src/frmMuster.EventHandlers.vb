@@ -362,6 +362,11 @@ Partial Public Class frmMuster
                 strName = ma.user_name
                 bIsUserData = False
             Else
+                ' A header of the missing grid is no row either.
+                If hti.RowIndex < 0 Then
+                    e.Cancel = True
+                    Return
+                End If
                 Dim ud As UserData = dgvMusterMissing.Rows(hti.RowIndex).Tag
                 m_bdSelectedUser = ud
                 strName = ud.full_name
@@ -489,10 +494,11 @@ Partial Public Class frmMuster
             ' The type of the first row decides how both rows are read, so every row in this grid
             ' must carry the same Tag type.
             If TypeOf obj1 Is UserData Then
+                ' A missing timestamp sorts as the oldest.
                 If e.Column Is clmMissingTimestamp Then
-                    e.SortResult = DateTime.Compare(CType(obj1, UserData).current_zone_timestamp.Value, CType(obj2, UserData).current_zone_timestamp.Value)
+                    e.SortResult = DateTime.Compare(CType(obj1, UserData).current_zone_timestamp.GetValueOrDefault, CType(obj2, UserData).current_zone_timestamp.GetValueOrDefault)
                 Else
-                    e.SortResult = DateTime.Compare(CType(obj1, UserData).last_seen_timestamp.Value, CType(obj2, UserData).last_seen_timestamp.Value)
+                    e.SortResult = DateTime.Compare(CType(obj1, UserData).last_seen_timestamp.GetValueOrDefault, CType(obj2, UserData).last_seen_timestamp.GetValueOrDefault)
                 End If
 
             Else

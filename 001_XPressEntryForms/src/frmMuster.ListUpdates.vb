@@ -248,7 +248,9 @@ Partial Public Class frmMuster
 
             If TypeOf bd Is MusterActivityData Then
                 mad = bd
-                ud = mad.user
+                ' A scan that comes without its user (an unregistered badge) gets an empty one,
+                ' as the server sends for it, so its row is still shown.
+                ud = If(mad.user, New UserData)
                 sfullName = mad.user_name
                 ' The start-of-muster marker (user id -1) is never shown as a row.
                 If ud.id = -1 AndAlso sfullName = START_MUSTER Then
@@ -286,7 +288,8 @@ Partial Public Class frmMuster
             If IsNothing(bd) Then
                 bd = ud
             End If
-            sfullName = ud.full_name
+            ' No user is found for a deleted user or an id of -1; no row is added then.
+            If Not IsNothing(ud) Then sfullName = ud.full_name
         End If
 
         If Not IsNothing(ud) Then

@@ -126,6 +126,8 @@ Public Class MusterOccupancyTests
 				Assert.Equal("Muster: Baker, Bob", frm.MusterUserToolStripMenuItem.Text)
 				frm.MusterUserToolStripMenuItem.PerformClick()
 				frm.cmsMusterRecord.Close()
+				frm.cmsMusterRecord.Show(frm.dgvMusterMissing, New Point(40, frm.dgvMusterMissing.ColumnHeadersHeight \ 2)) ' a header is no person
+				Assert.False(frm.cmsMusterRecord.Visible)
 
 				' The drop of Cy's row from the missing grid, as dgvMusterMissing's drag delivers it.
 				GetType(frmMuster).GetField("m_DragDropSource", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, frm.dgvMusterMissing)
