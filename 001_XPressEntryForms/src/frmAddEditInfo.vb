@@ -1036,7 +1036,7 @@ Public Class frmAddEditInfo
             bSuccess = FillList(d, sql, "", sErr, m_settings.BShowDeletedRecords, Me.lbAllRecordsPaginated, iCount)
             sql = " (readers.guid IS NOT NULL) AND (readers.guid != '') " + sqlFilter
             Dim iHandhelds As Integer = 0
-            bSuccess = FillList(d, sql, "", sErr, m_settings.BShowDeletedRecords, Me.lbHandhelds, iHandhelds)
+            bSuccess = FillList(d, sql, "", sErr, m_settings.BShowDeletedRecords, Me.lbHandhelds, iHandhelds) AndAlso bSuccess
             iCount += iHandhelds
 
         End If

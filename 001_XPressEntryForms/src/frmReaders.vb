@@ -12,6 +12,8 @@ Public Class frmReaders
 
     Private m_sIDScanLicense As String = ""
     Private m_ReaderData As ReaderData = Nothing
+    ''' <summary>The other reader of a GUID switch, written by PostSave once this reader is saved.</summary>
+    Private m_SwitchedReaderData As ReaderData = Nothing
 
     Public Sub New(api As IXPressEntryAPI, thisParentForm As frmAddEditInfo, Settings As System.Configuration.ApplicationSettingsBase)
         MyBase.New(api, thisParentForm, Settings)
@@ -37,6 +39,7 @@ Public Class frmReaders
         If (DependenciesRemoved IsNot Nothing) Then
             DependenciesRemoved.Clear()
         End If
+        m_SwitchedReaderData = Nothing
 
         ClearDataFields(Me)
         ' The key Tag is reset to the default literal, so a new reader starts with the default
@@ -164,6 +167,7 @@ Public Class frmReaders
         If (DependenciesRemoved IsNot Nothing) Then
             DependenciesRemoved.Clear()
         End If
+        m_SwitchedReaderData = Nothing
 
         cboReaderSwitch.SelectedIndex = -1
         cboReaderMerge.SelectedIndex = -1
@@ -319,6 +323,11 @@ Public Class frmReaders
         Return bRetVal
     End Function
 
+    Public Overrides Sub PostSave()
+        If m_SwitchedReaderData IsNot Nothing Then m_cXPEAPIService.UpdateOrCreateDataObject(m_SwitchedReaderData, "")
+        m_SwitchedReaderData = Nothing
+    End Sub
+
     Public Overrides Function GetData() As BaseData
         Try
             m_ReaderData.name = Me.txtReaderName.Text
@@ -469,7 +478,7 @@ Public Class frmReaders
 
     ''' <summary>
     ''' Switching hands this reader's GUID to the selected reader's copy and blanks this form's GUID
-    ''' box, so GetData then writes an empty GUID for this reader.
+    ''' box, so GetData then writes an empty GUID for this reader and PostSave writes the copy.
     ''' </summary>
     Private Sub btnReaderPerformSwitch_Click(sender As Object, e As EventArgs) Handles btnReaderPerformSwitch.Click
         Dim iReaderID As Integer = -1
@@ -492,6 +501,7 @@ Public Class frmReaders
         Dim tmpRD As ReaderData = CType(tmpBD, ReaderData)
         tmpRD.guid = Me.m_ReaderData.guid
         Me.txtReaderGUID.Text = Nothing
+        m_SwitchedReaderData = tmpRD
 
         DatabaseLogger.AddToDatabaseLog("This will switch guids on these two records. Please save record to proceed.", LOG_TYPE.ERROR_MESSAGE, LOG_SOURCE.LOG_LOCAL)
 

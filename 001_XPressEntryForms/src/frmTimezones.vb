@@ -433,10 +433,11 @@ Public Class frmTimezones
         'Prevent Auto Data Processing
         m_bRecordLoading = True
 
-        If DateTime.TryParse(dgvTzDateList.CurrentRow.Cells("colStartDate").Value, dtDateValue) Then
+        ' With no row left (the last one deleted) the pickers keep their values.
+        If dgvTzDateList.CurrentRow IsNot Nothing AndAlso DateTime.TryParse(dgvTzDateList.CurrentRow.Cells("colStartDate").Value, dtDateValue) Then
             dtpTzStartDate.Value = dtDateValue
         End If
-        If DateTime.TryParse(dgvTzDateList.CurrentRow.Cells("colEndDate").Value, dtDateValue) Then
+        If dgvTzDateList.CurrentRow IsNot Nothing AndAlso DateTime.TryParse(dgvTzDateList.CurrentRow.Cells("colEndDate").Value, dtDateValue) Then
             dtpTzEndDate.Value = dtDateValue
         End If
 

@@ -287,6 +287,12 @@ Public Class AddEditInfoTests
 						' a code of the reader's setup data (its address and credential), not of an empty text
 						Assert.True(img.picImage.Image.Width > (21 + 8) * 5)
 					End Using
+					frm.cboReaderSwitch.SelectedIndex = frm.cboReaderSwitch.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = "Gate")
+					' the switch box shows with the server's setting BAllowGUIDSwitching
+					GetType(frmReaders).GetMethod("btnReaderPerformSwitch_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, EventArgs.Empty})
+					host.btnSave.PerformClick()
+					Dim GuidOf = Function(sName As String) CType(api.FindDataObjects(ApplicationDataTypes.ReaderData, "name = '" & sName & "'", -1, -1, "", "").Single, ReaderData).guid
+					Assert.Equal({"HH-1", ""}, {GuidOf("Gate"), GuidOf("Handheld 1")})
 				End Sub)
 		End Using
 	End Sub
