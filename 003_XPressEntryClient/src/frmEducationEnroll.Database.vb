@@ -116,13 +116,13 @@ Partial Public Class frmEducationEnroll
 			End If
 
 		Else
-			' In update mode bGoodData holds only the result of the last badge edit or delete,
-			' while every failure message is appended to sErr.
+			' In update mode any failed badge edit or delete makes the result False, and every
+			' failure message is appended to sErr.
 			If m_lBadgeDataToEdit.Count > 0 Then
 				Dim sBadgeError = ""
 				For Each bEdit As BadgeData In m_lBadgeDataToEdit
-					bGoodData = UpdateBadge(bEdit, sBadgeError)
-					If Not bGoodData Then
+					If Not UpdateBadge(bEdit, sBadgeError) Then
+						bGoodData = False
 						sErr = sErr & "Failed to update badge " & bEdit.badge_no & " " & sBadgeError & vbCrLf
 					End If
 				Next
@@ -132,8 +132,8 @@ Partial Public Class frmEducationEnroll
 			End If
 			If m_liBadgesToRemove.Count > 0 Then
 				For Each iBadge As Integer In m_liBadgesToRemove
-					bGoodData = DeleteBadge(iBadge, sErr)
-					If Not bGoodData Then
+					If Not DeleteBadge(iBadge, sErr) Then
+						bGoodData = False
 						sErr = sErr & "Failed to delete badge."
 					End If
 				Next

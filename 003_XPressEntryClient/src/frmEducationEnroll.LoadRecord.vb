@@ -51,13 +51,19 @@ Partial Public Class frmEducationEnroll
                         colInvalid.Items.Add(New ItemWithID(sNewInvalid, sNewInvalid))
                     End If
                     bInfo.invalid = sNewInvalid
+                    Dim bSaved As Boolean = False
                     Try
 
                         ' The badge is saved through the API here, without waiting for the form's
-                        ' Save button.
-                        g_cXPEAPIService.SaveOrUpdateBadge(bInfo, sErr, False, -1)
+                        ' Save button. A failed save puts the row back and is shown.
+                        bSaved = g_cXPEAPIService.SaveOrUpdateBadge(bInfo, sErr, False, -1)
                     Catch ex As Exception
+                        sErr = ex.Message
                     End Try
+                    If Not bSaved Then
+                        dgvRow.Cells("colInvalid").Value = sCurrentInvalid
+                        MsgBox("Failed to save badge: " & sErr)
+                    End If
 
                 End If
             End If

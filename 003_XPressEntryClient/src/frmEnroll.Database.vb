@@ -72,6 +72,7 @@ Partial Public Class frmEnroll
             bRes = g_cXPEAPIService.UpdateOrCreateDataObject(m_uData, sErr)
         Catch ex As Exception
             bRes = False
+            sErr = ex.Message
             UpdateServiceStatus(False, CONNECTION_STATUS.FAILED, sErr)
         End Try
 
@@ -149,14 +150,15 @@ Partial Public Class frmEnroll
                 End If
             End If
         Else
-            ' bRes is reassigned on each pass, so the returned value comes from the last badge
-            ' operation. Individual failures are gathered in sErr.
+            ' Any failed badge operation makes the returned value False. Individual failures are
+            ' gathered in sErr.
             If m_lBadgeDataToEdit.Count > 0 Then
                 Dim sError As String = ""
                 For Each bData In m_lBadgeDataToEdit
-                    bRes = UpdateBadge(bData, sError)
-
-                    If Not bRes Then sErr = sErr & "Failed to update badge " & bData.badge_no & " " & sError & vbCrLf
+                    If Not UpdateBadge(bData, sError) Then
+                        bRes = False
+                        sErr = sErr & "Failed to update badge " & bData.badge_no & " " & sError & vbCrLf
+                    End If
                 Next
                 ' The pending lists are cleared whether or not each call succeeded, so a later
                 ' save does not repeat them.
@@ -167,8 +169,8 @@ Partial Public Class frmEnroll
             If m_liBadgesToRemove.Count > 0 Then
                 'REMOVE BADGES!
                 For Each iBadge In m_liBadgesToRemove
-                    bRes = DeleteBadge(iBadge, sErr)
-                    If Not bRes Then
+                    If Not DeleteBadge(iBadge, sErr) Then
+                        bRes = False
                         sErr = sErr & "Failed to delete badge."
                     End If
                 Next

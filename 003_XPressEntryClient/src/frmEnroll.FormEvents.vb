@@ -201,16 +201,23 @@ Partial Public Class frmEnroll
 
         If MsgBox(sErr, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-            ' Each badge is deleted before the user record, each with its own error string.
+            ' Each badge is deleted before the user record, each with its own error string. A
+            ' failed delete is shown and leaves the form as it is.
             If Not lBadges Is Nothing AndAlso lBadges.Count > 0 Then
                 For Each badge As BadgeData In lBadges
                     Dim iBadge As Integer = badge.id
                     Dim sErr2 As String = ""
-                    DeleteBadge(iBadge, sErr2)
+                    If Not DeleteBadge(iBadge, sErr2) Then
+                        MsgBox(sErr2)
+                        Return
+                    End If
                 Next
             End If
 
-            DeleteUser(sErr)
+            If Not DeleteUser(sErr) Then
+                MsgBox(sErr)
+                Return
+            End If
 
             m_bLoadingRecord = True
             ClearFields()

@@ -124,9 +124,9 @@ Partial Public Class frmEnroll
           chk.Tag = -1
         ElseIf u.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
           For Each txtFld As Control In ctrl.Controls
-            If TypeOf (txtFld) Is TextBox Then
+            ' The value box keeps its "VALUE" Tag, which GetUDFValues looks for.
+            If TypeOf (txtFld) Is TextBox AndAlso "VALUE".Equals(txtFld.Tag) Then
               txtFld.Text = sValue
-              txtFld.Tag = -1
               Exit For
             End If
           Next
@@ -170,7 +170,7 @@ Partial Public Class frmEnroll
         ElseIf u.udf_type = UDFData.UDFDataTypes.CHAR64_TYPE Then
           For Each txtFld As Control In ctrl.Controls
             ' Every TextBox not tagged STATUS gets the value, unlike the two-argument overload,
-            ' which stops at the first TextBox.
+            ' which sets the VALUE box only.
             If TypeOf (txtFld) Is TextBox AndAlso txtFld.Tag = "STATUS" Then
               txtFld.Text = sStatus
             ElseIf TypeOf (txtFld) Is TextBox Then

@@ -323,6 +323,7 @@ Public Class frmHostUsers
         If m_sLastFilter.Trim <> txtSearch.Text.Trim And Not (txtSearch.Text.ToLower = "search" And m_sLastFilter = "") Then
             m_iCurrentPage = 0
         End If
+        m_sLastFilter = txtSearch.Text
         ' do query, filtered or not
         Dim iNewTotal As Integer = 0
         Dim sErr As String = ""

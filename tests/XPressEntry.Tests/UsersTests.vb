@@ -199,6 +199,35 @@ Public Class UsersTests
 				Assert.False(String.IsNullOrEmpty(CType(api.GetDataObject(ApplicationDataTypes.UserData, carl.id, ""), UserData).deleted_at))
 				Assert.Empty(Find(Of BadgeData)(api, "deleted_at IS NULL AND user_id = " & carl.id))
 				Assert.Equal("Jones, Bob;Smith, Ann", Names(host))
+
+				' A delete that fails (the server gone) keeps the person shown.
+				host.lstRecords.SelectedIndex = 0
+				srv.Dispose()
+				Answer("MessageBoxForm", Sub(d)
+											 Answer("MessageBoxForm", Sub(d2) Press(d2, "OK"))
+											 Press(d, "Yes")
+										 End Sub)
+				frm.btnDelete.PerformClick()
+				Assert.Equal("Bob", frm.txtFirstName.Text)
+			End Using
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub UsersPagePagesThroughTheResultsOfASearch()
+		Using srv As New cTestServer
+			Dim api As cXPressEntryAPIServiceInterface = srv.Connect()
+			Dim staff = Save(api, New RoleData With {.name = "Staff"})
+			Save(api, New UserData With {.first_name = "Ann", .last_name = "Smith", .role_id = staff.id})
+			For i As Integer = 1 To 1001 ' a page and one more
+				Save(api, New UserData With {.first_name = "P" & i, .last_name = "Pat", .role_id = staff.id})
+			Next
+			Using client As New cClient(srv)
+				Dim host As frmHostUsers = client.Page("Users", GUARD_PAGES.GUARD_PAGE_USERS)
+				host.txtSearch.Text = "Pat"
+				host.btnSearchGo.PerformClick()
+				host.ToolStripNavNext.PerformClick()
+				Assert.Single(host.lstRecords.Items) ' the one Pat past the first page
 			End Using
 		End Using
 	End Sub
@@ -269,6 +298,18 @@ Public Class UsersTests
 				frm.btnDelete.PerformClick()
 				Assert.Equal("Zed", frm.txtFirstName.Text)
 				Assert.True(String.IsNullOrEmpty(CType(api.GetDataObject(ApplicationDataTypes.UserData, zed.id, ""), UserData).deleted_at))
+
+				' Set Invalid whose save fails (the server gone once the state is typed): the row keeps its state.
+				host.lstRecords.SelectedIndex = 0
+				frm.dgvBadges.Rows(0).Selected = True
+				Answer("frmInputBox", Sub(d)
+										  srv.Dispose()
+										  Answer("MessageBoxForm", Sub(d2) Press(d2, "OK"))
+										  AllControls(d).OfType(Of TextBox).First.Text = "Stolen"
+										  Press(d, "OK")
+									  End Sub)
+				frm.SetInvalidFieldToolStripMenuItem.PerformClick()
+				Assert.Equal("Lost", frm.dgvBadges.Rows(0).Cells("colInvalid").Value)
 			End Using
 		End Using
 	End Sub
