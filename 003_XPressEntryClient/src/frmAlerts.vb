@@ -48,7 +48,7 @@ Public Class frmAlerts
         End If
 
         If dgvAlerts.SelectedRows.Count > 0 Then
-            txtDescription.Text = dgvAlerts.SelectedRows(0).Cells("colDescription").Value
+            txtDescription.Text = NullToString(dgvAlerts.SelectedRows(0).Cells("colDescription").Value, "")
         End If
 
         processFilters()

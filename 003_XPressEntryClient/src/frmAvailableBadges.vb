@@ -5,8 +5,8 @@ Public Class frmAvailableBadges
     Private m_srvRef As XPressEntryAPIServiceInterface.cXPressEntryAPIServiceInterface = Nothing
 
     Public Shared Function ShowfrmAvailableBadges(ByVal srvRef As XPressEntryAPIServiceInterface.cXPressEntryAPIServiceInterface, ByRef lAvailableBadgesReturn As List(Of Ralvaria.Models.BadgeData), ByVal bAllowShowAssignedBadge As Boolean) As DialogResult
-        ' This uses the shared default instance, so state carries over between calls; only the
-        ' returned list is reset here.
+        ' This uses the shared default instance, which is disposed at the end, so each call
+        ' loads the badges afresh.
         frmAvailableBadges.lBadgesRet.Clear()
         frmAvailableBadges.m_srvRef = srvRef
 
@@ -20,10 +20,10 @@ Public Class frmAvailableBadges
 
         Dim dr As DialogResult = frmAvailableBadges.ShowDialog
         If dr = DialogResult.OK Then
-            ' The caller receives the form's own list rather than a copy, and the next call clears
-            ' it.
+            ' The caller receives the form's own list rather than a copy.
             lAvailableBadgesReturn = frmAvailableBadges.lBadgesRet
         End If
+        frmAvailableBadges.Dispose()
 
         Return dr
     End Function

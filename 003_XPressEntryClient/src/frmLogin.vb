@@ -88,7 +88,7 @@ Public Class frmLogin
 
         ' If the ClientLog sqlite file does not exist then create it
         Dim cCharsToTrim() As Char = {" "c, """"c, ";"c}
-        If Not File.Exists(sConStr.Replace("Data Source=", "").Trim(cCharsToTrim)) Then
+        If Not File.Exists(sConStr.Replace("Data Source=", "").Replace("Version=3;", "").Trim(cCharsToTrim)) Then
             cClientLog.CreateLogFile(sConStr, sTableName)
         End If
 

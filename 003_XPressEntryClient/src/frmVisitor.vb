@@ -168,7 +168,7 @@ Public Class frmVisitor
                     ' Walks backwards so RemoveAt does not shift rows not yet visited.
                     For iRow = dgvBadges.Rows.Count - 1 To 0 Step -1
                         Dim badge = New BadgeData
-                        Dim res As Boolean
+                        Dim res As Boolean = False
                         If dgvBadges.Rows(iRow).Selected Then
                             badge.id = CInt(dgvBadges.Rows(iRow).Cells("colBadgeId").Value)
                             badge.badge_no = CStr(dgvBadges.Rows(iRow).Cells("colBadges").Value)
