@@ -650,6 +650,7 @@ Partial Public Class frmUsers : Inherits frmBase
 
         If btnCapture.Text = GetLocalizedResource("frmMain_4989_Snap") Then
             If picVideoPreview.Image Is Nothing Then Exit Sub
+            m_bDirtyBeforeSnap = m_parentForm.m_bRecordDirty
             RecordIsDirtySub()
             btnCapture.Text = GetLocalizedResource("frmMain_5249_Again")
             SnapPicture()
@@ -658,9 +659,9 @@ Partial Public Class frmUsers : Inherits frmBase
             m_bImageChanged = True
         ElseIf btnCapture.Text = GetLocalizedResource("frmMain_5249_Again") Then
             btnCapture.Text = GetLocalizedResource("frmMain_4989_Snap")
-            ' Choosing Again discards the snapped image, so the parent form is marked clean and
-            ' the image as unchanged.
-            m_parentForm.RecordClean()
+            ' Choosing Again discards the snapped image, so the image is marked unchanged, and the
+            ' parent form clean only when nothing else was edited before the snap.
+            If Not m_bDirtyBeforeSnap Then m_parentForm.RecordClean()
             m_bImageChanged = False
             CaptureImageSetup()
 

@@ -32,6 +32,7 @@ Partial Public Class frmUsers
     Dim m_picTop As Integer = 2
     Dim m_picHeight As Integer = 215
     Dim m_bImageChanged As Boolean = False
+    Dim m_bDirtyBeforeSnap As Boolean = False
     Dim m_bAllowUpdateBadge As Boolean = False
     Dim m_UDFs As List(Of Ralvaria.Models.BaseData) = Nothing
     Dim m_lstGroups As List(Of Ralvaria.Models.BaseData) = Nothing
