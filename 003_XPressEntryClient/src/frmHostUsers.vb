@@ -201,6 +201,9 @@ Public Class frmHostUsers
     Private Sub ToolStripNavLast_Click(sender As Object, e As EventArgs) Handles ToolStripNavLast.Click
         m_iCurrentPage += 1000000
         Call LoadUserList()
+        ' The first load learns the count and moves the page back to the last one, which this one
+        ' fetches.
+        Call LoadUserList()
         If lstRecords.Items.Count > 0 Then
             lstRecords.SelectedIndex = 0
         End If

@@ -228,6 +228,9 @@ Public Class UsersTests
 				host.btnSearchGo.PerformClick()
 				host.ToolStripNavNext.PerformClick()
 				Assert.Single(host.lstRecords.Items) ' the one Pat past the first page
+				host.ToolStripNavFirst.PerformClick()
+				host.ToolStripNavLast.PerformClick()
+				Assert.Single(host.lstRecords.Items)
 			End Using
 		End Using
 	End Sub
