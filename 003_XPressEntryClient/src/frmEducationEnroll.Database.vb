@@ -50,6 +50,7 @@ Partial Public Class frmEducationEnroll
 			bGoodData = g_cXPEAPIService.UpdateOrCreateDataObject(m_uData, sErr)
 		Catch ex As Exception
 			bGoodData = False
+			sErr = ex.Message
 			DatabaseLogger.AddToDatabaseLog(sErr)
 		End Try
 
@@ -117,7 +118,7 @@ Partial Public Class frmEducationEnroll
 
 		Else
 			' In update mode any failed badge edit or delete makes the result False, and every
-			' failure message is appended to sErr.
+			' failure message is appended to sErr, which is shown when the save failed.
 			If m_lBadgeDataToEdit.Count > 0 Then
 				Dim sBadgeError = ""
 				For Each bEdit As BadgeData In m_lBadgeDataToEdit
@@ -140,6 +141,7 @@ Partial Public Class frmEducationEnroll
 				' Cleared whatever the outcome, so the same removals are not sent again.
 				m_liBadgesToRemove.Clear()
 			End If
+			If Not bGoodData Then MsgBox("Failed to Save User: " & sErr)
 		End If
 
 		Return bGoodData
@@ -259,7 +261,7 @@ Partial Public Class frmEducationEnroll
 			Next
 
 
-			g_cXPEAPIService.UpdateOrCreateDataObject(guData, sErr)
+			If Not g_cXPEAPIService.UpdateOrCreateDataObject(guData, sErr) Then Return False
 		Catch ex As Exception
 			sErr = ex.Message
 			Return False
@@ -286,9 +288,9 @@ Partial Public Class frmEducationEnroll
 			uzData.zone_id = zDat.id
 			uzData.user_id = m_uData.id
 
-			' The first exception stops the loop, and zones saved before it are kept.
+			' The first failure stops the loop, and zones saved before it are kept.
 			Try
-				g_cXPEAPIService.UpdateOrCreateDataObject(uzData, sErr)
+				If Not g_cXPEAPIService.UpdateOrCreateDataObject(uzData, sErr) Then Return False
 			Catch ex As Exception
 				sErr = ex.Message
 				Return False
@@ -345,8 +347,24 @@ Partial Public Class frmEducationEnroll
 #Region "Camera Handling"
 
 	Private Sub VideoSource_NewFrame(sender As Object, eventargs As AForge.Video.NewFrameEventArgs)
-		' AForge reuses the frame bitmap once the handler returns, so the preview keeps a clone.
-		picVideoPreview.Image = CType(eventargs.Frame.Clone(), Image)
+		' AForge reuses the frame bitmap once the handler returns, so the preview keeps a clone. The
+		' handler runs on the camera's thread, so the clone is shown on the UI thread, where the
+		' clone it replaces is disposed.
+		Dim frame As Image = CType(eventargs.Frame.Clone(), Image)
+		If Me.IsDisposed OrElse Not Me.IsHandleCreated Then
+			frame.Dispose()
+			Return
+		End If
+		' The form's handle can go between the check above and this call.
+		Try
+			Me.BeginInvoke(New Action(Sub()
+										  Dim oldFrame As Image = picVideoPreview.Image
+										  picVideoPreview.Image = frame
+										  If oldFrame IsNot Nothing Then oldFrame.Dispose()
+									  End Sub))
+		Catch ex As InvalidOperationException
+			frame.Dispose()
+		End Try
 	End Sub
 
 	Private Sub SnapPicture()

@@ -151,7 +151,7 @@ Partial Public Class frmEnroll
             End If
         Else
             ' Any failed badge operation makes the returned value False. Individual failures are
-            ' gathered in sErr.
+            ' gathered in sErr, which is shown when the save failed.
             If m_lBadgeDataToEdit.Count > 0 Then
                 Dim sError As String = ""
                 For Each bData In m_lBadgeDataToEdit
@@ -176,6 +176,7 @@ Partial Public Class frmEnroll
                 Next
                 m_liBadgesToRemove.Clear()
             End If
+            If Not bRes Then MsgBox("Failed to Save User: " & sErr)
 
         End If
         Return bRes
@@ -318,7 +319,7 @@ Partial Public Class frmEnroll
         gud.id = -1 'add new user please
 
         Try
-            g_cXPEAPIService.UpdateOrCreateDataObject(gud, sErr)
+            If Not g_cXPEAPIService.UpdateOrCreateDataObject(gud, sErr) Then Return False
         Catch ex As Exception
             sErr = ex.Message
             Return False
@@ -361,7 +362,7 @@ Partial Public Class frmEnroll
             'add zone for this user!
 
             Try
-                g_cXPEAPIService.UpdateOrCreateDataObject(udData, sErr)
+                If Not g_cXPEAPIService.UpdateOrCreateDataObject(udData, sErr) Then Return False
 
             Catch ex As Exception
                 sErr = ex.Message
@@ -443,8 +444,23 @@ Partial Public Class frmEnroll
     Private Sub VideoSource_NewFrame(ByVal sender As Object, ByVal eventargs As NewFrameEventArgs)
 
         ' AForge reuses the frame bitmap after the handler returns, so the preview keeps its own
-        ' copy.
-        Me.picVideoPreview.Image = DirectCast(eventargs.Frame.Clone(), Bitmap)
+        ' copy. The handler runs on the camera's thread, so the copy is shown on the UI thread,
+        ' where the copy it replaces is disposed.
+        Dim frame As Image = DirectCast(eventargs.Frame.Clone(), Bitmap)
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then
+            frame.Dispose()
+            Return
+        End If
+        ' The form's handle can go between the check above and this call.
+        Try
+            Me.BeginInvoke(New Action(Sub()
+                                          Dim oldFrame As Image = Me.picVideoPreview.Image
+                                          Me.picVideoPreview.Image = frame
+                                          If oldFrame IsNot Nothing Then oldFrame.Dispose()
+                                      End Sub))
+        Catch ex As InvalidOperationException
+            frame.Dispose()
+        End Try
 
     End Sub
 

@@ -346,7 +346,7 @@ Partial Public Class frmEnroll
     prntDlg = New PrintDialog
     Dim nResult As Integer
     nResult = prntDlg.ShowDialog()
-    If nResult <> 0 Then
+    If nResult <> DialogResult.Cancel Then
       ' Only the chosen printer's default page settings are stored. bp must be assigned before
       ' this runs.
       My.Settings.SerializedPrinterSettings = bp.SerializePrintObject(Of System.Drawing.Printing.PageSettings)(prntDlg.PrinterSettings.DefaultPageSettings)

@@ -99,6 +99,18 @@ Public Class UsersTests
 		Return String.Join(";", Find(Of UsersUDFsData)(api, "deleted_at IS NULL AND user_id = " & ud.id).Select(Function(v) v.value).OrderBy(Function(v) v))
 	End Function
 
+	''' <summary>Waits for the camera preview's next frame; whether the frame it replaced was disposed.</summary>
+	Private Shared Function ReplacedFrameIsDisposed(ByVal pic As PictureBox) As Boolean
+		ClientTests.WaitFor(Function() pic.Image IsNot Nothing)
+		Dim imgFirst As Image = pic.Image
+		ClientTests.WaitFor(Function() pic.Image IsNot imgFirst)
+		Try
+			Return imgFirst.Width < 0
+		Catch ex As ArgumentException ' GDI+ refuses a disposed image
+			Return True
+		End Try
+	End Function
+
 	Private Shared Function Names(ByVal host As frmHostUsers) As String
 		Return String.Join(";", host.lstRecords.Items.Cast(Of Object))
 	End Function
@@ -141,7 +153,7 @@ Public Class UsersTests
 				frm.flpUDF.Controls.Cast(Of Control).First(Function(c) locker.id.Equals(TryCast(c.Tag, UDFData)?.id)).Controls.OfType(Of TextBox).First(Function(t) "VALUE".Equals(t.Tag)).Text = "L-12"
 				frm.txtBadgeNumber.Text = "2002"
 				frm.CaptureNewImageToolStripMenuItem.PerformClick()
-				ClientTests.WaitFor(Function() frm.picVideoPreview.Image IsNot Nothing)
+				Assert.True(ReplacedFrameIsDisposed(frm.picVideoPreview))
 				frm.btnCapture.PerformClick() ' snap
 				frm.btnSave.PerformClick()
 
@@ -209,6 +221,17 @@ Public Class UsersTests
 										 End Sub)
 				frm.btnDelete.PerformClick()
 				Assert.Equal("Bob", frm.txtFirstName.Text)
+				frm.txtLastName.Text = "Jones-Ray"
+				Dim lstTexts As New List(Of String)
+				StartShellTests.AnswerMessageBox("OK", lstTexts)
+				frm.btnSave.PerformClick()
+				Assert.StartsWith("Failed to Save User", lstTexts.Single)
+
+				' The printer settings dialog cancelled stores none.
+				XPressEntryClient.My.MySettings.Default.SerializedPrinterSettings = ""
+				Answer("DialogForm", Sub(d) Press(d, "Cancel"))
+				frm.SetPrinterSettingsToolStripMenuItem.PerformClick()
+				Assert.Equal("", XPressEntryClient.My.MySettings.Default.SerializedPrinterSettings)
 			End Using
 		End Using
 	End Sub
@@ -265,6 +288,11 @@ Public Class UsersTests
 				SelectByName(frm.cboRoles, "Student")
 				Assert.Equal("Student", frm.cboAccessGroup.Text)
 				frm.txtBadgeNumber.Text = "5005"
+				XPressEntryClient.My.MySettings.Default.CameraToUse = "@device:standin:camera0"
+				XPressEntryClient.My.MySettings.Default.CameraSettingsToUse = 0
+				frm.CaptureNewImageToolStripMenuItem.PerformClick()
+				Assert.True(ReplacedFrameIsDisposed(frm.picVideoPreview))
+				frm.btnCapture.PerformClick() ' snap; the file's photo below replaces it
 				Environment.SetEnvironmentVariable("XDG_PICTURES_DIR", sPictures) ' the dialog starts in My Pictures, which must exist
 				Answer("DialogForm", Sub(d) ' Mono's file dialog: the file name box is the combo box beside "File name:"
 						   Dim lbl As Label = AllControls(d).OfType(Of Label).First(Function(c) c.Text = "File name:")
@@ -313,6 +341,10 @@ Public Class UsersTests
 									  End Sub)
 				frm.SetInvalidFieldToolStripMenuItem.PerformClick()
 				Assert.Equal("Lost", frm.dgvBadges.Rows(0).Cells("colInvalid").Value)
+				Dim lstTexts As New List(Of String)
+				StartShellTests.AnswerMessageBox("OK", lstTexts)
+				frm.btnSave.PerformClick()
+				Assert.StartsWith("Failed to Save User", lstTexts.Single)
 			End Using
 		End Using
 	End Sub
