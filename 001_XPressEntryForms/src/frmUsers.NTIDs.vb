@@ -193,7 +193,7 @@ Partial Public Class frmUsers
     End Sub
 
     Public Sub SetRole()
-        cboRoles.SelectedText = "Admin"
+        cboRoles.SelectedIndex = cboRoles.FindString("Admin")
     End Sub
 
     ''' <summary>

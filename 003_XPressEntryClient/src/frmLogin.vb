@@ -178,10 +178,13 @@ Public Class frmLogin
     Private Sub OnDoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles bwLogin.DoWork
         Dim loggedInRole As LoggedInUserRoleData = Nothing
         Dim sError As String = ""
-        Dim bFromButtonPress As Boolean = CType(e.Argument, Boolean)
-        Dim bNoUsername = (String.IsNullOrWhiteSpace(txtUserName.Text) AndAlso String.IsNullOrWhiteSpace(txtPassword.Text))
+        ' The argument holds the button flag and the user name and password, read on the UI thread.
+        Dim aArgs As Object() = CType(e.Argument, Object())
+        Dim bFromButtonPress As Boolean = CType(aArgs(0), Boolean)
+        Dim sUserName As String = aArgs(1), sPassword As String = aArgs(2)
+        Dim bNoUsername = (String.IsNullOrWhiteSpace(sUserName) AndAlso String.IsNullOrWhiteSpace(sPassword))
         ' Update the API connection using the master settings file
-        CreateOrUpdateXPEAPIServiceObject(My.Settings.SynchronizerMachineName, txtUserName.Text, txtPassword.Text, My.Settings.ValidateServiceCertificate, My.Settings.ServiceCertificateIdentity, False)
+        CreateOrUpdateXPEAPIServiceObject(My.Settings.SynchronizerMachineName, sUserName, sPassword, My.Settings.ValidateServiceCertificate, My.Settings.ServiceCertificateIdentity, False)
         Dim ret As CONNECTION_STATUS = CONNECTION_STATUS.CONNECTION_STATUS_UNDEFINED
         Try
             ret = g_cXPEAPIService.CheckServiceConnection(True, sError)
@@ -334,7 +337,7 @@ Public Class frmLogin
             lblStatus.Text = "Logging In"
             lblStatus.BackColor = Color.Yellow
 
-            bwLogin.RunWorkerAsync(bLoginFromButton)
+            bwLogin.RunWorkerAsync(New Object() {bLoginFromButton, txtUserName.Text, txtPassword.Text})
 
         End If
     End Sub

@@ -194,6 +194,8 @@ Public Class AddEditInfoTests
 					frm.btnRemoveUserFromZone.PerformClick() ' the one zone row, loaded with no row selected
 					host.btnSave.PerformClick()
 					Assert.Empty(Find(ApplicationDataTypes.UserZoneData, "user_id = " & ann.id))
+					host.SetRoleToAdmin()
+					Assert.Equal("Administrator", frm.cboRoles.Text)
 				End Sub)
 		End Using
 	End Sub
